@@ -1,0 +1,15 @@
+namespace EvreRex.RoundTextBox
+{
+    /// <summary>
+    /// Values follow declaration order, so reordering changes stored numeric values.
+    /// </summary>
+    public enum InputType
+    {
+        All,
+        NegativeWholeNumbers,
+        PositiveWholeNumbers,
+        WholeNumbers,
+        DecimalOnly,
+        Custom
+    }
+}

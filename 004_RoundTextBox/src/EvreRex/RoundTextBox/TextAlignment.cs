@@ -1,0 +1,12 @@
+namespace EvreRex.RoundTextBox
+{
+    /// <summary>
+    /// Members are numbered 0 to 2 by position; keep order.
+    /// </summary>
+    public enum TextAlignment
+    {
+        Left,
+        Center,
+        Right
+    }
+}

@@ -1,0 +1,64 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Friend WithEvents cmdDutInfoNext As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents txtDutTechnician As EvreRex.RoundTextBox.RoundTextBox
+    Friend WithEvents txtDutSerial As EvreRex.RoundTextBox.RoundTextBox
+    Friend WithEvents txtDutModel As EvreRex.RoundTextBox.RoundTextBox
+    Friend WithEvents txtDutManuf As EvreRex.RoundTextBox.RoundTextBox
+    Friend WithEvents txtDutPumpId As EvreRex.RoundTextBox.RoundTextBox
+    Friend WithEvents lblDutTechnician As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblDutSerial As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblDutModel As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblDutManuf As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblDutPumpId As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlSettingsSystemInfo As EvreRex.TransparentControls.TPanel
+    Friend WithEvents cmdSystemInfoBack As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents TLabel42 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblSoftwareVersion As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblSoftwareVersionName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlPcaTest As EvreRex.TransparentControls.TPanel
+    Friend WithEvents lblPcaTest As EvreRex.TransparentControls.TLabel
+    Friend WithEvents cmdPcaBack As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdPcaGraph As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdPcaStartStop As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents pnlPca1 As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lstPca1 As EvreRex.TouchList.TouchList
+    Friend WithEvents pnlPcaData As EvreRex.TransparentControls.TPanel
+    Friend WithEvents lblPcaBolusCount As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusDFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusDVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusDDuration As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusDInterval As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusD As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusCFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusCVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusCDuration As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusCInterval As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusC As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAvgFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAvgVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAvgDuration As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAvgInterval As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataAvgName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusBFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusBVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusBDuration As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusBInterval As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusB As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusADuration As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusAInterval As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblBolusA As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataBolusCountName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataBolusFlowName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataBolusDurationName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataBolusIntervalName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataBolusVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaInstFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaDataInstFlowName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaTotalVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaAvgFlow As EvreRex.TransparentControls.TLabel
+#End Region
+End Class

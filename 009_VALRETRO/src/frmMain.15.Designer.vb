@@ -1,0 +1,67 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblViewAll1FlowSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1FlowInstFlowName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1FlowAvgFlowName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1FlowVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1FlowSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1Test As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1Name As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlViewAll1Occ As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lblOccDoneAlarmSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblOccDoneAlarmTimeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPeakSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPeakPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPeakSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPeakPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll1OccPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlViewAll2Occ As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lblViewAll2OccVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPeakSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPeakPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPeakSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPeakPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll2OccPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlViewAll3Occ As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lblViewAll3OccVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPeakSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPeakPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPeakSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPeakPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll3OccPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlViewAll4Occ As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lblViewAll4OccVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPeakSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPeakPressure As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccVolumeName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPeakSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPeakPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblViewAll4OccPressureName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlCleaning As EvreRex.TransparentControls.TPanel
+    Friend WithEvents cmdCleanStartStop As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdCleanBack As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents lblCleaningCycleTitle As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblCleanSecondsRemaining As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblCleanSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblCleanSecondsRemainingName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblCleanSecondsName As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblCleaningInstructions As EvreRex.TransparentControls.TLabel
+
+End Class

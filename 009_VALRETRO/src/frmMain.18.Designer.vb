@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optAsEditEditFlowStep As EvreRex.TransparentControls.TRadioButton
+    Friend WithEvents cmdAsEditEditDone As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdAsEditEditCancel As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents TPanelVista3 As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents optShowSettings As EvreRex.TransparentControls.TRadioButton
+    Friend WithEvents optShowInstructions As EvreRex.TransparentControls.TRadioButton
+    Friend WithEvents pnlInstrTest As EvreRex.TransparentControls.TPanel
+    Friend WithEvents cmdInstrPrevStep As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdInstrNextStep As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents lblInstrTitle As EvreRex.TransparentControls.TLabel
+    Friend WithEvents txtInstrInstructions As EvreRex.RoundTextBoxMultiline.RoundTextBoxMultiline
+    Friend WithEvents pnlFlowInstr As EvreRex.TransparentControls.TPanel
+    Friend WithEvents RoundTextBoxMultiline2 As EvreRex.RoundTextBoxMultiline.RoundTextBoxMultiline
+    Friend WithEvents cmdPcaAbort As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdOccAbort As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents pnlFlowDone As EvreRex.TransparentControls.TPanel
+    Friend WithEvents lblFlowTestPassFail As EvreRex.TransparentControls.TLabel
+    Friend WithEvents cmdFlowAbort As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdFlowSaveData As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdFlowNextStep As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdFlowRedoStep As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents cmdFlowPrevStep As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents TLabel26 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDonePercentError As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDonePercentErrorParam As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneVolumeUnit As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneVolume As EvreRex.TransparentControls.TLabel
+    Friend WithEvents TLabel39 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneWeightUnit As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneSeconds As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneTime As EvreRex.TransparentControls.TLabel
+    Friend WithEvents TPanelVista2 As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents TLabel24 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneAvgFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents TLabel27 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneMinInstFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents TLabel31 As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneAverage As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneMaxInstFlow As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneMaxInst As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneMinInst As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowDoneMeasurements As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblFlowTestFailMsg As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblPcaTestFailMsg As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblOccTestPassFail As EvreRex.TransparentControls.TLabel
+    Friend WithEvents lblOccTestFailMsg As EvreRex.TransparentControls.TLabel
+    Friend WithEvents pnlAsResults1 As EvreRex.TransparentControls.TPanelVista
+    Friend WithEvents lstAsResults1 As EvreRex.TouchList.TouchList
+    Friend WithEvents lblAsResultsTitle As EvreRex.TransparentControls.TLabel
+    Friend WithEvents cmdInstrAbort As EvreRex.TransparentControls.TVistaButton
+    Friend WithEvents optInstrFailed As EvreRex.TransparentControls.TRadioButton
+End Class

@@ -1,0 +1,41 @@
+using GARSALIX.Components.PDF4NET.Graphics.Shapes;
+using GARSALIX.Components.PDF4NET.Graphics.Text;
+
+namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
+{
+	/// <summary>
+	/// Summary description for PDFMatrix25Barcode.
+	/// </summary>
+	public class PDFMatrix25Barcode:PDFCode25Barcode
+	{
+		public PDFMatrix25Barcode():base(){}
+		public PDFMatrix25Barcode(string data, double left, double top):base(data,left,top){}
+		public PDFMatrix25Barcode(string data):this(data,0,0){}
+
+		/// <summary>
+		/// Each digit has five elements with exactly two of width 2. Base Initialize is not called
+		/// here, so every setting this barcode depends on is set in this method.
+		/// </summary>
+		protected override void Initialize()
+		{
+			// Start and stop share one symbol, so the same pattern is drawn at both ends of the
+			// barcode.
+			this.startSymbol='\u00FF';
+			this.stopSymbol='\u00FF';
+			this.allowedSymbols = "0123456789";
+			this.wideToNarrowRatio = 2;
+			barcodeSymbols['0']=new PDFBarcodeSymbol('0',0,new byte[]{1,1,2,2,1});
+			barcodeSymbols['1']=new PDFBarcodeSymbol('1',1,new byte[]{2,1,1,1,2});
+			barcodeSymbols['2']=new PDFBarcodeSymbol('2',2,new byte[]{1,2,1,1,2});
+			barcodeSymbols['3']=new PDFBarcodeSymbol('3',3,new byte[]{2,2,1,1,1});
+			barcodeSymbols['4']=new PDFBarcodeSymbol('4',4,new byte[]{1,1,2,1,2});
+			barcodeSymbols['5']=new PDFBarcodeSymbol('5',5,new byte[]{2,1,2,1,1});
+			barcodeSymbols['6']=new PDFBarcodeSymbol('6',6,new byte[]{1,2,2,1,1});
+			barcodeSymbols['7']=new PDFBarcodeSymbol('7',7,new byte[]{1,1,1,2,2});
+			barcodeSymbols['8']=new PDFBarcodeSymbol('8',8,new byte[]{2,1,1,2,1});
+			barcodeSymbols['9']=new PDFBarcodeSymbol('9',9,new byte[]{1,2,1,2,1});
+			barcodeSymbols['\u00FF']=new PDFBarcodeSymbol('\u00FF',0,new byte[]{2,1,1,1,1});
+		}
+
+	}
+}

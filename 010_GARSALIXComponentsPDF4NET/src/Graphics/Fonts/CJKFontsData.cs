@@ -1,0 +1,98 @@
+namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
+{
+	internal class CJKFontsData
+	{
+		internal static string[] faceNames = {
+		                                     	"/HeiseiKakuGo-W5",
+		                                     	"/HeiseiKakuGo-W5,Bold",
+		                                     	"/HeiseiKakuGo-W5,Italic",
+		                                     	"/HeiseiKakuGo-W5,BoldItalic",
+		                                     	"/HeiseiMin-W3",
+		                                     	"/HeiseiMin-W3,Bold",
+		                                     	"/HeiseiMin-W3,Italic",
+		                                     	"/HeiseiMin-W3,BoldItalic",
+		                                     	"/HYGoThic-Medium",
+		                                     	"/HYGoThic-Medium,Bold",
+		                                     	"/HYGoThic-Medium,Italic",
+		                                     	"/HYGoThic-Medium,BoldItalic",
+		                                     	"/HYSMyeongJo-Medium",
+		                                     	"/HYSMyeongJo-Medium,Bold",
+		                                     	"/HYSMyeongJo-Medium,Italic",
+		                                     	"/HYSMyeongJo-Medium,BoldItalic",
+		                                     	"/MHei-Medium",
+		                                     	"/MHei-Medium,Bold",
+		                                     	"/MHei-Medium,Italic",
+		                                     	"/MHei-Medium,BoldItalic",
+		                                     	"/MSung-Light",
+		                                     	"/MSung-Light,Bold",
+		                                     	"/MSung-Light,Italic",
+		                                     	"/MSung-Light,BoldItalic",
+		                                     	"/STSong-Light",
+		                                     	"/STSong-Light,Bold",
+		                                     	"/STSong-Light,Italic",
+		                                     	"/STSong-Light,BoldItalic",
+		                                     	"/KozMinProVI-Regular",
+		                                     	"/KozMinProVI-Regular,Bold",
+		                                     	"/KozMinProVI-Regular,Italic",
+		                                     	"/KozMinProVI-Regular,BoldItalic"
+		                                     };
+
+		internal static string[][] styles = new string[][]
+		                                    	{
+		                                    		new string[] {"Adobe", "Japan1", "2", ""},
+		                                    		new string[] {"Adobe", "Japan1", "2", ""},
+		                                    		new string[] {"Adobe", "Korea1", "1", ""},
+		                                    		new string[] {"Adobe", "Korea1", "1", ""},
+		                                    		new string[] {"Adobe", "CNS1", "0", ""},
+		                                    		new string[] {"Adobe", "CNS1", "0", ""},
+		                                    		new string[] {"Adobe", "GB1", "2", ""},
+		                                    		new string[] {"Adobe", "Japan1", "4", ""},
+		                                    	};
+
+		internal static string[] encodings = new string[]
+		                                     	{
+		                                     		"/UniJIS-UCS2-H",
+		                                     		"/UniJIS-UCS2-H",
+		                                     		"/UniKS-UCS2-H",
+		                                     		"/UniKS-UCS2-H",
+		                                     		"/UniCNS-UCS2-H",
+		                                     		"/UniCNS-UCS2-H",
+		                                     		"/UniGB-UCS2-H",
+		                                     		"/UniJIS-UCS2-H",
+		                                     	};
+
+		internal static string[] pdfData = new string[]
+		                                   	{
+		                                   		"[ 1 95 500 231 632 500 ]",
+		                                   		"[ 1 95 500 231 632 500 ]",
+		                                   		"[ 1 95 500 8094 8190 500 ]",
+		                                   		"[ 1 95 500 8094 8190 500 ]",
+		                                   		"[ 1 95 500 13648 13742 500 ]",
+		                                   		"[ 1 95 500 13648 13742 500 ]",
+		                                   		"[ 1 95 500 814 939 500 7712 [ 500 ] 7716 [ 500 ] ]",
+		                                   		"[ 1 95 500 231 632 500 ]",
+		                                   	};
+
+		internal static int[] flags = new int[]
+		                              	{
+		                              		4, 6, 4, 6, 4, 6, 6, 4,
+		                              	};
+
+		internal static string[] boundingBox = new string[]{
+		                                                   	"[-92 -250 1010 922]", "[-123 -257 1001 910]", "[-6 -145 1003 880]",
+		                                                   	"[0 -148 1001 880]", "[-45 -250 1015 887]", "[-160 -249 1015 888]",
+		                                                   	"[-25 -254 1000 880]", "[-437 -340 1144 1317]",
+		                                                   };
+
+		internal static double[][] Data = new double[][]{
+		                                                	new double[]{ 0, 875, -125, 250, 718, 500, 93, 93, 689, 1000, 500, },
+		                                                	new double[]{ 0, 857, -143, 250, 718, 500, 93, 93, 702, 1000, 500, },
+		                                                	new double[]{ 0, 880, -120, 250, 880, 616, 93, 93, 1000, 1000, 500, },
+		                                                	new double[]{ 0, 880, -120, 250, 880, 616, 93, 93, 1000, 1000, 500, },
+		                                                	new double[]{ 0, 880, -120, 250, 880, 616, 93, 93, 1000, 1000, 500, },
+		                                                	new double[]{ 0, 880, -120, 250, 880, 616, 93, 93, 1000, 1000, 500, },
+		                                                	new double[]{ 0, 880, -120, 250, 880, 616, 93, 93, 1000, 1000, 500, },
+		                                                	new double[]{ 0, 1317, -340, 250, 742, 501, 80, 0, 500, 1000, 500, },
+		                                                };
+	};
+}

@@ -1,0 +1,148 @@
+using System;
+using System.Drawing;
+using System.Drawing.Imaging;
+using System.IO;
+
+using GARSALIX.Components.PDF4NET;
+using GARSALIX.Components.PDF4NET.Cos;
+using GARSALIX.Components.PDF4NET.Graphics.Shapes;
+
+namespace PdfImaging {
+
+    /// <summary>
+    /// Builds PDF image XObjects from bitmaps and adjusts the opacity of an image's soft mask in
+    /// place.
+    /// </summary>
+    internal  class ImageBuilder
+    {
+
+        internal static void SetOpacity(PDFCosObject image, double opacity)
+        {
+            int width = image.Dictionary.pdf4net_symbol01("/Width", 0);
+            int height = image.Dictionary.pdf4net_symbol01("/Height", 0);
+            PDFCosObject softMask = image.Dictionary.pdf4net_symbol01("/SMask", (PDFCosObject)null);
+            // With no /Width or /Height the defaults of 0 give an empty mask array, and the mask
+            // is still attached.
+            if (softMask == null)
+            {
+                // Create a Soft Mask array
+                byte[] maskData = new byte[width * height];
+                // Every mask byte gets the same alpha: opacity 0.5 gives (byte)(127.5 + 0.5) =
+                // 128, opacity 1.0 gives 255. Opacity outside 0..1 wraps on the byte cast, since
+                // the cast is unchecked.
+                for (int i = 0; i < maskData.Length; i++)
+                    maskData[i] = (byte)(255.0 * opacity + 0.5);
+
+                // Create the Image Object
+                softMask = new PDFCosObject();
+                softMask.Dictionary.bop("/Width", width);
+                softMask.Dictionary.bop("/Height", height);
+                softMask.Dictionary.bop("/BitsPerComponent", 8);
+                softMask.Dictionary.boq("/Filter", "/FlateDecode");
+                softMask.Dictionary.boq("/Subtype", "/Image");
+                softMask.Dictionary.boq("/ColorSpace", "/DeviceGray");
+                softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(maskData);
+                softMask.Dictionary.bop("/Length", softMask.Stream.Length);
+
+                // Add the Soft Mask
+                image.Dictionary.bon("/SMask", softMask);
+            }
+            else
+            {
+                String filter = softMask.Dictionary.pdf4net_symbol01("/Filter", "");
+                byte[] data = pdf4net_symbol04.pdf4net_symbol00(softMask.Stream, filter);
+                // Change the transparency
+                byte alpha = (byte)(255.0 * opacity + 0.5);
+                for (int i = 0; i < data.Length; i++)
+                {
+                    // Fully transparent pixels (0) stay transparent, so any shape already cut out
+                    // by the mask is kept. Only the level of visible pixels changes.
+                    if (data[i] != 0)
+                        data[i] = alpha;
+                }
+                // The stream is re-encoded without reading the old /Filter back, so the mask's
+                // /Filter entry must already name the encoding this call produces.
+                softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(data);
+                // /Length must match the re-encoded stream, otherwise readers misread the object.
+                softMask.Dictionary.bop("/Length", softMask.Stream.Length);
+            }
+        }
+
+
+        internal static PDFCosObject CreateImage(Bitmap bitmap)
+        {
+            return CreateImage(bitmap, 0);
+        }
+
+        internal static PDFCosObject CreateImage(Bitmap bitmap, int options)
+        {
+            return CreateImage(bitmap, options, PDFImageCompression.Default);
+        }
+
+        // Images are always stored as JPEG in RGB representation
+        internal static PDFCosObject CreateImage(Bitmap bitmap, int options, PDFImageCompression compression)
+        {
+            PDFCosObject image = null;
+            // The requested compression is overwritten, so every image is stored as JPEG whatever
+            // the caller passes.
+            compression = PDFImageCompression.JPEG;
+            image = CreateRgbImage(bitmap, compression);
+            return image;
+        }
+
+        private static PDFCosObject CreateCmykImage(Bitmap bitmap, PDFImageCompression compression)
+        {
+            int width = bitmap.Width;
+            int height = bitmap.Height;
+
+            PDFCosObject image = new PDFCosObject();
+
+            image.Dictionary.bop("/Width", width);
+            image.Dictionary.bop("/Height", height);
+            image.Dictionary.bop("/BitsPerComponent", 8);
+            image.Dictionary.boq("/Subtype", "/Image");
+            image.Dictionary.boq("/ColorSpace", "/DeviceCMYK");
+            // The decode array inverts all four CMYK components, matching JPEG encoders that write
+            // inverted CMYK.
+            image.Dictionary.pdf4net_symbol05("/Decode", "[1 0 1 0 1 0 1 0]");
+            image.Dictionary.boq("/Filter", "/DCTDecode");
+
+            MemoryStream stream = new MemoryStream();
+            bitmap.Save(stream, ImageFormat.Jpeg);
+            image.Stream = stream.ToArray();
+            stream.Close();
+            image.Dictionary.bop("/Length", image.Stream.Length);
+
+            return image;
+        }
+
+        private static PDFCosObject CreateRgbImage(Bitmap bitmap, PDFImageCompression compression)
+        {
+            int width = bitmap.Width;
+            int height = bitmap.Height;
+
+            PDFCosObject image = new PDFCosObject();
+
+            image.Dictionary.bop("/Width", width);
+            image.Dictionary.bop("/Height", height);
+            image.Dictionary.bop("/BitsPerComponent", 8);
+            image.Dictionary.boq("/Subtype", "/Image");
+            image.Dictionary.boq("/ColorSpace", "/DeviceRGB");
+
+            if (compression == PDFImageCompression.JPEG)
+            {
+                image.Dictionary.boq("/Filter", "/DCTDecode");
+                MemoryStream stream = new MemoryStream();
+                bitmap.Save(stream, ImageFormat.Jpeg);
+                image.Stream = stream.ToArray();
+                stream.Close();
+            }
+            // Stream is only filled in the JPEG branch, so any other compression value reaches
+            // this line with no stream set.
+            image.Dictionary.bop("/Length", image.Stream.Length);
+
+            return image;
+        }
+
+    }
+}
