@@ -46,7 +46,7 @@ namespace EvreRex.ToolBar
                             SelectedTabIndex = e.Index - 1;
                         }
 
-                        _ToolBar.Tools.Remove(e.TabPage.ToolBarPage);
+                        _ToolBar.Tools.Remove(e.TabPage.Tool);
                         Controls.Remove(e.TabPage);
                     });
 
@@ -1011,9 +1011,9 @@ namespace EvreRex.ToolBar
         {
             if (IsDesktop())
             {
-                e.TabPage.BeginLoad();
+                e.TabPage.ChangeAnchors();
                 SetTabSize(e.TabPage);
-                e.TabPage.EndLoad();
+                e.TabPage.RestoreAnchors();
             }
             else
             {
@@ -1027,7 +1027,7 @@ namespace EvreRex.ToolBar
                 this.Controls.Add(e.TabPage);
             }
 
-            _ToolBar.Tools.Insert(e.Index, e.TabPage.ToolBarPage);
+            _ToolBar.Tools.Insert(e.Index, e.TabPage.Tool);
 
             if (SelectedTabIndex == -1 && TabPages_IsNotEmpty())
             {

@@ -716,7 +716,7 @@ namespace EvreRex.ToolBar
         protected override void DrawBackGround(Graphics gxBack)
         {
             gxBack.Clear(this.BackColor);
-            Bitmap pBitmap = this.m_backgroundImage != null ? m_backgroundImage : TabControl.DefaultControlBackgroundImage != null ? TabControl.DefaultControlBackgroundImage : null;
+            Bitmap pBitmap = this.m_backgroundImage != null ? m_backgroundImage : TabControl.StaticBackgroundBmp != null ? TabControl.StaticBackgroundBmp : null;
             if (pBitmap != null)
             {
                 Rectangle pSource = new Rectangle(0, 0, pBitmap.Width, pBitmap.Height);

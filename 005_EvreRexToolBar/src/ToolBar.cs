@@ -82,6 +82,7 @@ namespace EvreRex.ToolBar
             _cursor.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
             _tools = new ToolCollection();
             _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
+            _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(Tools_PropertyChanged);
             _images = new PngImageCollection();
             _images.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
 
@@ -121,7 +122,7 @@ namespace EvreRex.ToolBar
             BorderColorFocused = _borderColorFocusedDefault;
             this.Width = 150;
             this.Height = 40;
-            BackgroundFillDirection = GradientFillDirection.FillVertical;
+            BackgroundFillDirection = GradientFillDirection.TopToBottom;
             // Orientation's setter chooses the fill direction, replacing the
             // BackgroundFillDirection set just before.
             Orientation = Orientation.Horizontal;
@@ -498,7 +499,7 @@ namespace EvreRex.ToolBar
         /// </summary>
         protected virtual void ResetBackgroundFillDirection()
         {
-            this.BackgroundFillDirection = GradientFillDirection.FillVertical;
+            this.BackgroundFillDirection = GradientFillDirection.TopToBottom;
         }
 
         /// <summary>
@@ -507,7 +508,7 @@ namespace EvreRex.ToolBar
         /// <returns>True if BackgroundFillDirection isn't default value.</returns>
         protected virtual bool ShouldSerializeBackgroundFillDirection()
         {
-            return !(this.BackgroundFillDirection == GradientFillDirection.FillVertical);
+            return !(this.BackgroundFillDirection == GradientFillDirection.TopToBottom);
         }
 
         /// <summary>
@@ -563,9 +564,9 @@ namespace EvreRex.ToolBar
 
                 // Set drawing mode based on orientation.
                 if (_orientation == Orientation.Horizontal)
-                    BackgroundFillDirection = GradientFillDirection.FillVertical;
+                    BackgroundFillDirection = GradientFillDirection.TopToBottom;
                 else
-                    BackgroundFillDirection = GradientFillDirection.FillHorizontal;
+                    BackgroundFillDirection = GradientFillDirection.LeftToRight;
 
                 this.RedrawBackground();
             }
