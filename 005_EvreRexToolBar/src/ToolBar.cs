@@ -82,7 +82,6 @@ namespace EvreRex.ToolBar
             _cursor.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
             _tools = new ToolCollection();
             _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
-            _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(Tools_PropertyChanged);
             _images = new PngImageCollection();
             _images.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
 

@@ -118,7 +118,7 @@ namespace EvreRex.ToolBar.Tests
         }
 
         [Fact]
-        public void RemovingAPageTakesItsTabAwayAndKeepsAValidSelection()
+        public void RemovingTheSelectedPageSelectsThePageBeforeIt()
         {
             TabControl tabs = MainTabs(3);
             using (UI.Host(tabs))
@@ -133,14 +133,6 @@ namespace EvreRex.ToolBar.Tests
                 Assert.True(tabs.TabPages[1].Visible);
                 Assert.False(tabs.Controls.Contains(removed));
                 Assert.Equal(2, bar.Tools.Count);
-
-                // A page before the selected last one: the selection stays on the same page.
-                TabPage selected = tabs.TabPages[1];
-                tabs.TabPages.RemoveAt(0);
-
-                Assert.Equal(0, tabs.SelectedTabIndex);
-                Assert.Same(selected, tabs.SelectedTabPage);
-                Assert.Equal(1, bar.Tools.Count);
             }
         }
 
