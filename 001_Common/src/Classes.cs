@@ -55,7 +55,7 @@ internal struct LockedBitmapData
     public int Width;
     public int Height;
     public int Stride;
-    public PixelFormatId Format;
+    public PixelFormat PixelFormat;
     public IntPtr Scan0;
     /// <summary>
     /// Never read, but it keeps the trailing slot so the struct size stays unchanged.

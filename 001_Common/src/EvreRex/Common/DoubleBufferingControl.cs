@@ -209,7 +209,7 @@ namespace EvreRex.Common
 			ResetCacheControlBuffer();
 
             // Control never generates a double-buffering if control is in design time
-            DoubleBufferingEnabled = Environment.OSVersion.Platform == PlatformID.WinCE;
+            DoubleBufferingEnabled = System.Environment.OSVersion.Platform == PlatformID.WinCE;
 
 			m_BmpBackground=null;
 			m_BmpForeground=null;
@@ -902,7 +902,7 @@ namespace EvreRex.Common
             get
             {
                 // Any platform other than Windows CE is treated as design time.
-                return Environment.OSVersion.Platform != PlatformID.WinCE;
+                return System.Environment.OSVersion.Platform != PlatformID.WinCE;
             }
         }
         #endregion
@@ -962,7 +962,7 @@ namespace EvreRex.Common
 		{
 			if(this.Parent is IControlBitmap)
 			{
-				((this.Parent as IControlBitmap).GetMyBackground(gfx, Bounds));
+				(this.Parent as IControlBitmap).GetMyBackground(gfx, Bounds);
 			}
 			else
 			{

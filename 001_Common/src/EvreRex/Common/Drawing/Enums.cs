@@ -75,7 +75,15 @@ namespace EvreRex.Common.Drawing
 	public enum GradientFillDirection
 	{
 		TopToBottom = 0,
-		LeftToRight = 1
+		LeftToRight = 1,
+		/// <summary>
+		/// No direction chosen; drawn as LeftToRight, like any value other than TopToBottom.
+		/// </summary>
+		None = 2,
+		FillVertical = TopToBottom,
+		Downwards = TopToBottom,
+		FillHorizontal = LeftToRight,
+		Horizontal = LeftToRight
 	}
 
 	/// <summary>
@@ -133,7 +141,12 @@ namespace EvreRex.Common.Drawing
 		TopLeft = 1,
 		TopRight = 2,
 		BottomLeft = 4,
-		BottomRight = 8
+		BottomRight = 8,
+		Upper = TopLeft | TopRight,
+		Lower = BottomLeft | BottomRight,
+		Left = TopLeft | BottomLeft,
+		Right = TopRight | BottomRight,
+		All = Upper | Lower
 	}
 
 	/// <summary>
@@ -146,7 +159,9 @@ namespace EvreRex.Common.Drawing
 		SmoothingModeHighQuality = 2,
 		SmoothingModeHighSpeed = 1,
 		SmoothingModeInvalid = -1,
-		SmoothingModeNone = 3
+		SmoothingModeNone = 3,
+		Default = SmoothingModeDefault,
+		AntiAlias = SmoothingModeAntiAlias
 	}
 
 	/// <summary>

@@ -458,7 +458,7 @@ namespace EvreRex.Common.ScrollBar
             get
             {
                 // Is in design mode?
-                return !((PlatformID)Environment.OSVersion.Platform == PlatformID.WinCE);
+                return !((PlatformID)System.Environment.OSVersion.Platform == PlatformID.WinCE);
             }
         }
 

@@ -17,7 +17,7 @@ namespace EvreRex.Common.TextRenderer
         /// Common placed after string that can be concidered for BREAK. For example, "," is placed after a word, some 
         /// part of the text doesn't have spaces after ","
         /// </summary>
-        private static readonly string[] BremSeperatingStrings = new string[] { ",", ".", "(", ")", ";", "/", "\\", "\r", Environment.NewLine, " "};
+        private static readonly string[] BremSeperatingStrings = new string[] { ",", ".", "(", ")", ";", "/", "\\", "\r", System.Environment.NewLine, " "};
 
 		public static string[] WrapText(Graphics gr, Font aFont,string sText, int nMaxWidth, string[] breakingStrings)
 		{

@@ -16,6 +16,18 @@ namespace EvreRex.Common.TextRenderer
         /// <summary>
         /// Shorten lines that are too long by removing characters and adding ellipses.
         /// </summary>
-        Shorten
+        Shorten,
+        /// <summary>
+        /// Wraps long lines, as Auto.
+        /// </summary>
+        Normal = Auto,
+        /// <summary>
+        /// Wraps long lines between whole words, as Auto.
+        /// </summary>
+        Word = Auto,
+        /// <summary>
+        /// Wraps long lines, splitting a word that is too long by characters, as Auto.
+        /// </summary>
+        CharWrap = Auto
     }
 }

@@ -399,7 +399,7 @@ namespace EvreRex.Common.TouchInput
 							moveAverages = DetermineDirection(moveAverages);
 
 							AddToArray(moveAverages, dragHistory);
-							AddToArray((long)Environment.TickCount, dragHistoryTickCount);
+							AddToArray((long)System.Environment.TickCount, dragHistoryTickCount);
 						}
 						Thread.Sleep(AnimationInterval);
 					}
@@ -490,7 +490,7 @@ namespace EvreRex.Common.TouchInput
 					{
 						// Start keeping track for KineticDrag up to EnableDragReferenceCount
 						AddToArray(average, dragHistory);
-						AddToArray((long)Environment.TickCount, dragHistoryTickCount);
+						AddToArray((long)System.Environment.TickCount, dragHistoryTickCount);
 					}
 				}
 			}
@@ -606,7 +606,7 @@ namespace EvreRex.Common.TouchInput
 					mouseMoveDragReference = trackPoint;
 
 					// KineticDrag calculations also need initalization to the current point
-					InitializeKineticHistoryArray(average, Environment.TickCount);
+					InitializeKineticHistoryArray(average, System.Environment.TickCount);
 				}
 			}
 		}

@@ -1,0 +1,317 @@
+using System;
+using System.Drawing;
+
+namespace EvreRex.Common.Drawing
+{
+	/// <summary>
+	/// A GDI+ graphics object on a device context, drawn on through the GDI+ flat API.
+	/// </summary>
+	public class GraphicsPlus : IDisposable
+	{
+		private IntPtr nativeGraphics;
+
+		/// <summary>
+		/// Creates a graphics object that draws on the device context.
+		/// </summary>
+		public GraphicsPlus(IntPtr hdc)
+		{
+			Check(GdiPlusNative.GdipCreateFromHDC(hdc, out this.nativeGraphics));
+		}
+
+		/// <summary>
+		/// Creates a graphics object that draws on the device context.
+		/// </summary>
+		public static GraphicsPlus FromHDC(IntPtr hdc)
+		{
+			return new GraphicsPlus(hdc);
+		}
+
+		public void SetSmoothingMode(SmoothingMode smoothingMode)
+		{
+			GdiPlusNative.GdipSetSmoothingMode(this.nativeGraphics, smoothingMode);
+		}
+
+		public void DrawPolygon(PenPlus pen, GpPointF[] points)
+		{
+			Check(GdiPlusNative.GdipDrawPolygon(this.nativeGraphics, pen.NativePen, points, points.Length));
+		}
+
+		public void FillPolygon(SolidBrushPlus brush, GpPointF[] points)
+		{
+			Check(GdiPlusNative.GdipFillPolygon(this.nativeGraphics, brush.NativeBrush, points, points.Length, FillMode.FillModeAlternate));
+		}
+
+		public void FillRectangle(PathGradientBrushPlus brush, GpRect rect)
+		{
+			Check(GdiPlusNative.GdipFillRectangleI(this.nativeGraphics, brush.NativeBrush, rect.X, rect.Y, rect.Width, rect.Height));
+		}
+
+		public void DrawLine(PenPlus pen, GpPoint point1, GpPoint point2)
+		{
+			Check(GdiPlusNative.GdipDrawLineI(this.nativeGraphics, pen.NativePen, point1.X, point1.Y, point2.X, point2.Y));
+		}
+
+		public void DrawLines(PenPlus pen, GpPointF[] points)
+		{
+			Check(GdiPlusNative.GdipDrawLines(this.nativeGraphics, pen.NativePen, points, points.Length));
+		}
+
+		public void DrawEllipse(PenPlus pen, int x, int y, int width, int height)
+		{
+			Check(GdiPlusNative.GdipDrawEllipseI(this.nativeGraphics, pen.NativePen, x, y, width, height));
+		}
+
+		public void FillEllipse(SolidBrushPlus brush, int x, int y, int width, int height)
+		{
+			Check(GdiPlusNative.GdipFillEllipseI(this.nativeGraphics, brush.NativeBrush, x, y, width, height));
+		}
+
+		/// <summary>
+		/// Draws a circle whose bounding square starts at (x, y).
+		/// </summary>
+		public void DrawCircle(PenPlus pen, int x, int y, int diameter)
+		{
+			this.DrawEllipse(pen, x, y, diameter, diameter);
+		}
+
+		/// <summary>
+		/// Fills a rectangle rounded at all four corners with the template's gradient.
+		/// </summary>
+		public void GradientFillRoundRectangle(GradientTemplate template, RectangleF rect, float radius)
+		{
+			this.GradientFillRoundRectangle(template, rect.X, rect.Y, rect.Width, rect.Height, RectCorners.All, radius);
+		}
+
+		/// <summary>
+		/// Fills a rectangle rounded at the given corners with the template's gradient: each stop's
+		/// colour at its percentage of the width (LeftToRight) or of the height (TopToBottom).
+		/// </summary>
+		public void GradientFillRoundRectangle(GradientTemplate template, float x, float y, float width, float height, RectCorners corners, float radius)
+		{
+			if (template.Count == 0 || width <= 0 || height <= 0)
+			{
+				return;
+			}
+			int count = template.Count;
+			int[] colors = new int[count];
+			float[] positions = new float[count];
+			for (int i = 0; i < count; i++)
+			{
+				colors[i] = template[i].Color.ToArgb();
+				positions[i] = template[i].Position / 100f;
+			}
+			RectangleF brushRect = new RectangleF(x, y, width, height);
+			int mode = template.FillDirection == GradientFillDirection.TopToBottom ? 1 : 0;
+			IntPtr brush;
+			// The brush mirrors beyond its rectangle, so edge pixels get the nearest end colour.
+			Check(GdiPlusNative.GdipCreateLineBrushFromRect(ref brushRect, colors[0], colors[count - 1], mode, 3, out brush));
+			IntPtr path = CreateRoundPath(x, y, width, height, corners, radius);
+			try
+			{
+				if (count > 1)
+				{
+					positions[0] = 0f;
+					positions[count - 1] = 1f;
+					GdiPlusNative.GdipSetLinePresetBlend(brush, colors, positions, count);
+				}
+				Check(GdiPlusNative.GdipFillPath(this.nativeGraphics, brush, path));
+			}
+			finally
+			{
+				GdiPlusNative.GdipDeletePath(path);
+				GdiPlusNative.GdipDeleteBrush(brush);
+			}
+		}
+
+		/// <summary>
+		/// Draws the outline of a rectangle rounded at all four corners.
+		/// </summary>
+		public void DrawRoundRectangle(PenPlus pen, float x, float y, float width, float height, float radius)
+		{
+			this.DrawRoundRectangle(pen, x, y, width, height, RectCorners.All, radius);
+		}
+
+		/// <summary>
+		/// Draws the outline of a rectangle rounded at the given corners.
+		/// </summary>
+		public void DrawRoundRectangle(PenPlus pen, float x, float y, float width, float height, RectCorners corners, float radius)
+		{
+			IntPtr path = CreateRoundPath(x, y, width, height, corners, radius);
+			try
+			{
+				Check(GdiPlusNative.GdipDrawPath(this.nativeGraphics, pen.NativePen, path));
+			}
+			finally
+			{
+				GdiPlusNative.GdipDeletePath(path);
+			}
+		}
+
+		/// <summary>
+		/// Builds a closed path around the rectangle, with a quarter circle of the radius at each
+		/// corner named in corners and a square corner elsewhere.
+		/// </summary>
+		private static IntPtr CreateRoundPath(float x, float y, float width, float height, RectCorners corners, float radius)
+		{
+			IntPtr path;
+			Check(GdiPlusNative.GdipCreatePath(FillMode.FillModeAlternate, out path));
+			float d = radius * 2;
+			float right = x + width;
+			float bottom = y + height;
+			AddCorner(path, corners, RectCorners.TopLeft, d, x, y, x, y, 180);
+			AddCorner(path, corners, RectCorners.TopRight, d, right - d, y, right, y, 270);
+			AddCorner(path, corners, RectCorners.BottomRight, d, right - d, bottom - d, right, bottom, 0);
+			AddCorner(path, corners, RectCorners.BottomLeft, d, x, bottom - d, x, bottom, 90);
+			GdiPlusNative.GdipClosePathFigure(path);
+			return path;
+		}
+
+		private static void AddCorner(IntPtr path, RectCorners corners, RectCorners corner, float d, float arcX, float arcY, float cornerX, float cornerY, float startAngle)
+		{
+			if (d > 0 && (corners & corner) == corner)
+			{
+				GdiPlusNative.GdipAddPathArc(path, arcX, arcY, d, d, startAngle, 90);
+			}
+			else
+			{
+				GdiPlusNative.GdipAddPathLine(path, cornerX, cornerY, cornerX, cornerY);
+			}
+		}
+
+		public void Dispose()
+		{
+			if (this.nativeGraphics != IntPtr.Zero)
+			{
+				GdiPlusNative.GdipDeleteGraphics(this.nativeGraphics);
+				this.nativeGraphics = IntPtr.Zero;
+			}
+			GC.SuppressFinalize(this);
+		}
+
+		~GraphicsPlus()
+		{
+			if (this.nativeGraphics != IntPtr.Zero)
+			{
+				GdiPlusNative.GdipDeleteGraphics(this.nativeGraphics);
+			}
+		}
+
+		/// <summary>
+		/// Turns a failed GDI+ status into an exception.
+		/// </summary>
+		internal static void Check(GpStatus status)
+		{
+			if (status != GpStatus.Ok)
+			{
+				throw new InvalidOperationException("GDI+ call failed: " + status);
+			}
+		}
+	}
+
+	/// <summary>
+	/// A GDI+ pen of one colour and width.
+	/// </summary>
+	public class PenPlus : IDisposable
+	{
+		internal IntPtr NativePen;
+
+		public PenPlus(Color color, float width)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipCreatePen1(color.ToArgb(), width, Unit.UnitWorld, out this.NativePen));
+		}
+
+		public void Dispose()
+		{
+			if (this.NativePen != IntPtr.Zero)
+			{
+				GdiPlusNative.GdipDeletePen(this.NativePen);
+				this.NativePen = IntPtr.Zero;
+			}
+		}
+	}
+
+	/// <summary>
+	/// Base of the GDI+ brushes: owns the native brush handle.
+	/// </summary>
+	public abstract class BrushPlus : IDisposable
+	{
+		internal IntPtr NativeBrush;
+
+		public void Dispose()
+		{
+			if (this.NativeBrush != IntPtr.Zero)
+			{
+				GdiPlusNative.GdipDeleteBrush(this.NativeBrush);
+				this.NativeBrush = IntPtr.Zero;
+			}
+		}
+	}
+
+	/// <summary>
+	/// A GDI+ brush of one colour.
+	/// </summary>
+	public class SolidBrushPlus : BrushPlus
+	{
+		public SolidBrushPlus(Color color)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipCreateSolidFill(color.ToArgb(), out this.NativeBrush));
+		}
+	}
+
+	/// <summary>
+	/// A GDI+ brush that blends from a centre colour to the colours along a path.
+	/// </summary>
+	public class PathGradientBrushPlus : BrushPlus
+	{
+		public PathGradientBrushPlus(GraphicsPath path)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipCreatePathGradientFromPath(path.NativeHandle, out this.NativeBrush));
+		}
+
+		public void SetCenterColor(Color color)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientCenterColor(this.NativeBrush, color.ToArgb()));
+		}
+
+		/// <summary>
+		/// Sets the colours along the path; count is how many to take and returns how many were
+		/// taken.
+		/// </summary>
+		public void SetSurroundColors(Color[] colors, ref int count)
+		{
+			int[] argb = new int[colors.Length];
+			for (int i = 0; i < colors.Length; i++)
+			{
+				argb[i] = colors[i].ToArgb();
+			}
+			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientSurroundColorsWithCount(this.NativeBrush, argb, ref count));
+		}
+	}
+
+	/// <summary>
+	/// A GDI+ path of figures.
+	/// </summary>
+	public class GraphicsPath : IDisposable
+	{
+		internal IntPtr NativeHandle;
+
+		public GraphicsPath(FillMode fillMode)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipCreatePath(fillMode, out this.NativeHandle));
+		}
+
+		public void AddEllipse(GpRect rect)
+		{
+			GraphicsPlus.Check(GdiPlusNative.GdipAddPathEllipseI(this.NativeHandle, rect.X, rect.Y, rect.Width, rect.Height));
+		}
+
+		public void Dispose()
+		{
+			if (this.NativeHandle != IntPtr.Zero)
+			{
+				GdiPlusNative.GdipDeletePath(this.NativeHandle);
+				this.NativeHandle = IntPtr.Zero;
+			}
+		}
+	}
+}
