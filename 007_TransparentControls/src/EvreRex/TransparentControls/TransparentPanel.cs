@@ -3,6 +3,7 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using EvreRex.Common;
+using HardwareParameters = EvreRex.Common.HardwareParameters;
 using EvreRex.Common.Drawing;
 using EvreRex.Common.Layout;
 using EvreRex.TransparentControls.Primitives;

@@ -1,4 +1,5 @@
 using EvreRex.Common;
+using HardwareParameters = EvreRex.Common.HardwareParameters;
 using EvreRex.Common.Drawing;
 using System;
 using System.ComponentModel;
