@@ -172,6 +172,21 @@ namespace EvreRex.LineChart
     /// </summary>
     internal abstract object SubtractValues(object value1, object value2);
 
+    /// <summary>
+    /// Calculates the major tick marks of the whole displayed range.
+    /// </summary>
+    internal abstract void CalculateMajorTicks();
+
+    /// <summary>
+    /// Returns the lower of two values of the axis.
+    /// </summary>
+    internal abstract object GetMinimum(object value1, object value2);
+
+    /// <summary>
+    /// Returns the higher of two values of the axis.
+    /// </summary>
+    internal abstract object GetMaximum(object value1, object value2);
+
     #endregion
 
     /// <summary>
@@ -880,13 +895,13 @@ namespace EvreRex.LineChart
             // emptied, so a caller still holding it finds it empty afterwards.
             m_cLimitLines.PropertyChanged -= new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
             m_cLimitLines.Clear();
-            m_cLimitLines.jj(null);
+            m_cLimitLines.SetCurrentChart(null);
           }
           m_cLimitLines = value;
           // The new collection is given the current chart base. During Initialize that chart base
           // is still null.
           m_cLimitLines.PropertyChanged += new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
-          m_cLimitLines.jj(GetChartBase());
+          m_cLimitLines.SetCurrentChart(GetChartBase());
           OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790181)));
           if (null != m_DrawingExclusiveLock)
             Monitor.Exit(m_DrawingExclusiveLock);
@@ -984,10 +999,10 @@ namespace EvreRex.LineChart
             // passed before the handler is subscribed.
             m_cRegions.PropertyChanged -= new PropertyChangedEventHandler(OnRegionsPropertyChanged);
             m_cRegions.Clear();
-            m_cRegions.po(null);
+            m_cRegions.Parent = null;
           }
           m_cRegions = value;
-          m_cRegions.po(GetChartBase());
+          m_cRegions.Parent = GetChartBase();
           m_cRegions.PropertyChanged += new PropertyChangedEventHandler(OnRegionsPropertyChanged);
           OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790176)));
           if (null != m_DrawingExclusiveLock)
@@ -1275,18 +1290,18 @@ namespace EvreRex.LineChart
     /// <summary>
     /// Gets the original major tick marks.
     /// </summary>
-    internal virtual List<t> GetOriginalMajorTickMarks()
+    internal virtual List<AxisTick> GetOriginalMajorTickMarks()
     {
       // A null list yields a fresh empty list on each call, so items added to it are not kept.
       if (null != m_cOrignalMajorTickMarks)
         return m_cOrignalMajorTickMarks;
-      return new List<t>();
+      return new List<AxisTick>();
     }
 
     /// <summary>
     /// Sets the original major tick marks.
     /// </summary>
-    internal virtual void SetOriginalMajorTickMarks(List<t> tickMarks)
+    internal virtual void SetOriginalMajorTickMarks(List<AxisTick> tickMarks)
     {
       if (m_cOrignalMajorTickMarks != tickMarks)
       {
@@ -1301,7 +1316,7 @@ namespace EvreRex.LineChart
     }
 
     /// <summary>
-    /// Gets the list of major tick counts.
+    /// Gets the pixel positions of the minor ticks.
     /// </summary>
     internal virtual List<int> GetMajorTickCountList()
     {
@@ -1312,7 +1327,7 @@ namespace EvreRex.LineChart
     }
 
     /// <summary>
-    /// Sets the list of major tick counts.
+    /// Sets the pixel positions of the minor ticks.
     /// </summary>
     internal virtual void SetMajorTickCountList(List<int> counts)
     {
@@ -1793,14 +1808,14 @@ namespace EvreRex.LineChart
     /// </summary>
     private int m_AutoMtiTriggerFactor;
     /// <summary>
-    /// The list of major tick counts.
+    /// The pixel positions of the minor ticks.
     /// </summary>
     private List<int> m_cMajorTickCountList = new List<int>();
     /// <summary>
     /// The original major tick marks.
     /// Used when resizing the chart.
     /// </summary>
-    private List<t> m_cOrignalMajorTickMarks = new List<t>();
+    private List<AxisTick> m_cOrignalMajorTickMarks = new List<AxisTick>();
     /// <summary>
     /// Whether the object is disposed.
     /// </summary>

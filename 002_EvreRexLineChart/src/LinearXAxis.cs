@@ -21,17 +21,27 @@ namespace EvreRex.LineChart
         }
 
         /// <summary>
+        /// Gets or sets the stored minimum of the axis, kept apart from the displayed range.
+        /// </summary>
+        internal abstract object PropertyMinValue { get; set; }
+
+        /// <summary>
+        /// Gets or sets the stored maximum of the axis, kept apart from the displayed range.
+        /// </summary>
+        internal abstract object PropertyMaxValue { get; set; }
+
+        /// <summary>
         /// Keeps the major ticks that fall inside the axis pixel range and places minorTickCount
         /// evenly spaced minor ticks between each adjacent pair. With no ticks the previous visible
         /// lists are left unchanged.
         /// </summary>
-        internal override void UpdateVisibleTicks(bool recalculate)
+        internal override void RecalculateTicks(bool recalculate)
         {
             if (recalculate)
             {
-                this.CalculateTicks();
+                this.CalculateMajorTicks();
             }
-            List<AxisTick> ticks = this.GetTicks();
+            List<AxisTick> ticks = this.GetOriginalMajorTickMarks();
             var subsetList = new List<AxisTick>(ticks.Capacity);
             int count = ticks.Count;
             int minorTickCount = base.MinorTickCount;
@@ -71,8 +81,8 @@ namespace EvreRex.LineChart
                 {
                     subsetList.Add(ticks[index]);
                 }
-                this.SetVisibleTicks(subsetList);
-                this.SetMinorTickPositions(minorTicks);
+                this.SetOriginalMajorTickMarks(subsetList);
+                this.SetMajorTickCountList(minorTicks);
             }
         }
     }

@@ -200,7 +200,7 @@ namespace EvreRex.LineChart
                         Monitor.Enter(m_DrawingExclusiveLock);
 
                     m_nMajorTickInterval = value.Ticks;
-                    InvokeAction(AutoMajorTickIntervals);
+                    RecalculateTicks(AutoMajorTickIntervals);
                     OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
 
                     if (m_DrawingExclusiveLock != null)
@@ -273,7 +273,7 @@ namespace EvreRex.LineChart
                     {
                         m_dDispMinValue = value;
                         OnPropertyChanged(new PropertyChangedEventArgs("DispMinValue"));
-                        InvokeAction(AutoMajorTickIntervals);
+                        RecalculateTicks(AutoMajorTickIntervals);
                     }
                 }
             }
@@ -303,7 +303,7 @@ namespace EvreRex.LineChart
                     {
                         m_dDispMaxValue = value;
                         OnPropertyChanged(new PropertyChangedEventArgs("DispMaxValue"));
-                        InvokeAction(AutoMajorTickIntervals);
+                        RecalculateTicks(AutoMajorTickIntervals);
                     }
                 }
             }
@@ -330,7 +330,7 @@ namespace EvreRex.LineChart
             TimeSpan halfInterval = new TimeSpan((((DateTime)MaxValue) - ((DateTime)MinValue)).Ticks / 2);
             DateTime midle = (DateTime)selRegion.StartValue + 
                 new TimeSpan(((DateTime)selRegion.EndValue - (DateTime)selRegion.StartValue).Ticks / 2);
-            SetAbsoluteRange((midle - halfInterval), (midle + halfInterval));
+            SetRange((midle - halfInterval), (midle + halfInterval));
             return true;
 
         }
@@ -364,21 +364,21 @@ namespace EvreRex.LineChart
                 return (DateTime)value1;
         }
 
-        internal override object GetValueAt(int iX)
+        internal override object PositionToValue(int iX)
         {
             long lMinValue = DispMinValue.Ticks;
             // This is the inverse of GetPosition: a linear interpolation over the displayed span.
             // Example: halfway along the axis gives the midpoint of the displayed minimum and
             // maximum.
             long lValue = lMinValue + (long)Math.Round((DispMaxValue.Ticks - DispMinValue.Ticks) *
-                ((float)(iX - ScreenBounds.X) / (float)AxisLength));
+                ((float)(iX - GetLocation().X) / (float)GetLength()));
 
             return new DateTime(lValue);
         }
 
-        internal override string CreateLabelToDraw(int iX)
+        internal override string GetLabelText(int iX)
         {
-            DateTime dtValue = Convert.ToDateTime(GetValueAt(iX));
+            DateTime dtValue = Convert.ToDateTime(PositionToValue(iX));
 
             // The default InitialDateTime means absolute dates; any other value switches to
             // elapsed-time labels.
@@ -411,7 +411,7 @@ namespace EvreRex.LineChart
 
         }
 
-        internal override int GetPosition(object value)
+        internal override int ValueToPosition(object value)
         {
             // A null value returns int.MinValue as a "no position" marker.
             if (value == null)
@@ -420,10 +420,10 @@ namespace EvreRex.LineChart
             DateTime dtValue = Convert.ToDateTime(value);
             // A value outside the displayed range maps to a pixel outside ScreenBounds rather than
             // being clamped.
-            return ScreenBounds.X + (int)Math.Round(
+            return GetLocation().X + (int)Math.Round(
                 (float)(dtValue.Ticks - DispMinValue.Ticks) /
 				(float)(DispMaxValue.Ticks - DispMinValue.Ticks) *
-                AxisLength);
+                GetLength());
         }
 
         internal override void GetDataItemBounds(DataItemCollection di, out int iFirstItem, out int iLastItem)
@@ -483,14 +483,14 @@ namespace EvreRex.LineChart
 
             // If there would be more ticks than pixels along the axis, no ticks are drawn at all
             // instead of building an unbounded list.
-            if (((setMax - setMin) / lMajorTickInterval) > AxisLength)
+            if (((setMax - setMin) / lMajorTickInterval) > GetLength())
             {
                 //Clear Ticks
-                Ticks.Clear();
+                GetOriginalMajorTickMarks().Clear();
                 return;
             }
 
-            List<TickItem> lstTicks = new List<TickItem>();
+            List<AxisTick> lstTicks = new List<AxisTick>();
             bool bStop = false;
 
             // A negative padded start is clamped to zero because DateTime cannot hold negative
@@ -503,28 +503,28 @@ namespace EvreRex.LineChart
                     break;
 
                 DateTime dt = new DateTime(lTickValue);
-                lstTicks.Add(new TickItem(GetPosition(dt), dt));
+                lstTicks.Add(new AxisTick(ValueToPosition(dt), dt));
             }
 
             //Setup the Major ticks to have a beutiful formatted string value
-            SetupMajorTicks(lstTicks);
+            SetOriginalMajorTickMarks(lstTicks);
 
         }
 
-        internal override void DoZoom(int iDelta)
+        internal override void ScaleAxis(int iDelta)
         {
             // A zero delta means nothing to pan.
             if (iDelta == 0)
                 return;
 
             //Move the bar, if there are a serie shown
-            int iCenter = ScreenBounds.X;
+            int iCenter = GetLocation().X;
             // Panning keeps the width of the visible span. Only the start moves, to the value
             // under the left edge shifted by iDelta pixels.
             long lDispInterval = DispMaxValue.Ticks - DispMinValue.Ticks;
 
             //Calc the new value for that position
-            DateTime dtNewValue = Convert.ToDateTime(GetValueAt(iCenter + iDelta));
+            DateTime dtNewValue = Convert.ToDateTime(PositionToValue(iCenter + iDelta));
             // The pan is clamped so the whole span stays inside the viewport limits. The end check
             // runs last, so it wins when the span is wider than the viewport.
             if (dtNewValue < ViewPortStart)
@@ -533,11 +533,11 @@ namespace EvreRex.LineChart
             if (dtNewValue.Ticks + lDispInterval > ViewPortEnd.Ticks)
                 dtNewValue = new DateTime(ViewPortEnd.Ticks - lDispInterval);
 
-            SetAbsoluteRange((object)dtNewValue, (object)new DateTime(dtNewValue.Ticks + lDispInterval));
+            SetRange((object)dtNewValue, (object)new DateTime(dtNewValue.Ticks + lDispInterval));
             
         }
 
-        internal override void SetAbsoluteRange(object min, object max)
+        internal override void SetRange(object min, object max)
         {
             DateTime dtMin = (DateTime)min;
             DateTime dtMax = (DateTime)max;
@@ -570,6 +570,22 @@ namespace EvreRex.LineChart
                 DispMinValue = dtMin;
             }
             
+        }
+
+        internal override void ResetRange()
+        {
+            SetRange(AxisDefaults.DateTimeMinValue, AxisDefaults.DateTimeMaxValue);
+        }
+
+        // Dates are added and subtracted as tick counts.
+        internal override object AddValues(object value1, object value2)
+        {
+            return new DateTime(Convert.ToDateTime(value1).Ticks + Convert.ToDateTime(value2).Ticks);
+        }
+
+        internal override object SubtractValues(object value1, object value2)
+        {
+            return new DateTime(Convert.ToDateTime(value1).Ticks - Convert.ToDateTime(value2).Ticks);
         }
         #endregion
 

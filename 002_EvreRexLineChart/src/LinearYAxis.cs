@@ -27,17 +27,37 @@ namespace EvreRex.LineChart
         }
 
         /// <summary>
+        /// Gets the lowest value the view port may scroll to.
+        /// </summary>
+        internal abstract object GetMinViewPortValue();
+
+        /// <summary>
+        /// Sets the lowest value the view port may scroll to.
+        /// </summary>
+        internal abstract void SetMinViewPortValue(object value);
+
+        /// <summary>
+        /// Gets the highest value the view port may scroll to.
+        /// </summary>
+        internal abstract object GetMaxViewPortValue();
+
+        /// <summary>
+        /// Sets the highest value the view port may scroll to.
+        /// </summary>
+        internal abstract void SetMaxViewPortValue(object value);
+
+        /// <summary>
         /// When overriden in a derived class, do auto layout for YAxis.
         /// </summary>
         /// <param name="autoMajorInterval">Indicate whether to auto layout major interval.</param>
-        internal override void DoAutoLayout(bool autoMajorInterval)
+        internal override void RecalculateTicks(bool autoMajorInterval)
         {
             // Ticks are regenerated first, so the filtering below always works on the fresh set
             // for the current interval.
             if (autoMajorInterval)
-                DoAutoMajorInterval();
+                CalculateMajorTicks();
 
-            List<AxisTick> ticks = MajorTicks;
+            List<AxisTick> ticks = GetOriginalMajorTickMarks();
             List<AxisTick> validTicks = new List<AxisTick>(ticks.Capacity);
 
             int count = ticks.Count;
@@ -47,8 +67,8 @@ namespace EvreRex.LineChart
 
             // Screen Y grows downward while values grow upward, so the visible band runs from top
             // down to top minus TotalDrawingSize.
-            int top = ChartArea.DisplayBounds.Y;
-            int bottom = top - TotalDrawingSize;
+            int top = GetLocation().Y;
+            int bottom = top - GetLength();
 
             // Sized for every minor tick between adjacent majors; ticks that fall outside the band
             // are dropped and leave spare capacity.
@@ -58,10 +78,10 @@ namespace EvreRex.LineChart
             int index = 0;
             for (; index < count-1; index++)
             {
-                int current = ticks[index].Value;
+                int current = ticks[index].GetPosition();
                 // Spacing is rounded to whole pixels. For majors at 100 and 40 with 2 minors,
                 // (100-40)/3 gives 20, so minors land at 80 and 60.
-                double interval = Math.Round((double)(current - ticks[index + 1].Value) / (minorCount + 1));
+                double interval = Math.Round((double)(current - ticks[index + 1].GetPosition()) / (minorCount + 1));
 
                 for (int j = 1; j <= minorCount; j++)
                 {
@@ -76,12 +96,12 @@ namespace EvreRex.LineChart
 
             // The loop stops one short so it can read ticks[index + 1]; the last major has no
             // minors after it and is checked here on its own.
-            int lastValue = ticks[index].Value;
+            int lastValue = ticks[index].GetPosition();
             if (lastValue >= bottom && lastValue <= top)
                 validTicks.Add(ticks[index]);
 
-            SetMajorTicks(validTicks);
-            SetMinorTicks(minor);
+            SetOriginalMajorTickMarks(validTicks);
+            SetMajorTickCountList(minor);
         }
 
     }

@@ -220,7 +220,7 @@ namespace EvreRex.LineChart
                         Monitor.Enter(this.m_DrawingExclusiveLock);
 
                     majorTickInterval = value;
-                    DoAutoLayout(AutoMajorTickIntervals);
+                    RecalculateTicks(AutoMajorTickIntervals);
                     OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
 
                     if (this.m_DrawingExclusiveLock != null)
@@ -284,7 +284,7 @@ namespace EvreRex.LineChart
             {
                 minValue = value;
                 OnPropertyChanged(new PropertyChangedEventArgs("MinValue"));
-                DoAutoLayout(AutoMajorTickIntervals);
+                RecalculateTicks(AutoMajorTickIntervals);
             }
         }
 
@@ -320,7 +320,7 @@ namespace EvreRex.LineChart
             {
                 maxValue = value;
                 OnPropertyChanged(new PropertyChangedEventArgs("MaxValue"));
-                DoAutoLayout(AutoMajorTickIntervals);
+                RecalculateTicks(AutoMajorTickIntervals);
             }
         }
 
@@ -361,46 +361,46 @@ namespace EvreRex.LineChart
 
             // The view keeps its current span and only moves its centre onto the region.
             float viewportWidth = (float)MaxValue - (float)MinValue;
-            float regionCenter = ((float)r.Start + (float)r.Extent) / 2;
+            float regionCenter = ((float)r.StartValue + (float)r.EndValue) / 2;
 
-            SetValueRange(regionCenter - viewportWidth/2, regionCenter + viewportWidth / 2);
+            SetRange(regionCenter - viewportWidth/2, regionCenter + viewportWidth / 2);
 
             return true;
         }
 
-        internal override object ChooseMin(object a, object b)
+        internal override object GetMinimum(object a, object b)
         {
             return Math.Min((float) a, (float) b);
         }
 
-        internal override object ChooseMax(object a, object b)
+        internal override object GetMaximum(object a, object b)
         {
             return Math.Max((float) a, (float) b);
         }
 
-        internal override object ToValue(int pixel)
+        internal override object PositionToValue(int pixel)
         {
             // Linear map from pixel to value. With min 0, max 10, size 200 and top at 300, pixel
             // 200 gives 0 + 10 * (100/200) = 5.
             float result = ((float)GetMinValue() + ((float)GetMaxValue() - (float)GetMinValue())
-                *((float)(ChartArea.DisplayBounds.Y-pixel)/(float)TotalDrawingSize));
+                *((float)(GetLocation().Y-pixel)/(float)GetLength()));
                 
             return result;
         }
 
-        internal override string ToLabel(int pixel)
+        internal override string GetLabelText(int pixel)
         {
-            return ((float)ToValue(pixel)).ToString(StringFormat);
+            return ((float)PositionToValue(pixel)).ToString(StringFormat);
         }
 
-        internal override string GetLabel(object value)
+        internal override string FormatValue(object value)
         {
             if (value == null)
                 return string.Empty;
             return ((float)Convert.ToDouble(value)).ToString(StringFormat);
         }
 
-        internal override int GetCoordinateFromValue(object value)
+        internal override int ValueToPosition(object value)
         {
             if (value == null)
                 return int.MinValue;
@@ -412,11 +412,11 @@ namespace EvreRex.LineChart
 
             // Inverse of ToValue, rounded to the nearest pixel. With the same numbers, value 5
             // maps to 300 - 100 = 200.
-            return ChartArea.DisplayBounds.Y - (int) Math.Round(
-                ((valueFloat - GetMinValue()) / (GetMaxValue() - GetMinValue()))*TotalDrawingSize);
+            return GetLocation().Y - (int) Math.Round(
+                ((valueFloat - GetMinValue()) / (GetMaxValue() - GetMinValue()))*GetLength());
         }
 
-        internal override void DoAutoMajorInterval()
+        internal override void CalculateMajorTicks()
         {
             // Going through decimal rounds the float to its shortest decimal form, so 0.1f becomes
             // 0.1 rather than 0.100000001. This keeps the tick values below from drifting.
@@ -434,22 +434,22 @@ namespace EvreRex.LineChart
 
             for (double current = start; current <=end; current+= sign)
             {
-               validTicks.Add(new AxisTick(GetCoordinateFromValue(current), current));
+               validTicks.Add(new AxisTick(ValueToPosition(current), current));
             }
 
-            SetMajorTicks(validTicks);
+            SetOriginalMajorTickMarks(validTicks);
         }
 
-        internal override void ScrollView(int pixelDelta)
+        internal override void ScaleAxis(int pixelDelta)
         {
             if (pixelDelta != 0)
             {
-                int y = ChartArea.DisplayBounds.Y;
+                int y = GetLocation().Y;
 
                 float v1 = (float) GetMaxValue() - (float) GetMinValue();
                 // The value under pixel top plus delta becomes the new minimum. A shift of delta
                 // pixels is therefore a value shift of delta * span / TotalDrawingSize.
-                float v1New = Convert.ToSingle(ToValue(y + pixelDelta));
+                float v1New = Convert.ToSingle(PositionToValue(y + pixelDelta));
                 if (v1New < (float)ViewPortStart)
                 {
                     v1New = (float)ViewPortStart;
@@ -461,11 +461,11 @@ namespace EvreRex.LineChart
                     v1New = (float) ViewPortEnd - v1;
                 }
 
-                SetValueRange(v1New, v1New + v1);
+                SetRange(v1New, v1New + v1);
             }
         }
 
-        internal override void SetValueRange(object value1, object value2)
+        internal override void SetRange(object value1, object value2)
         {
             float v1, v2;
             v1 = (float)value1;
@@ -490,6 +490,21 @@ namespace EvreRex.LineChart
             }
         }
 
+
+        internal override void ResetRange()
+        {
+            SetRange(0f, 10f);
+        }
+
+        internal override object AddValues(object value1, object value2)
+        {
+            return Convert.ToSingle(value1) + Convert.ToSingle(value2);
+        }
+
+        internal override object SubtractValues(object value1, object value2)
+        {
+            return Convert.ToSingle(value1) - Convert.ToSingle(value2);
+        }
     }
 
 }

@@ -69,6 +69,16 @@ namespace EvreRex.LineChart
         #endregion
         #endregion
 
+        /// <summary>
+        /// Gets or sets the stored minimum of the axis, kept apart from the displayed range.
+        /// </summary>
+        internal abstract object DispMinValue { get; set; }
+
+        /// <summary>
+        /// Gets or sets the stored maximum of the axis, kept apart from the displayed range.
+        /// </summary>
+        internal abstract object DispMaxValue { get; set; }
+
         #region 方法...
         /// <summary>
         /// 初始化对对象
@@ -85,36 +95,36 @@ namespace EvreRex.LineChart
         /// 准备主刻度集
         /// </summary>
         /// <param name="forceCleanup">如果设置为<c>true</c>，强制重新生成主刻度值</param>
-        internal override void PrepareMajorTickCollection(bool forceCleanup)
+        internal override void RecalculateTicks(bool forceCleanup)
         {
             // Tick values are regenerated only when asked; otherwise the cached major tick values
             // are reused and only filtered here.
             if (forceCleanup)
-                GenerateMajorTickValues();
+                CalculateMajorTicks();
 
-            GetDisplayArea();
-            int nNumberOfMajorTicks = GetMajorTicksNumber();
+            GetLocation();
+            int nNumberOfMajorTicks = GetMajorTickCount();
             int nMinorTicks = MinorTickCount;
-            List<Tick> majorTickValues = GetMajorTickValues();
-            List<Tick> majorTicks = new List<Tick>(nNumberOfMajorTicks);
+            List<AxisTick> majorTickValues = GetOriginalMajorTickMarks();
+            List<AxisTick> majorTicks = new List<AxisTick>(nNumberOfMajorTicks);
             // Capacity assumes at least one major tick; with zero major ticks the negative
             // capacity would throw before any tick is read.
             List<int> minorTicks = new List<int>((nNumberOfMajorTicks - 1) * nMinorTicks);
 
             // Screen Y grows downward, so the display area's Y is the bottom pixel and the top
             // limit is that minus the usable height.
-            int nChartHeight = GetDisplayArea().Y;
-            int nChartMinYPos = nChartHeight - GetAvailableChartHeight();
+            int nChartHeight = GetLocation().Y;
+            int nChartMinYPos = nChartHeight - GetLength();
 
             int nMajorTickPosition;
             double dSpacing;
             int i, j;
             for (i = 0; i < nNumberOfMajorTicks - 1; i++)
             {
-                nMajorTickPosition = majorTickValues[i].YPos;
+                nMajorTickPosition = majorTickValues[i].GetPosition();
                 // Pixel distance of one decade; the next major tick sits higher on screen, so its
                 // YPos is smaller and the spacing is positive.
-                dSpacing = Math.Round((double)(nMajorTickPosition - majorTickValues[i + 1].YPos));
+                dSpacing = Math.Round((double)(nMajorTickPosition - majorTickValues[i + 1].GetPosition()));
                 for (j = 1; j <= nMinorTicks; j++)
                 {
                     // Minor tick j lies at log10(j + 1) of the decade above the major tick; for a
@@ -133,13 +143,13 @@ namespace EvreRex.LineChart
 
             // After the loop i equals the last index, so the final major tick, which has no minor
             // ticks above it, is checked separately.
-            nMajorTickPosition = majorTickValues[i].YPos;
+            nMajorTickPosition = majorTickValues[i].GetPosition();
             if (nMajorTickPosition >= nChartMinYPos 
                 && nMajorTickPosition <= nChartHeight)
                 majorTicks.Add(majorTickValues[i]);
 
-            _prepareMajorTicks(majorTicks);
-            _prepareMinorTicks(minorTicks);
+            SetOriginalMajorTickMarks(majorTicks);
+            SetMajorTickCountList(minorTicks);
         }
         #endregion
         #endregion

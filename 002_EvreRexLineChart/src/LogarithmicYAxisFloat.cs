@@ -295,9 +295,9 @@ namespace EvreRex.LineChart
                 m_fDisplayRangeMin = value;
                 // The tick count is recomputed before the change is raised so listeners and the
                 // tick rebuild see the new number.
-                SetMajorTicksNumber(GetMajorTickNumber());
+                SetMajorTickCount(GetMajorTickNumber());
                 OnPropertyChanged(new PropertyChangedEventArgs("MinValue"));
-                PrepareMajorTickCollection(AutoMajorTickIntervals);
+                RecalculateTicks(AutoMajorTickIntervals);
             }
         }
         /// <summary>
@@ -370,9 +370,9 @@ namespace EvreRex.LineChart
             if (m_fDisplayRangeMax != value && value > m_fDisplayRangeMin)
             {
                 m_fDisplayRangeMax = value;
-                SetMajorTicksNumber(GetMajorTickNumber());
+                SetMajorTickCount(GetMajorTickNumber());
                 OnPropertyChanged(new PropertyChangedEventArgs("MaxValue"));
-                PrepareMajorTickCollection(AutoMajorTickIntervals);
+                RecalculateTicks(AutoMajorTickIntervals);
             }
         }
         /// <summary>
@@ -417,7 +417,7 @@ namespace EvreRex.LineChart
             // SetDisplayRange converts to exponents.
             float range = (float)MaxValue - (float)MinValue;
             float regionCentre = ((float)region.StartValue + (float)region.EndValue) / 2;
-            SetDisplayRange(regionCentre - range / 2, regionCentre + range / 2);
+            SetRange(regionCentre - range / 2, regionCentre + range / 2);
             return true;
         }
         #endregion
@@ -429,7 +429,7 @@ namespace EvreRex.LineChart
         /// <param name="aFirst">第一价值</param>
         /// <param name="aSecond">第二值</param>
         /// <returns>低值</returns>
-        internal override object GetLower(object aFirst, object aSecond)
+        internal override object GetMinimum(object aFirst, object aSecond)
         {
             return Math.Min((float)aFirst, (float)aSecond);
         }
@@ -440,7 +440,7 @@ namespace EvreRex.LineChart
         /// <param name="aFirst">第一值</param>
         /// <param name="aSecond">第二值</param>
         /// <returns>返回较高值</returns>
-        internal override object GetHigher(object aFirst, object aSecond)
+        internal override object GetMaximum(object aFirst, object aSecond)
         {
             return Math.Max((float)aFirst, (float)aSecond);
         }
@@ -450,11 +450,11 @@ namespace EvreRex.LineChart
         /// </summary>
         /// <param name="yPos"> 价值的轴上的Y位置是</ param>
         /// <returns>值</returns>
-        internal override object GetValueFromYPos(int yPos)
+        internal override object PositionToValue(int yPos)
         {
             // Linear interpolation in exponent space: a position halfway up a -1 to 3 range gives
             // exponent 1, returned as 10.
-            float result = (float)GetDispMinValueAsDouble() + ((float)GetDispMaxValueAsDouble() - (float)GetDispMinValueAsDouble()) * ((float)(GetDisplayArea().Y - yPos) / (float)GetAvailableChartHeight());
+            float result = (float)GetDispMinValueAsDouble() + ((float)GetDispMaxValueAsDouble() - (float)GetDispMinValueAsDouble()) * ((float)(GetLocation().Y - yPos) / (float)GetLength());
             float ret = (float)Math.Pow(10, result);
             return ret;
         }
@@ -464,9 +464,9 @@ namespace EvreRex.LineChart
         /// </summary>
         /// <param name="yPos"> 价值的轴上的Y位置是</ param>
         /// <returns>字符串表示该值</returns>
-        internal override string GetStringDisplayValueFromYPos(int yPos)
+        internal override string GetLabelText(int yPos)
         {
-            return ((float)GetValueFromYPos(yPos)).ToString(StringFormat);
+            return ((float)PositionToValue(yPos)).ToString(StringFormat);
         }
 
         /// <summary>
@@ -474,7 +474,7 @@ namespace EvreRex.LineChart
         /// </summary>
         /// <param name="Value">值</param>
         /// <returns>字符串表示该值</returns>
-        internal override string GetStringDisplayValue(object Value)
+        internal override string FormatValue(object Value)
         {
             if (Value == null)
                 return string.Empty;
@@ -487,7 +487,7 @@ namespace EvreRex.LineChart
         /// </summary>
         /// <param name="aValue">所需的Y轴的值</param>
         /// <returns>位置在轴上的Y轴上</returns>
-        internal override int GetYPosFromValue(object aValue)
+        internal override int ValueToPosition(object aValue)
         {
             // Null maps to int.MinValue; PatternedLine.GetPointCount treats that as a point that
             // cannot be drawn.
@@ -500,9 +500,25 @@ namespace EvreRex.LineChart
             if (float.IsInfinity(log))
                 return int.MaxValue;
 
-            return GetDisplayArea().Y - (int)Math.Round((float)(log - GetDispMinValueAsDouble()) / ((float)GetDispMaxValueAsDouble() - (float)GetDispMinValueAsDouble()) * GetAvailableChartHeight());
+            return GetLocation().Y - (int)Math.Round((float)(log - GetDispMinValueAsDouble()) / ((float)GetDispMaxValueAsDouble() - (float)GetDispMinValueAsDouble()) * GetLength());
         }
         #endregion
+
+        internal override void ResetRange()
+        {
+            // The range the axis starts with: exponents -1 to 3.
+            SetRange(0.1f, 1000f);
+        }
+
+        internal override object AddValues(object value1, object value2)
+        {
+            return Convert.ToSingle(value1) + Convert.ToSingle(value2);
+        }
+
+        internal override object SubtractValues(object value1, object value2)
+        {
+            return Convert.ToSingle(value1) - Convert.ToSingle(value2);
+        }
 
         #region SetDisplayRange...
         /// <summary>
@@ -510,7 +526,7 @@ namespace EvreRex.LineChart
         /// </summary>
         /// <param name="minimum">拐点最大设置(设置的值大于0)</param>
         /// <param name="maximum">拐点最小设定(设置的值大于0)</param>
-        internal override void SetDisplayRange(object minimum, object maximum)
+        internal override void SetRange(object minimum, object maximum)
         {
             float minValue = (float)Math.Log10((float)minimum);
             float maxValue = (float)Math.Log10((float)maximum);
@@ -539,18 +555,18 @@ namespace EvreRex.LineChart
         /// <summary>
         /// 生成主要之(<c> </ c>记录值
         /// </summary>
-        internal override void GenerateMajorTickValues()
+        internal override void CalculateMajorTicks()
         {
             // The first tick is the power of ten at or below the minimum; exponents below -15 are
             // clamped so the float does not underflow.
             int nMinLogVal = Math.Max((int)Math.Floor(GetDispMinValueAsDouble()), -15);
             float tick = (float)Math.Pow(10, nMinLogVal);
-            int nNumberOfMajorTicks = GetMajorTicksNumber();
-            System.Collections.Generic.List<Tick> tickValues = new System.Collections.Generic.List<Tick>(nNumberOfMajorTicks);
+            int nNumberOfMajorTicks = GetMajorTickCount();
+            System.Collections.Generic.List<AxisTick> tickValues = new System.Collections.Generic.List<AxisTick>(nNumberOfMajorTicks);
 
             for (int i = 0; i < nNumberOfMajorTicks; i++)
             {
-                tickValues.Add(new Tick(GetYPosFromValue(tick), tick));
+                tickValues.Add(new AxisTick(ValueToPosition(tick), tick));
                 // Rounding to as many decimals as the negative exponent removes float drift from
                 // repeated multiplying (0.1 * 10 would otherwise not be exactly 1). The decimal
                 // count shrinks as the exponent reaches 0.
@@ -558,7 +574,7 @@ namespace EvreRex.LineChart
                 if (nMinLogVal < 0)
                     nMinLogVal++;
             }
-            _prepareMajorTicks(tickValues);
+            SetOriginalMajorTickMarks(tickValues);
         }
         #endregion
 
@@ -567,18 +583,18 @@ namespace EvreRex.LineChart
         /// 物理轴移动
         /// </summary>
         /// <param name="ticks"> </ param>
-        internal override void MoveAxisPhysical(int ticks)
+        internal override void ScaleAxis(int ticks)
         {
             if (ticks == 0)
                 return;
 
             // Moving by a pixel count keeps the log width fixed: the new minimum is read at the
             // shifted position, and the maximum is that exponent plus the old width.
-            int baseYPos = GetDisplayArea().Y;//y轴值
+            int baseYPos = GetLocation().Y;//y轴值
             float logRange = GetDispMaxValueAsDouble() - GetDispMinValueAsDouble();
-            float min = (float)GetValueFromYPos(baseYPos + ticks);
+            float min = (float)PositionToValue(baseYPos + ticks);
             float max = (float)Math.Pow(10, Math.Log10(min) + logRange);
-            SetDisplayRange(min, max);
+            SetRange(min, max);
         }
         #endregion
 

@@ -35,8 +35,8 @@ namespace EvreRex.LineChart
 
         #region 数据...
         private Font m_Font;
-        private object m_StartValue;
-        private object m_EndValue;
+        protected object m_RegionStart;
+        protected object m_RegionEnd;
         private string m_strName;
         private ChartBase m_Parent;
         /// <summary>
@@ -339,15 +339,15 @@ namespace EvreRex.LineChart
         {
             get
             {
-                return m_StartValue;
+                return m_RegionStart;
             }
             set
             {
                 // Start and end values are compared by reference as objects, and setting them
                 // raises no change event.
-                if (m_StartValue != value)
+                if (m_RegionStart != value)
                 {
-                    m_StartValue = value;
+                    m_RegionStart = value;
                 }
             }
         }
@@ -374,13 +374,13 @@ namespace EvreRex.LineChart
         {
             get
             {
-                return m_EndValue;
+                return m_RegionEnd;
             }
             set
             {
-                if (m_EndValue != value)
+                if (m_RegionEnd != value)
                 {
-                    m_EndValue = value;
+                    m_RegionEnd = value;
                 }
             }
         }

@@ -104,7 +104,7 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Gives a fresh empty region of this same type, with both ends at the default date.
         /// </summary>
-        internal override Region AllocateNewDataRegion()
+        internal override Region CreateInstance()
         {
             return new RegionDateTime();
         }

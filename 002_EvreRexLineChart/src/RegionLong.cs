@@ -91,7 +91,7 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Gives a fresh empty region of this same type, with both ends at zero.
         /// </summary>
-        internal override Region AllocateNewDataRegion()
+        internal override Region CreateInstance()
         {
             return new RegionLong();
         }

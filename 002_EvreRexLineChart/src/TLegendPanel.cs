@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
 using EvreRex.Common;
-using EvreRex.Common.DataStructures;
 using EvreRex.Common.TextRenderer;
 using EvreRex.Common.Layout;
 

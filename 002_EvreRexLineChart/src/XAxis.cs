@@ -13,7 +13,7 @@ namespace EvreRex.LineChart
         /// Reports the first and last index of aItems that fall inside the visible range, through
         /// the two out parameters.
         /// </summary>
-        internal abstract void getVisibleRange(DataItemCollection aItems, out int aFirst, out int aLast);
+        internal abstract void GetDataItemBounds(DataItemCollection aItems, out int aFirst, out int aLast);
 
         public XAxis()
         {
@@ -34,12 +34,12 @@ namespace EvreRex.LineChart
         /// Draws the axis line from the origin to the right, then major and minor ticks hanging
         /// downward from it.
         /// </summary>
-        internal override void drawStaticAxisLine(Graphics g)
+        internal override void DrawAxisCore(Graphics g)
         {
             using (Pen lLinePen = new Pen(Color))
             {
-                Point lOrigin = Origin;
-                int lLength = LengthOfXAxis();
+                Point lOrigin = GetLocation();
+                int lLength = GetLength();
 
                 g.DrawLine(lLinePen, lOrigin.X, lOrigin.Y, lOrigin.X + lLength, lOrigin.Y);
 
@@ -51,12 +51,12 @@ namespace EvreRex.LineChart
                 int lMinorExtended = lOrigY + MinorTickLength;
                 int lCoord;
 
-                foreach (t itemTick in getAbscissae())
+                foreach (AxisTick itemTick in GetOriginalMajorTickMarks())
                 {
-                    lCoord = itemTick.dr();
+                    lCoord = itemTick.GetPosition();
                     g.DrawLine(lLinePen, lCoord, lOrigY, lCoord, lExtendedY);
                 }
-                foreach (int ll1 in minorCoords())
+                foreach (int ll1 in GetMajorTickCountList())
                 {
                     g.DrawLine(lLinePen, ll1, lOrigY, ll1, lMinorExtended);
                 }
@@ -66,7 +66,7 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Vertical grid lines run upward from the axis to the top of the vertical axis.
         /// </summary>
-        internal override void drawGridLines(Graphics g)
+        internal override void DrawGridLinesCore(Graphics g)
         {
             using (Pen gridLinesPen = new Pen(GridColor))
             {
@@ -75,16 +75,16 @@ namespace EvreRex.LineChart
                 int lHeightOfYAxis;
                 int lXStart;
 
-                Point lOrigin = Origin;
+                Point lOrigin = GetLocation();
                 lY = lOrigin.Y;
                 // This holds a screen Y, not a height: for origin Y 200 and height 150 the lines
                 // end at Y 50.
-                lHeightOfYAxis = lY - HeightOfYAxis();
-                lXStart = Origin.X;
+                lHeightOfYAxis = lY - GetSize();
+                lXStart = GetLocation().X;
 
-                foreach (t itemTick in getAbscissae())
+                foreach (AxisTick itemTick in GetOriginalMajorTickMarks())
                 {
-                    lCoord = itemTick.dr();
+                    lCoord = itemTick.GetPosition();
                     // Skips a tick sitting on the origin, so no grid line is drawn over the
                     // vertical axis line.
                     if (lCoord != lXStart)
@@ -99,7 +99,7 @@ namespace EvreRex.LineChart
         /// Draws one full-height vertical line for each limit line that has a value; this method
         /// returns early when the list is null.
         /// </summary>
-        internal override void drawLimitLines(Graphics g)
+        internal override void DrawLimitLinesCore(Graphics g)
         {
             if (LimitLines == null)
             {
@@ -107,18 +107,18 @@ namespace EvreRex.LineChart
             }
 
             int lCoord;
-            int lY = Origin.Y;
-            int lHeightOfYAxis = lY - HeightOfYAxis();
+            int lY = GetLocation().Y;
+            int lHeightOfYAxis = lY - GetSize();
 
             foreach (LimitLine line in LimitLines)
             {
-                if (line.Value != null)
+                if (line.GetLimitValue() != null)
                 {
                     using (Pen upperLine = new Pen(line.Color, (float)line.Width))
                     {
                         // The pen is created per line because each limit line carries its own
                         // color and width.
-                        lCoord = xPixel(line.Value);
+                        lCoord = ValueToPosition(line.GetLimitValue());
                         g.DrawLine(upperLine, lCoord, lY, lCoord, lHeightOfYAxis);
                     }
                 }
@@ -129,7 +129,7 @@ namespace EvreRex.LineChart
         /// Fills each region between P1 and P2 across the full plot height and writes its text
         /// aligned inside it.
         /// </summary>
-        internal override void drawRegions(Graphics g)
+        internal override void DrawRegionsCore(Graphics g)
         {
             if (Regions == null)
             {
@@ -138,21 +138,21 @@ namespace EvreRex.LineChart
 
             int lX, lY;
             int lWidth;
-            int lHeight = HeightOfYAxis();
+            int lHeight = GetSize();
 
-            Point lOrigin = Origin;
+            Point lOrigin = GetLocation();
             lY = lOrigin.Y - lHeight;
 
             foreach (Region rou in Regions)
             {
-                if (rou.P1 != null && rou.P2 != null)
+                if (rou.StartValue != null && rou.EndValue != null)
                 {
-                    lX = xPixel(rou.P1);
+                    lX = ValueToPosition(rou.StartValue);
                     // The width comes out negative when P2 maps to the left of P1.
-                    lWidth = xPixel(rou.P2) - lX;
+                    lWidth = ValueToPosition(rou.EndValue) - lX;
                     // Regions lying wholly outside the control width are skipped; partly visible
                     // ones are still drawn and clipped by the graphics.
-                    if (lX <= Size.X && lX + lWidth >= 0)
+                    if (lX <= GetCachedAxisSize().X && lX + lWidth >= 0)
                     {
                         using (Brush mixer = new SolidBrush(rou.BackColor))
                         {
@@ -161,7 +161,7 @@ namespace EvreRex.LineChart
 
                         using (Brush solidBrush = new SolidBrush(rou.ForeColor))
                         {
-                            Point mPoint = CalcAlignPoint(g.MeasureString(rou.Text, rou.Font), rou.Alignment,
+                            Point mPoint = GetLabelPoint(g.MeasureString(rou.Text, rou.Font), rou.Alignment,
                                 new Rectangle(lX, lY, lWidth, lHeight));
 
                             g.DrawString(rou.Text, rou.Font, solidBrush, mPoint.X, mPoint.Y);
@@ -175,27 +175,27 @@ namespace EvreRex.LineChart
         /// Draws the regular tick labels first, then the labels of limit lines, so limit labels
         /// land on top.
         /// </summary>
-        internal override void drawTicksAndTickLabels(Graphics g)
+        internal override void DrawLabelsCore(Graphics g)
         {
-            foreach (t itemTick in getAbscissae())
+            foreach (AxisTick itemTick in GetOriginalMajorTickMarks())
             {
                 drawTickAndLabel(g, itemTick, Color, Color.Empty, false);
             }
             {
-                Point lOrigin = Origin;
+                Point lOrigin = GetLocation();
                 int lXStart = lOrigin.X;
                 int lCoord;
-                int lXEnd = lXStart + LengthOfXAxis();
+                int lXEnd = lXStart + GetLength();
 
                 // Unlike drawLimitLines this loop has no null check, so LimitLines must not be
                 // null here.
                 foreach (LimitLine item in this.LimitLines)
                 {
-                    lCoord = xPixel(item.Value);
+                    lCoord = ValueToPosition(item.GetLimitValue());
                     // Only limit lines inside the axis span, with DisplayLabel set, get a label.
                     if (lCoord >= lXStart && lCoord <= lXEnd && item.DisplayLabel)
                     {
-                        drawTickAndLabel(g, new t(lCoord, item.Value), item.LabelForegroundColor, item.LabelBackgroundColor, true);
+                        drawTickAndLabel(g, new AxisTick(lCoord, item.GetLimitValue()), item.LabelForegroundColor, item.LabelBackgroundColor, true);
                     }
                 }
             }
@@ -204,23 +204,23 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Draws the label of one sample with the given colors and a background box.
         /// </summary>
-        internal override void drawValueHighlight(Graphics g, int index, Color aForeColor, Color aBackgroundColor)
+        internal override void DrawMarkerCore(Graphics g, int index, Color aForeColor, Color aBackgroundColor)
         {
-            drawTickAndLabel(g, new t(index, sampleValue(index)), aForeColor, aBackgroundColor, true);
+            drawTickAndLabel(g, new AxisTick(index, PositionToValue(index)), aForeColor, aBackgroundColor, true);
         }
 
         /// <summary>
         /// Draws one tick label under the axis, centred on the tick; an empty formatted label draws
         /// nothing.
         /// </summary>
-        internal void drawTickAndLabel(Graphics g, t item, Color aColor, Color aBackgroundColor, bool DrawBackColor)
+        internal void drawTickAndLabel(Graphics g, AxisTick item, Color aColor, Color aBackgroundColor, bool DrawBackColor)
         {
             using (Brush lBrush = new SolidBrush(aColor))
             {
-                string dateTest = formatLabel(item.dt());
+                string dateTest = FormatValue(item.GetValue());
                 if (dateTest != String.Empty)
                 {
-                    switch (LabelRotation)
+                    switch (GetLabelsOrientation())
                     {
                         case 0:
                             {
@@ -228,8 +228,8 @@ namespace EvreRex.LineChart
                                 SizeF lSize = g.MeasureString(dateTest, drawFont);
                                 // Centres the text on the tick: a 40 pixel wide label at X 100
                                 // starts at X 80.
-                                float lLeft = item.dr() - lSize.Width / 2;
-                                Point lOrigin = Origin;
+                                float lLeft = item.GetPosition() - lSize.Width / 2;
+                                Point lOrigin = GetLocation();
                                 // The 3 pixel gap keeps the text clear of the major tick.
                                 float lTop = lOrigin.Y + MajorTickLength + 3;
 
@@ -251,12 +251,12 @@ namespace EvreRex.LineChart
                         // roles in the layout.
                         default:
                             {
-                                Font drawFont = rotFont();
+                                Font drawFont = GetOriginalFont();
                                 SizeF lSize = g.MeasureString(dateTest, drawFont);
-                                float lLeft = item.dr() - lSize.Height / 2;
+                                float lLeft = item.GetPosition() - lSize.Height / 2;
                                 // The rotated text is anchored at its lower end, so the top is
                                 // pushed down by the text length.
-                                float lTop = Origin.Y + MajorTickLength + 3 + lSize.Width;
+                                float lTop = GetLocation().Y + MajorTickLength + 3 + lSize.Width;
 
                                 if (DrawBackColor && aBackgroundColor != Color.Empty)
                                 {
@@ -266,7 +266,7 @@ namespace EvreRex.LineChart
                                     }
                                 }
 
-                                g.DrawString(dateTest, drawFont, lBrush, lLeft, lTop, rotMat());
+                                g.DrawString(dateTest, drawFont, lBrush, lLeft, lTop, GetLabelFormat());
                                 break;
                             }
                     }
@@ -277,16 +277,16 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Centres the description under the axis, 3 pixels above the bottom edge of the control.
         /// </summary>
-        internal override void addDescription(Graphics g)
+        internal override void DrawDescriptionCore(Graphics g)
         {
             using (Brush lBrush = new SolidBrush(Color))
             {
                 Font usingFont = Font;
                 SizeF size = g.MeasureString(Description, usingFont);
-                Point origin = Origin;
+                Point origin = GetLocation();
 
-                float lLeft = (float)(origin.X + (LengthOfXAxis() - size.Width) / 2);
-                float lTop = (float)(Size.Y - size.Height - 3);
+                float lLeft = (float)(origin.X + (GetLength() - size.Width) / 2);
+                float lTop = (float)(GetCachedAxisSize().Y - size.Height - 3);
 
                 g.DrawString(Description, Font, lBrush, lLeft, lTop);
             }

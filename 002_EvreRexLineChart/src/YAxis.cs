@@ -77,13 +77,13 @@ namespace EvreRex.LineChart
         /// In this class LengthOfXAxis is the vertical extent and HeightOfYAxis the horizontal one,
         /// so the right axis sits at origin X plus the height.
         /// </summary>
-        internal override void drawStaticAxisLine(Graphics g)
+        internal override void DrawAxisCore(Graphics g)
         {
             using (Pen lLinePen = new Pen(Color))
             {
-                Point lOrigin = Origin;
-                int lLength = LengthOfXAxis();
-                int lHeight = HeightOfYAxis();
+                Point lOrigin = GetLocation();
+                int lLength = GetLength();
+                int lHeight = GetSize();
                 switch (Position)
                 {
                     case YPosition.Left:
@@ -117,12 +117,12 @@ namespace EvreRex.LineChart
 
                 int lCoord;
 
-                foreach (t itemTick in getAbscissae())
+                foreach (AxisTick itemTick in GetOriginalMajorTickMarks())
                 {
-                    lCoord = itemTick.dr();
+                    lCoord = itemTick.GetPosition();
                     g.DrawLine(lLinePen, lOrigX, lCoord, lExtended, lCoord);
                 }
-                foreach (int ll in minorCoords())
+                foreach (int ll in GetMajorTickCountList())
                 {
                     g.DrawLine(lLinePen, lOrigX, ll, lMinorExtended, ll);
                 }
@@ -133,7 +133,7 @@ namespace EvreRex.LineChart
         /// Horizontal grid lines across the plot width; a tick at the origin Y is skipped so it
         /// does not overdraw the horizontal axis.
         /// </summary>
-        internal override void drawGridLines(Graphics g)
+        internal override void DrawGridLinesCore(Graphics g)
         {
             using (Pen gridLinesPen = new Pen(GridColor))
             {
@@ -142,14 +142,14 @@ namespace EvreRex.LineChart
                 int lXEnd;
                 int lCoord;
 
-                Point lOrigin = Origin;
+                Point lOrigin = GetLocation();
                 lXStart = lOrigin.X;
-                lXEnd = lXStart + HeightOfYAxis();
-                lY = Origin.Y;
+                lXEnd = lXStart + GetSize();
+                lY = GetLocation().Y;
 
-                foreach (t itemTick in getAbscissae())
+                foreach (AxisTick itemTick in GetOriginalMajorTickMarks())
                 {
-                    lCoord = itemTick.dr();
+                    lCoord = itemTick.GetPosition();
                     if (lCoord != lY)
                     {
                         g.DrawLine(gridLinesPen, lXStart, lCoord, lXEnd, lCoord);
@@ -162,7 +162,7 @@ namespace EvreRex.LineChart
         /// Draws one full-width horizontal line for each limit line that has a value; this method
         /// returns early when the list is null.
         /// </summary>
-        internal override void drawLimitLines(Graphics g)
+        internal override void DrawLimitLinesCore(Graphics g)
         {
             if (LimitLines == null)
             {
@@ -170,16 +170,16 @@ namespace EvreRex.LineChart
             }
 
             int lCoord;
-            int lXStart = Origin.X;
-            int lXEnd = lXStart + HeightOfYAxis();
+            int lXStart = GetLocation().X;
+            int lXEnd = lXStart + GetSize();
 
             foreach (LimitLine item in LimitLines)
             {
-                if (item.Value != null)
+                if (item.GetLimitValue() != null)
                 {
                     using (Pen ll = new Pen(item.Color, (float)item.Width))
                     {
-                        lCoord = xPixel(item.Value);
+                        lCoord = ValueToPosition(item.GetLimitValue());
                         g.DrawLine(ll, lXStart, lCoord, lXEnd, lCoord);
                     }
                 }
@@ -189,7 +189,7 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Regions run top to bottom, so P2 gives the top edge and P1 the bottom.
         /// </summary>
-        internal override void drawRegions(Graphics g)
+        internal override void DrawRegionsCore(Graphics g)
         {
             if (Regions == null)
             {
@@ -197,21 +197,21 @@ namespace EvreRex.LineChart
             }
 
             int lX, lY;
-            int lWidth = HeightOfYAxis();
+            int lWidth = GetSize();
             int lHeight;
 
-            Point lOrigin = Origin;
+            Point lOrigin = GetLocation();
             lX = lOrigin.X;
 
             foreach (Region aRegion in Regions)
             {
-                if (aRegion.P1 != null && aRegion.P2 != null)
+                if (aRegion.StartValue != null && aRegion.EndValue != null)
                 {
-                    lY = xPixel(aRegion.P2);
-                    lHeight = xPixel(aRegion.P1) - lY;
+                    lY = ValueToPosition(aRegion.EndValue);
+                    lHeight = ValueToPosition(aRegion.StartValue) - lY;
                     // Regions lying wholly outside the control height are skipped; partly visible
                     // ones are still drawn.
-                    if (lY <= Size.Y && lY + lHeight >= 0)
+                    if (lY <= GetCachedAxisSize().Y && lY + lHeight >= 0)
                     {
                         using (Brush solidBrush = new SolidBrush(aRegion.BackColor))
                         {
@@ -220,7 +220,7 @@ namespace EvreRex.LineChart
 
                         using (Brush solidBrush = new SolidBrush(aRegion.ForeColor))
                         {
-                            Point mPoint = CalcAlignPoint(g.MeasureString(aRegion.Text, aRegion.Font), aRegion.Alignment,
+                            Point mPoint = GetLabelPoint(g.MeasureString(aRegion.Text, aRegion.Font), aRegion.Alignment,
                                 new Rectangle(lX, lY, lWidth, lHeight));
                             g.DrawString(aRegion.Text, aRegion.Font, solidBrush, mPoint.X, mPoint.Y);
                         }
@@ -232,27 +232,27 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Regular labels are drawn before limit labels so the limit labels land on top.
         /// </summary>
-        internal override void drawTicksAndTickLabels(Graphics g)
+        internal override void DrawLabelsCore(Graphics g)
         {
-            foreach (t tic in getAbscissae())
+            foreach (AxisTick tic in GetOriginalMajorTickMarks())
             {
                 drawTickAndLabel(g, tic, Color, Color.Empty, false);
             }
             {
-                int lYStart = Origin.Y;
-                int lYEnd = lYStart - LengthOfXAxis();
+                int lYStart = GetLocation().Y;
+                int lYEnd = lYStart - GetLength();
                 int lCoord;
 
                 // Unlike drawLimitLines this loop has no null check, so LimitLines must not be
                 // null here.
                 foreach (LimitLine item in this.LimitLines)
                 {
-                    lCoord = xPixel(item.Value);
+                    lCoord = ValueToPosition(item.GetLimitValue());
                     // Screen Y decreases upward, so a coordinate is visible when it lies between
                     // the axis top (lYEnd) and the origin (lYStart).
                     if (lCoord <= lYStart && lCoord >= lYEnd && item.DisplayLabel)
                     {
-                        drawTickAndLabel(g, new t(lCoord, item.Value), item.LabelForegroundColor, item.LabelBackgroundColor, true);
+                        drawTickAndLabel(g, new AxisTick(lCoord, item.GetLimitValue()), item.LabelForegroundColor, item.LabelBackgroundColor, true);
                     }
                 }
             }
@@ -261,26 +261,26 @@ namespace EvreRex.LineChart
         /// <summary>
         /// Draws the label of one sample with the given colors and a background box.
         /// </summary>
-        internal override void drawValueHighlight(Graphics g, int index, Color aForeColor, Color aBackgroundColor)
+        internal override void DrawMarkerCore(Graphics g, int index, Color aForeColor, Color aBackgroundColor)
         {
-            drawTickAndLabel(g, new t(index, sampleValue(index)), aForeColor, aBackgroundColor, true);
+            drawTickAndLabel(g, new AxisTick(index, PositionToValue(index)), aForeColor, aBackgroundColor, true);
         }
 
         /// <summary>
         /// Draws one tick label beside the axis, vertically centred on the tick, on the side set by
         /// Position.
         /// </summary>
-        internal void drawTickAndLabel(Graphics g, t item, Color aColor, Color aBackgroundColor, bool DrawBackColor)
+        internal void drawTickAndLabel(Graphics g, AxisTick item, Color aColor, Color aBackgroundColor, bool DrawBackColor)
         {
             using (Brush lBrush = new SolidBrush(aColor))
             {
-                string dateTest = formatLabel(item.dt());
+                string dateTest = FormatValue(item.GetValue());
                 if (dateTest != String.Empty)
                 {
                     float lLeft, lTop;
                     Font drawFont;
 
-                    switch (LabelRotation)
+                    switch (GetLabelsOrientation())
                     {
                         case 0:
                             {
@@ -292,13 +292,13 @@ namespace EvreRex.LineChart
                                     default:
                                         // A left label ends 3 pixels short of the tick tip, so its
                                         // left edge is moved back by the text width.
-                                        lLeft = Origin.X - MajorTickLength - 3 - lSize.Width;
+                                        lLeft = GetLocation().X - MajorTickLength - 3 - lSize.Width;
                                         break;
                                     case YPosition.Right:
-                                        lLeft = Origin.X + this.HeightOfYAxis() + MajorTickLength + 3;
+                                        lLeft = GetLocation().X + this.GetSize() + MajorTickLength + 3;
                                         break;
                                 }
-                                lTop = item.dr() - lSize.Height / 2;
+                                lTop = item.GetPosition() - lSize.Height / 2;
 
                                 // Unlike the horizontal axis, the background is filled even when
                                 // its color is Color.Empty.
@@ -315,21 +315,21 @@ namespace EvreRex.LineChart
                             }
                         default:
                             {
-                                drawFont = rotFont();
+                                drawFont = GetOriginalFont();
                                 SizeF lSize = g.MeasureString(dateTest, drawFont);
                                 switch (Position)
                                 {
                                     case YPosition.Left:
                                     default:
-                                        lLeft = Origin.X - MajorTickLength - 3 - lSize.Height;
+                                        lLeft = GetLocation().X - MajorTickLength - 3 - lSize.Height;
                                         break;
                                     case YPosition.Right:
-                                        lLeft = Origin.X + this.HeightOfYAxis() + MajorTickLength + 3;
+                                        lLeft = GetLocation().X + this.GetSize() + MajorTickLength + 3;
                                         break;
                                 }
                                 // The rotated text is anchored at its lower end, so half its
                                 // length below the tick centres it.
-                                lTop = item.dr() + lSize.Width / 2;
+                                lTop = item.GetPosition() + lSize.Width / 2;
 
                                 if (DrawBackColor)
                                 {
@@ -340,7 +340,7 @@ namespace EvreRex.LineChart
                                     }
                                 }
 
-                                g.DrawString(dateTest, drawFont, lBrush, lLeft, lTop, rotMat());
+                                g.DrawString(dateTest, drawFont, lBrush, lLeft, lTop, GetLabelFormat());
                                 break;
                             }
                     }
@@ -352,15 +352,15 @@ namespace EvreRex.LineChart
         /// The rotated description is drawn only when running on Windows CE; on other platforms
         /// nothing is drawn.
         /// </summary>
-        internal override void addDescription(Graphics g)
+        internal override void DrawDescriptionCore(Graphics g)
         {
             if (System.Environment.OSVersion.Platform == PlatformID.WinCE)
             {
                 using (Brush lBrush = new SolidBrush(Color))
                 {
-                    Font usingFont = rotFont();
+                    Font usingFont = GetOriginalFont();
                     SizeF size = g.MeasureString(Description, usingFont);
-                    Point origin = Origin;
+                    Point origin = GetLocation();
                     float lTop;
                     switch (Position)
                     {
@@ -369,13 +369,13 @@ namespace EvreRex.LineChart
                             lTop = 3;
                             break;
                         case YPosition.Right:
-                            lTop = (float)(Size.X - size.Height - 3);
+                            lTop = (float)(GetCachedAxisSize().X - size.Height - 3);
                             break;
                     }
-                    float lLeft = (float)(origin.Y - (LengthOfXAxis() - size.Width) / 2);
+                    float lLeft = (float)(origin.Y - (GetLength() - size.Width) / 2);
                     // With the rotation matrix the X and Y roles swap, so lTop is passed as X and
                     // lLeft as Y.
-                    g.DrawString(Description, usingFont, lBrush, lTop, lLeft, rotMat());
+                    g.DrawString(Description, usingFont, lBrush, lTop, lLeft, GetLabelFormat());
                 }
             }
         }

@@ -77,13 +77,13 @@ namespace EvreRex.LineChart
                         if (List[index] != null)
                         {
                             (List[index] as YAxis).PropertyChanged -= new PropertyChangedEventHandler(this.ItemPropertyChanged);
-                            (List[index] as YAxis).setYAxisParent(null);
+                            (List[index] as YAxis).SetChartBase(null);
                         }
                         List[index] = value;
                         if (List[index] != null)
                         {
                             (List[index] as YAxis).PropertyChanged += new PropertyChangedEventHandler(this.ItemPropertyChanged);
-                            (List[index] as YAxis).setYAxisParent(this.yaxisParent());
+                            (List[index] as YAxis).SetChartBase(this.yaxisParent());
                         }
                     }
                 }
@@ -117,13 +117,13 @@ namespace EvreRex.LineChart
             if (List[index] != null)
             {
                 (List[index] as YAxis).PropertyChanged += new PropertyChangedEventHandler(this.ItemPropertyChanged);
-                (List[index] as YAxis).setYAxisParent(this.yaxisParent());
+                (List[index] as YAxis).SetChartBase(this.yaxisParent());
             }
             base.OnInsertComplete(index, value);
 
             // parentChart must be set before an insert, otherwise this call throws and the lock
             // stays held.
-            this.parentChart.refresh();
+            this.parentChart.Refresh();
 
             if (m_DrawingExclusiveLock != null)
             {
@@ -144,7 +144,7 @@ namespace EvreRex.LineChart
                 {
                     item.PropertyChanged -= new PropertyChangedEventHandler(this.ItemPropertyChanged);
                     item.Dispose();
-                    item.setYAxisParent(null);
+                    item.SetChartBase(null);
                 }
             }
             base.OnClear();
@@ -173,7 +173,7 @@ namespace EvreRex.LineChart
             {
                 (List[index] as YAxis).PropertyChanged -= new PropertyChangedEventHandler(this.ItemPropertyChanged);
                 (List[index] as YAxis).Dispose();
-                (List[index] as YAxis).setYAxisParent(null);
+                (List[index] as YAxis).SetChartBase(null);
             }
             base.OnRemove(index, value);
         }
