@@ -45,6 +45,8 @@ internal static class StringDecoder {
                     Assembly callingAssembly = Assembly.GetCallingAssembly();
                     state = 1610370;
                     Stream stream = executingAssembly.GetManifestResourceStream ("\u2002\u2009\u200A\u200A\u2009\u2005\u2006\u2001\u2003");
+                    // Without the encoded resource the id itself is the answer, in hexadecimal.
+                    if (stream == null) return id.ToString ("X");
                     reader = new BinaryReader (stream);
                     // The first header value picks the key mode. Zero means a per-entry key, with
                     // a fixed length or, when that length is -1, a length stored per entry. Any

@@ -20,7 +20,8 @@ namespace EvreRex.MessageBox
         Gray,
         LightBlue,
         DarkRed,
-        _Custom
+        _Custom,
+        Custom = _Custom
     }
     #endregion Enums
 }

@@ -1070,7 +1070,8 @@ namespace EvreRex.MessageBox
 	/// </summary>
 	public virtual new void ShowDialog()
 	{	
-	    Bitmap backGround = ScreenCapture.CaptureScreen(this.Handle,this.ClientRectangle);							 
+	    Bitmap backGround;
+	    using (Graphics screen = Graphics.FromHwnd(this.Handle)) backGround = ScreenCapture.CaptureScreenBitmap(screen, this.ClientRectangle);
 		  panel.SetCachedBackground(backGround);						
 		  // The comparison is true only when Tag holds a Form; any other Control leaves TopMost
 		  // unchanged, so the box follows the parent's TopMost setting only for forms.
