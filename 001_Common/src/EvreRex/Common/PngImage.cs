@@ -1760,7 +1760,16 @@ namespace EvreRex.Common
 
         private string GetMediaFilePath(string mediaFileName)
         {
-            Assembly designerAssembly = Assembly.Load("DESIGNER_ASSEMBLY_NAME");
+            Assembly designerAssembly;
+            try
+            {
+                designerAssembly = Assembly.Load("DESIGNER_ASSEMBLY_NAME");
+            }
+            catch (IOException)
+            {
+                // Without the designer the media file is looked for in the program's folder.
+                return GetAbsolutePath(mediaFileName);
+            }
             Type designerMediaType = designerAssembly.GetType("DESIGNER_MEDIA_TYPE_NAME");
             MethodInfo getMediaFilePathMethod = designerMediaType.GetMethod("GET_MEDIA_FILE_PATH_METHOD_NAME");
             return (string)getMediaFilePathMethod.Invoke(null, new object[] { mediaFileName });
@@ -2060,6 +2069,13 @@ namespace EvreRex.Common
         private static void InitDecoder()
         {
             pngDecoder = PngDecoder.None;
+
+            // Off Windows CE images are System.Drawing bitmaps, so no native decoder is looked for
+            // (creating the COM imaging factory there aborts the process under Mono).
+            if (System.Environment.OSVersion.Platform != PlatformID.WinCE)
+            {
+                return;
+            }
 
             // The order of preference is LibPNG, when it is enabled in settings and all three
             // library files are present, then the Imaging API, then WIC. Otherwise the decoder

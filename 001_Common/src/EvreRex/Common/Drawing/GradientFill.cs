@@ -142,10 +142,11 @@ namespace EvreRex.Common.Drawing
 		{
 			//if CE fill gradient manually
 			if (EvreRex.Common.Environment.WinCESettings.UseManagedGradient
-				|| GdiplusLoader.GetFeatureCheck() == FeatureCheck.NotPresent)
+				|| GdiplusLoader.GetFeatureCheck() == FeatureCheck.NotPresent
+				|| System.Environment.OSVersion.Platform != PlatformID.WinCE)
 			{
-				// Drawn in managed code when the setting forces it or the feature check reports it
-				// not present; otherwise the native call is used.
+				// Drawn in managed code when the setting forces it, the feature check reports it
+				// not present or the system is not Windows CE; otherwise the native call is used.
 				FillCE(gr, rc, startColor, endColor, fillDir);
 			}
 			//if WM fill gradient with native call

@@ -19,7 +19,13 @@ namespace EvreRex.Common.Environment
 				Assembly executingAssembly = Assembly.GetExecutingAssembly();
 				// CodeBase is the location of the executing assembly, so this is the folder that
 				// holds this library.
-				EnvironmentInformation.appPath = Path.GetDirectoryName(executingAssembly.GetName().CodeBase);
+				string codeBase = executingAssembly.GetName().CodeBase;
+				// Off Windows CE the code base is a file URI.
+				if (System.Environment.OSVersion.Platform != PlatformID.WinCE)
+				{
+					codeBase = new Uri(codeBase).LocalPath;
+				}
+				EnvironmentInformation.appPath = Path.GetDirectoryName(codeBase);
 			}
 			return EnvironmentInformation.appPath;
 		}
