@@ -21,7 +21,7 @@ namespace EvreRex.TouchList
 
     #region Properties
 
-    public Control EditControl
+    public virtual Control EditControl
     {
       get
       {

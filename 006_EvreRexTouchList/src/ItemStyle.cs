@@ -6,6 +6,7 @@ using System.ComponentModel;
 using System.Windows.Forms;
 using EvreRex.Common.Layout;
 using EvreRex.Common;
+using HardwareParameters = EvreRex.Common.HardwareParameters;
 
 #endregion
 
@@ -36,6 +37,14 @@ namespace EvreRex.TouchList
 
 			if ( listener != null )
 				listener( this, e );
+		}
+
+		/// <summary>
+		/// Raises PropertyChanged for the named property.
+		/// </summary>
+		protected void OnPropertyChanged(string propertyName)
+		{
+			OnPropertyChanged(new PropertyChangedEventArgs(propertyName));
 		}
 		#endregion
 

@@ -24,6 +24,12 @@ namespace EvreRex.TouchList
         private string _text = string.Empty;
 
         /// <summary>
+        /// Marks of a line break and a word break in the wrapped text, as in ItemStyleToString
+        /// </summary>
+        private const string separatorLine = "|";
+        private const string separatorSpace = " ";
+
+        /// <summary>
         /// Private storage for Font
         /// </summary>
         private Font _itemFont = new Font("Courier New", 8f, System.Drawing.FontStyle.Regular);

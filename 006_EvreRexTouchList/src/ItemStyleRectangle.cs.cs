@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using EvreRex.Common;
+using HardwareParameters = EvreRex.Common.HardwareParameters;
 using EvreRex.Common.Layout;
 using System.Drawing.Imaging;
 
