@@ -52,6 +52,14 @@ namespace EvreRex.Common
 				m_images.PropertyChanged += Images_PropertyChanged;
 			}
 		}
+
+		/// <summary>
+		/// True once the list has been disposed; its images are gone then.
+		/// </summary>
+		public bool IsDisposed
+		{
+			get { return m_images == null; }
+		}
 		#endregion
 
 		protected override void Dispose(bool disposing)
