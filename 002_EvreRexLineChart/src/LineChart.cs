@@ -5,6 +5,8 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("EvreRex.LineChart.Tests")]
+
 namespace EvreRex.LineChart
 {
     /// <summary>
