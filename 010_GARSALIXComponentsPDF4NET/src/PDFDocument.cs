@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using GARSALIX.Components.PDF4NET.Cos;
+using GARSALIX.Components.PDF4NET.PDFFile;
 using GARSALIX.Components.PDF4NET.Actions;
 using GARSALIX.Components.PDF4NET.Graphics;
 using GARSALIX.Components.PDF4NET.Security;
@@ -13,7 +14,7 @@ namespace GARSALIX.Components.PDF4NET
 	/// </summary>
 	public class PDFDocument : IDisposable
 	{
-		private global::pdf4net_symbol01.pdf4net_symbol03 pdfFile;
+		private PDFParseHelper pdfFile;
 		private byte[] documentId;
 		private double pageWidth;
 		private double pageHeight;
@@ -47,11 +48,11 @@ namespace GARSALIX.Components.PDF4NET
 		/// <returns>PDFDocument instance.</returns>
 		public PDFDocument()
 		{
-			pdfFile = new global::pdf4net_symbol01.pdf4net_symbol03();
+			pdfFile = new PDFParseHelper();
 			isNewDocument = true;
 			this.Initialize(pdfFile, true, false);
 		}
-		internal global::pdf4net_symbol01.pdf4net_symbol03 File
+		internal PDFParseHelper File
 		{
 			get
 			{
@@ -79,7 +80,7 @@ namespace GARSALIX.Components.PDF4NET
 		/// Modified flag is cleared last, so the edits made while loading are not counted as
 		/// changes.
 		/// </summary>
-		private void Initialize(global::pdf4net_symbol01.pdf4net_symbol03 file, bool isNew, bool checkCrossReferences)
+		private void Initialize(PDFParseHelper file, bool isNew, bool checkCrossReferences)
 		{
 			Random random = new Random();
 			// The 16 random bytes are the ID returned by the ID property and passed to the writer,
@@ -100,7 +101,7 @@ namespace GARSALIX.Components.PDF4NET
 			PDFCosObject catalog;
 			catalog = file.Parser.DocumentCatalog;
 			// Any /Perms entry is dropped from the catalog when a document is opened or created.
-			catalog.Dictionary.pdf4net_symbol04("/Perms");
+			catalog.Dictionary.Remove("/Perms");
 
 			pages = new PDFPageCollection(this, isNew);
 			LoadAttachments();
@@ -117,10 +118,10 @@ namespace GARSALIX.Components.PDF4NET
 		private void LoadAttachments()
 		{
 			PDFCosObject catalog = this.File.Parser.DocumentCatalog;
-			PDFDictionary names = catalog.Dictionary.pdf4net_symbol01("/Names", (PDFDictionary)null);
+			PDFDictionary names = catalog.Dictionary.GetDictionary("/Names", (PDFDictionary)null);
 			if (names != null)
 			{
-				pdf4net_symbol06 embeddedFiles = names.bok("/EmbeddedFiles") as pdf4net_symbol06;
+				PDFNameTree embeddedFiles = names.GetObject("/EmbeddedFiles") as PDFNameTree;
 				if (embeddedFiles == null)
 				{
 					attachments = new PDFDocumentAttachmentCollection(this);
@@ -137,10 +138,10 @@ namespace GARSALIX.Components.PDF4NET
 		private void LoadJavaScripts()
 		{
 			PDFCosObject catalog = this.File.Parser.DocumentCatalog;
-			PDFDictionary names = catalog.Dictionary.pdf4net_symbol01("/Names", (PDFDictionary)null);
+			PDFDictionary names = catalog.Dictionary.GetDictionary("/Names", (PDFDictionary)null);
 			if (names != null)
 			{
-				pdf4net_symbol06 javaScriptTree = names.bok("/JavaScript") as pdf4net_symbol06;
+				PDFNameTree javaScriptTree = names.GetObject("/JavaScript") as PDFNameTree;
 				if (javaScriptTree == null)
 				{
 					javaScripts = new PDFJavaScriptCollection(catalog);
@@ -156,17 +157,17 @@ namespace GARSALIX.Components.PDF4NET
 			bookmarks = new PDFBookmarkCollection(null);
 			bookmarks.Document = this;
 			PDFDictionary outlinesDictionary = null;
-			PDFCosObject outlinesObject = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/Outlines", (PDFCosObject)null);
+			PDFCosObject outlinesObject = this.File.Parser.DocumentCatalog.Dictionary.GetCosObject("/Outlines", (PDFCosObject)null);
 			// /Outlines may be stored directly as a dictionary rather than as an object. It is
 			// then wrapped in an object and written back, so later saves treat it as an indirect
 			// object.
 			if (outlinesObject == null)
 			{
-				outlinesDictionary = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/Outlines", (PDFDictionary)null);
+				outlinesDictionary = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/Outlines", (PDFDictionary)null);
 				if (outlinesDictionary != null)
 				{
 					outlinesObject = new PDFCosObject(outlinesDictionary);
-					this.File.Parser.DocumentCatalog.Dictionary.bon("/Outlines", outlinesObject);
+					this.File.Parser.DocumentCatalog.Dictionary.SetCosObject("/Outlines", outlinesObject);
 				}
 			}
 			else
@@ -175,7 +176,7 @@ namespace GARSALIX.Components.PDF4NET
 			}
 			if (outlinesDictionary != null)
 			{
-				PDFCosObject first = outlinesDictionary.pdf4net_symbol01("/First", (PDFCosObject)null);
+				PDFCosObject first = outlinesDictionary.GetCosObject("/First", (PDFCosObject)null);
 				this.LoadBookmarks(first, bookmarks, checkCrossReferences);
 				outlinesDictionary.Modified = false;
 			}
@@ -184,10 +185,10 @@ namespace GARSALIX.Components.PDF4NET
 				// A document without outlines gets an empty /Outlines root with /Count 0, so
 				// bookmarks can be added later. It is marked unmodified.
 				outlinesObject = new PDFCosObject();
-				outlinesObject.Dictionary.boq("/Type", "/Outlines");
-				outlinesObject.Dictionary.bop("/Count", 0);
+				outlinesObject.Dictionary.SetName("/Type", "/Outlines");
+				outlinesObject.Dictionary.SetInteger("/Count", 0);
 				outlinesObject.Dictionary.Modified = false;
-				this.File.Parser.DocumentCatalog.Dictionary.bon("/Outlines", outlinesObject);
+				this.File.Parser.DocumentCatalog.Dictionary.SetCosObject("/Outlines", outlinesObject);
 			}
 		}
 		/// <summary>
@@ -199,8 +200,8 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			while (outline != null)
 			{
-				PDFCosObject next = outline.Dictionary.pdf4net_symbol01("/Next", (PDFCosObject)null);
-				PDFCosObject previous = outline.Dictionary.pdf4net_symbol01("/Prev", (PDFCosObject)null);
+				PDFCosObject next = outline.Dictionary.GetCosObject("/Next", (PDFCosObject)null);
+				PDFCosObject previous = outline.Dictionary.GetCosObject("/Prev", (PDFCosObject)null);
 
 				// check cross reference
 				if (checkCrossReferences)
@@ -241,11 +242,11 @@ namespace GARSALIX.Components.PDF4NET
 					// A destination's page is matched by position in the root /Pages /Kids array.
 					// Pages inside nested page-tree nodes are not found there, so those
 					// destinations stay unresolved.
-					PDFCosObject pageObject = goToAction.Destination.RawDestination.bod(0);
+					PDFCosObject pageObject = goToAction.Destination.RawDestination.GetCosObject(0);
 					if (pageObject != null)
 					{
-						PDFDictionary pagesDictionary = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/Pages", (PDFDictionary)null);
-						PDFArray kids = pagesDictionary.pdf4net_symbol01("/Kids", (PDFArray)null);
+						PDFDictionary pagesDictionary = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/Pages", (PDFDictionary)null);
+						PDFArray kids = pagesDictionary.GetArray("/Kids", (PDFArray)null);
 						int pageIndex = kids.IndexOf(pageObject);
 						if (pageIndex != -1)
 						{
@@ -257,7 +258,7 @@ namespace GARSALIX.Components.PDF4NET
 						}
 					}
 				}
-				this.LoadBookmarks(outline.Dictionary.pdf4net_symbol01("/First", (PDFCosObject)null), bookmark.Bookmarks, checkCrossReferences);
+				this.LoadBookmarks(outline.Dictionary.GetCosObject("/First", (PDFCosObject)null), bookmark.Bookmarks, checkCrossReferences);
 				outline = next;
 
 				bookmark.Dictionary.Modified = false;
@@ -269,12 +270,12 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				documentInformation = new PDFDocumentInformation(this.File.Parser.DocumentInformation);
 			}
-			PDFDictionary preferences = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/ViewerPreferences", (PDFDictionary)null);
+			PDFDictionary preferences = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/ViewerPreferences", (PDFDictionary)null);
 			if (preferences != null)
 			{
 				viewerPreferences = new PDFViewerPreferences(preferences);
 			}
-			PDFCosObject metadataObject = File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/Metadata", (PDFCosObject)null);
+			PDFCosObject metadataObject = File.Parser.DocumentCatalog.Dictionary.GetCosObject("/Metadata", (PDFCosObject)null);
 			if (metadataObject != null)
 			{
 				metadata = new PDFXMPMetadata(metadataObject);
@@ -288,23 +289,23 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			if (action != null)
 			{
-				PDFDictionary additionalActions = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/AA", (PDFDictionary)null);
+				PDFDictionary additionalActions = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/AA", (PDFDictionary)null);
 				if (additionalActions == null)
 				{
 					additionalActions = new PDFDictionary();
-					this.File.Parser.DocumentCatalog.Dictionary.bos("/AA", additionalActions);
+					this.File.Parser.DocumentCatalog.Dictionary.SetDictionary("/AA", additionalActions);
 				}
-				additionalActions.bos(trigger, action.Dictionary);
+				additionalActions.SetDictionary(trigger, action.Dictionary);
 			}
 			else
 			{
-				PDFDictionary additionalActions = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/AA", (PDFDictionary)null);
+				PDFDictionary additionalActions = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/AA", (PDFDictionary)null);
 				if (additionalActions != null)
 				{
-					additionalActions.pdf4net_symbol04(trigger);
+					additionalActions.Remove(trigger);
 					if (additionalActions.Count == 0)
 					{
-						this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/AA");
+						this.File.Parser.DocumentCatalog.Dictionary.Remove("/AA");
 					}
 				}
 			}
@@ -326,7 +327,7 @@ namespace GARSALIX.Components.PDF4NET
 
 			// Every save builds a new writer with a fresh visited-object map, so objects marked on
 			// one save do not suppress output on the next.
-			pdf4net_symbol021 writer = new pdf4net_symbol021(writerParameter, stream, false);
+			CosSaveSession writer = new CosSaveSession(writerParameter, stream, false);
 			writer.VisitedObjects = new Dictionary<PDFCosObject, bool>();
 
 			PDFSecurityManager security;
@@ -337,14 +338,14 @@ namespace GARSALIX.Components.PDF4NET
 			// written into a memory buffer and then copied across in one step.
 			if (stream is FileStream || stream is MemoryStream)
 			{
-				this.File.Parser.pdf4net_symbol00(writer, security, documentId);
+				this.File.Parser.SaveAsync(writer, security, documentId);
 			}
 			else
 			{
 				MemoryStream buffer;
 				buffer = new MemoryStream(128000);
 				writer.DestinationStream = buffer;
-				this.File.Parser.pdf4net_symbol00(writer, security, documentId);
+				this.File.Parser.SaveAsync(writer, security, documentId);
 				buffer.WriteTo(stream);
 				buffer.Close();
 				buffer = null;
@@ -355,7 +356,10 @@ namespace GARSALIX.Components.PDF4NET
 			int i;
 			for (i = 0; i < Pages.Count; i++)
 			{
-				Pages[i].bqc();
+				Pages[i].PrepareCanvasForSaving();
+				// Without a valid serial number every page carries the evaluation notice.
+				if (!IsValidSerialNumber)
+					Pages[i].AddWatermarking();
 			}
 		}
 		private void FinalizePageContents()
@@ -384,7 +388,7 @@ namespace GARSALIX.Components.PDF4NET
 			PDFDictionary pageDictionary;
 			pageDictionary = Pages[pageIndex].Dictionary;
 			PDFArray contents;
-			contents = pageDictionary.pdf4net_symbol01("/Contents", new PDFArray());
+			contents = pageDictionary.GetArray("/Contents", new PDFArray());
 			int i;
 			for (i = 0; i < contents.Length; i++)
 			{
@@ -393,11 +397,11 @@ namespace GARSALIX.Components.PDF4NET
 				if (contentStream != null)
 				{
 					string filter;
-					filter = contentStream.Dictionary.pdf4net_symbol01("/Filter", "");
+					filter = contentStream.Dictionary.GetString("/Filter", "");
 					if (filter == "")
 					{
 						string streamType;
-						streamType = contentStream.Dictionary.pdf4net_symbol01("/PDF4NET:Type", "");
+						streamType = contentStream.Dictionary.GetString("/PDF4NET:Type", "");
 						if (streamType != "")
 						{
 							// An "/UnderCanvas" stream gets its closing "Q" here only when the
@@ -441,7 +445,7 @@ namespace GARSALIX.Components.PDF4NET
 							}
 							if (!keepMarkers)
 							{
-								contentStream.Dictionary.pdf4net_symbol04("/PDF4NET:Type");
+								contentStream.Dictionary.Remove("/PDF4NET:Type");
 							}
 							// End-layer and envelope streams stay uncompressed because a "Q" may
 							// still be appended to them after this loop.
@@ -449,7 +453,7 @@ namespace GARSALIX.Components.PDF4NET
 							{
 								if (streamType != "/PageEnvelope")
 								{
-									contentStream.Dictionary.boq("/Filter", "/FlateDecode");
+									contentStream.Dictionary.SetName("/Filter", "/FlateDecode");
 									contentStream.Stream = pdf4net_symbol04.pdf4net_symbol05(contentStream.Stream);
 								}
 							}
@@ -475,17 +479,17 @@ namespace GARSALIX.Components.PDF4NET
 				if (attachments.Count > 0)
 				{
 					PDFCosObject catalog = this.File.Parser.DocumentCatalog;
-					PDFDictionary names = catalog.Dictionary.pdf4net_symbol01("/Names", (PDFDictionary)null);
+					PDFDictionary names = catalog.Dictionary.GetDictionary("/Names", (PDFDictionary)null);
 					if (names == null)
 					{
 						names = new PDFDictionary();
-						catalog.Dictionary.bos("/Names", names);
+						catalog.Dictionary.SetDictionary("/Names", names);
 					}
-					PDFCosObject embeddedFiles = names.pdf4net_symbol01("/EmbeddedFiles", (PDFCosObject)null);
+					PDFCosObject embeddedFiles = names.GetCosObject("/EmbeddedFiles", (PDFCosObject)null);
 					if (embeddedFiles == null)
 					{
 						embeddedFiles = new PDFCosObject();
-						names.bon("/EmbeddedFiles", embeddedFiles);
+						names.SetCosObject("/EmbeddedFiles", embeddedFiles);
 					}
 					int index;
 					// The name-tree keys must be sorted strings. Even slots are rewritten with
@@ -496,7 +500,7 @@ namespace GARSALIX.Components.PDF4NET
 					{
 						attachments.DocumentAttachmentArray[index] = new PDFString(index.ToString("000000"));
 					}
-					embeddedFiles.Dictionary.bom("/Names", attachments.DocumentAttachmentArray);
+					embeddedFiles.Dictionary.SetArray("/Names", attachments.DocumentAttachmentArray);
 				}
 			}
 		}
@@ -507,17 +511,17 @@ namespace GARSALIX.Components.PDF4NET
 				if (javaScripts.Count > 0)
 				{
 					PDFCosObject catalog = this.File.Parser.DocumentCatalog;
-					PDFDictionary names = catalog.Dictionary.pdf4net_symbol01("/Names", (PDFDictionary)null);
+					PDFDictionary names = catalog.Dictionary.GetDictionary("/Names", (PDFDictionary)null);
 					if (names == null)
 					{
 						names = new PDFDictionary();
-						catalog.Dictionary.bos("/Names", names);
+						catalog.Dictionary.SetDictionary("/Names", names);
 					}
-					PDFCosObject javaScriptTree = names.pdf4net_symbol01("/JavaScript", (PDFCosObject)null);
+					PDFCosObject javaScriptTree = names.GetCosObject("/JavaScript", (PDFCosObject)null);
 					if (javaScriptTree == null)
 					{
 						javaScriptTree = new PDFCosObject();
-						names.bon("/JavaScript", javaScriptTree);
+						names.SetCosObject("/JavaScript", javaScriptTree);
 					}
 					int index;
 					// Same key rewriting as for attachments: even slots get zero-padded positions,
@@ -526,7 +530,7 @@ namespace GARSALIX.Components.PDF4NET
 					{
 						javaScripts.JavaScriptArray[index] = new PDFString(index.ToString("000000"));
 					}
-					javaScriptTree.Dictionary.bom("/Names", javaScripts.JavaScriptArray);
+					javaScriptTree.Dictionary.SetArray("/Names", javaScripts.JavaScriptArray);
 				}
 			}
 		}
@@ -539,9 +543,9 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				if (documentInformation != null)
 				{
-					metadata.pdf4net_symbol00(documentInformation);
+					metadata.ApplyChanges(documentInformation);
 				}
-				metadata.pdf4net_symbol00(this);
+				metadata.ApplyChanges(this);
 				
 				if (documentInformation != null)
 				{
@@ -553,12 +557,12 @@ namespace GARSALIX.Components.PDF4NET
 
 				if (metadata.MetadataObject.SourceObjectID == 0)
 				{
-					this.File.Parser.DocumentCatalog.Dictionary.bon("/Metadata", metadata.MetadataObject);
+					this.File.Parser.DocumentCatalog.Dictionary.SetCosObject("/Metadata", metadata.MetadataObject);
 				}
 			}
 			else
 			{
-				this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/Metadata");
+				this.File.Parser.DocumentCatalog.Dictionary.Remove("/Metadata");
 			}
 		}
 		private void WriteLayerProperties()
@@ -581,37 +585,37 @@ namespace GARSALIX.Components.PDF4NET
 				List<PDFLayer> underLayers;
 				underLayers = new List<PDFLayer>();
 				List<PDFLayer> layers;
-				layers = Pages[pageIndex].Canvas.Layers.pdf4net_symbol00();
+				layers = Pages[pageIndex].Canvas.Layers.GetLayers();
 				// underLayers is always empty here, so only the canvas layers decide whether
 				// anything is written.
 				if (underLayers.Count + layers.Count > 0)
 				{
 					PDFDictionary resources;
-					resources = Pages[pageIndex].Dictionary.pdf4net_symbol01("/Resources", (PDFDictionary)null);
+					resources = Pages[pageIndex].Dictionary.GetDictionary("/Resources", (PDFDictionary)null);
 					if (resources == null)
 					{
 						resources = new PDFDictionary();
-						Pages[pageIndex].Dictionary.bos("/Resources", resources);
+						Pages[pageIndex].Dictionary.SetDictionary("/Resources", resources);
 					}
 					PDFDictionary properties;
-					properties = resources.pdf4net_symbol01("/Properties", (PDFDictionary)null);
+					properties = resources.GetDictionary("/Properties", (PDFDictionary)null);
 					if (properties == null)
 					{
 						properties = new PDFDictionary();
-						resources.bos("/Properties", properties);
+						resources.SetDictionary("/Properties", properties);
 					}
 					int m;
 					for (m = 0; m < underLayers.Count; m++)
 					{
-						properties.bon(underLayers[m].ID, underLayers[m].LayerObject);
+						properties.SetCosObject(underLayers[m].ID, underLayers[m].LayerObject);
 					}
 					int r;
 					for (r = 0; r < layers.Count; r++)
 					{
-						properties.bon(layers[r].ID, layers[r].LayerObject);
+						properties.SetCosObject(layers[r].ID, layers[r].LayerObject);
 					}
 					PDFArray contents;
-					contents = Pages[pageIndex].Dictionary.pdf4net_symbol01("/Contents", (PDFArray)null);
+					contents = Pages[pageIndex].Dictionary.GetArray("/Contents", (PDFArray)null);
 					int firstIndex;
 					firstIndex = 0;
 					int lastIndex;
@@ -635,17 +639,17 @@ namespace GARSALIX.Components.PDF4NET
 					int i;
 					for (i = firstIndex; i <= lastIndex; i++)
 					{
-						newContents.Add(contents.pdf4net_symbol01(i));
+						newContents.Add(contents.GetItem(i));
 					}
 					PDFArray layerContents;
 					layerContents = null;
-					layerContents = Pages[pageIndex].Canvas.Layers.bpy();
+					layerContents = Pages[pageIndex].Canvas.Layers.GetLayerContents();
 					int j;
 					for (j = 0; j < layerContents.Length; j++)
 					{
-						newContents.Add(layerContents.pdf4net_symbol01(j));
+						newContents.Add(layerContents.GetItem(j));
 					}
-					Pages[pageIndex].Dictionary.bom("/Contents", newContents);
+					Pages[pageIndex].Dictionary.SetArray("/Contents", newContents);
 					layers.Clear();
 					underLayers.Clear();
 				}
@@ -676,38 +680,38 @@ namespace GARSALIX.Components.PDF4NET
 			if (layerCount > 0)
 			{
 				PDFDictionary ocProperties;
-				ocProperties = this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/OCProperties", (PDFDictionary)null);
+				ocProperties = this.File.Parser.DocumentCatalog.Dictionary.GetDictionary("/OCProperties", (PDFDictionary)null);
 				if (ocProperties == null)
 				{
 					ocProperties = new PDFDictionary();
-					this.File.Parser.DocumentCatalog.Dictionary.bos("/OCProperties", ocProperties);
+					this.File.Parser.DocumentCatalog.Dictionary.SetDictionary("/OCProperties", ocProperties);
 				}
 				PDFArray groups;
 				groups = this.CollectLayerGroups("flat");
-				ocProperties.bom("/OCGs", groups);
+				ocProperties.SetArray("/OCGs", groups);
 				PDFDictionary defaultConfig;
 				defaultConfig = new PDFDictionary();
-				ocProperties.bos("/D", defaultConfig);
+				ocProperties.SetDictionary("/D", defaultConfig);
 				PDFArray visible;
 				visible = this.CollectLayerGroups("visible");
-				defaultConfig.bom("/ON", visible);
+				defaultConfig.SetArray("/ON", visible);
 				PDFArray hidden;
 				hidden = this.CollectLayerGroups("invisible");
-				defaultConfig.bom("/OFF", hidden);
+				defaultConfig.SetArray("/OFF", hidden);
 				PDFArray order;
 				order = this.CollectLayerGroups("ordered");
-				defaultConfig.bom("/Order", order);
-				defaultConfig.pdf4net_symbol04("/Name", "Layers");
+				defaultConfig.SetArray("/Order", order);
+				defaultConfig.SetString("/Name", "Layers");
 				if (underLayerCount > 0)
 				{
 					PDFArray usage;
 					usage = CreateUsageApplications();
-					defaultConfig.bom("/AS", usage);
+					defaultConfig.SetArray("/AS", usage);
 				}
 			}
 			else
 			{
-				this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/OCProperties");
+				this.File.Parser.DocumentCatalog.Dictionary.Remove("/OCProperties");
 			}
 		}
 		/// <summary>
@@ -734,29 +738,29 @@ namespace GARSALIX.Components.PDF4NET
 						{
 						case "flat":
 							{
-								groups = Pages[pageIndex].pdf4net_symbol06();
+								groups = Pages[pageIndex].Canvas.Layers.GetGroups(null);
 								break;
 							}
 						case "ordered":
 							{
-								groups = Pages[pageIndex].pdf4net_symbol07();
+								groups = Pages[pageIndex].Canvas.Layers.GetGroups(null);
 								break;
 							}
 						case "visible":
 							{
-								groups = Pages[pageIndex].pdf4net_symbol08();
+								groups = Pages[pageIndex].Canvas.Layers.GetGroups(true);
 								break;
 							}
 						case "invisible":
 							{
-								groups = Pages[pageIndex].pdf4net_symbol09();
+								groups = Pages[pageIndex].Canvas.Layers.GetGroups(false);
 								break;
 							}
 						}
 					}
 					for (i = 0; i < groups.Length; i++)
 					{
-						result.Add(groups.pdf4net_symbol01(i));
+						result.Add(groups.GetItem(i));
 					}
 				}
 			}
@@ -768,25 +772,25 @@ namespace GARSALIX.Components.PDF4NET
 			result = new PDFArray();
 			PDFDictionary view;
 			view = new PDFDictionary();
-			view.boq("/Event", "/View");
-			view.pdf4net_symbol05("/Category", "[/View]");
+			view.SetName("/Event", "/View");
+			view.SetObject("/Category", new CosSymbol("[/View]"));
 			PDFArray viewGroups;
 			viewGroups = new PDFArray();
-			view.bom("/OCGs", viewGroups);
+			view.SetArray("/OCGs", viewGroups);
 			PDFDictionary print;
 			print = new PDFDictionary();
-			print.boq("/Event", "/Print");
-			print.pdf4net_symbol05("/Category", "[/Print]");
+			print.SetName("/Event", "/Print");
+			print.SetObject("/Category", new CosSymbol("[/Print]"));
 			PDFArray printGroups;
 			printGroups = new PDFArray();
-			print.bom("/OCGs", printGroups);
+			print.SetArray("/OCGs", printGroups);
 			PDFDictionary export;
 			export = new PDFDictionary();
-			export.boq("/Event", "/Export");
-			export.pdf4net_symbol05("/Category", "[/Export]");
+			export.SetName("/Event", "/Export");
+			export.SetObject("/Category", new CosSymbol("[/Export]"));
 			PDFArray exportGroups;
 			exportGroups = new PDFArray();
-			export.bom("/OCGs", exportGroups);
+			export.SetArray("/OCGs", exportGroups);
 			result.Add(view);
 			result.Add(print);
 			result.Add(export);
@@ -843,7 +847,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			get
 			{
-				return pdf4net_symbol03.bqu(documentId);
+				return CommonMethods.ToHexString(documentId);
 			}
 		}
 
@@ -857,7 +861,7 @@ namespace GARSALIX.Components.PDF4NET
 				PDFVersion pdfVersion;
 				pdfVersion = PDFVersion.Unknown;
 				string version;
-				version = File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/Version", "");
+				version = File.Parser.DocumentCatalog.Dictionary.GetString("/Version", "");
 				string key = version;
 				switch (key)
 				{
@@ -957,7 +961,7 @@ namespace GARSALIX.Components.PDF4NET
 						break;
 					}
 				}
-				File.Parser.DocumentCatalog.Dictionary.boq("/Version", pdfVersionName);
+				File.Parser.DocumentCatalog.Dictionary.SetName("/Version", pdfVersionName);
 			}
 		}
 		/// <summary>
@@ -1164,7 +1168,7 @@ namespace GARSALIX.Components.PDF4NET
 					else
 					{
 						this.File.Parser.DocumentInformation = null;
-						this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/Metadata");
+						this.File.Parser.DocumentCatalog.Dictionary.Remove("/Metadata");
 					}
 				}
 			}
@@ -1185,11 +1189,11 @@ namespace GARSALIX.Components.PDF4NET
 					viewerPreferences = value;
 					if (viewerPreferences != null)
 					{
-						this.File.Parser.DocumentCatalog.Dictionary.bos("/ViewerPreferences", viewerPreferences.Dictionary);
+						this.File.Parser.DocumentCatalog.Dictionary.SetDictionary("/ViewerPreferences", viewerPreferences.Dictionary);
 					}
 					else
 					{
-						this.File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/ViewerPreferences");
+						this.File.Parser.DocumentCatalog.Dictionary.Remove("/ViewerPreferences");
 					}
 				}
 			}
@@ -1207,7 +1211,7 @@ namespace GARSALIX.Components.PDF4NET
 				// parsing.
 				try
 				{
-					var pageMode = File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/PageMode", "/UseNone").Substring(1); 
+					var pageMode = File.Parser.DocumentCatalog.Dictionary.GetString("/PageMode", "/UseNone").Substring(1); 
 					displayMode = (PDFDisplayMode)Enum.Parse(typeof(PDFDisplayMode), pageMode, true);
 				}
 				catch{}
@@ -1219,7 +1223,7 @@ namespace GARSALIX.Components.PDF4NET
 				// that already reads as the default is not added.
 				if (DisplayMode != value)
 				{
-                    File.Parser.DocumentCatalog.Dictionary.boq("/PageMode", "/" + value.ToString());
+                    File.Parser.DocumentCatalog.Dictionary.SetName("/PageMode", "/" + value.ToString());
 				}
 			}
 		}
@@ -1234,7 +1238,7 @@ namespace GARSALIX.Components.PDF4NET
 				// As with DisplayMode, an unreadable /PageLayout value falls back to SinglePage.
 				try
 				{
-					string name = File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol01("/PageLayout", "/SinglePage").Substring(1);
+					string name = File.Parser.DocumentCatalog.Dictionary.GetString("/PageLayout", "/SinglePage").Substring(1);
 					pageLayout = (PDFPageLayout)Enum.Parse(typeof(PDFPageLayout), name, true);
 				}
 				catch { }
@@ -1244,7 +1248,7 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				if (PageLayout != value)
 				{
-					File.Parser.DocumentCatalog.Dictionary.boq("/PageLayout", "/" + value.ToString());
+					File.Parser.DocumentCatalog.Dictionary.SetName("/PageLayout", "/" + value.ToString());
 				}
 			}
 		}
@@ -1292,11 +1296,11 @@ namespace GARSALIX.Components.PDF4NET
 				openAction = value;
 				if (openAction != null)
 				{
-					File.Parser.DocumentCatalog.Dictionary.bos("/OpenAction", openAction.Dictionary);
+					File.Parser.DocumentCatalog.Dictionary.SetDictionary("/OpenAction", openAction.Dictionary);
 				}
 				else
 				{
-					File.Parser.DocumentCatalog.Dictionary.pdf4net_symbol04("/OpenAction");
+					File.Parser.DocumentCatalog.Dictionary.Remove("/OpenAction");
 				}
 			}
 		}

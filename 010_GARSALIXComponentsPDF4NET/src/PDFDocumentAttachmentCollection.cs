@@ -20,10 +20,10 @@ namespace GARSALIX.Components.PDF4NET
             // The catalog is read once here; an attachment tree added to the catalog later is not
             // seen by this instance.
             PDFCosObject catalogObject = parent.File.Parser.DocumentCatalog;
-            PDFDictionary namesDictionary = catalogObject.Dictionary.GetItemAsDictionary("/Names");
+            PDFDictionary namesDictionary = catalogObject.Dictionary.GetDictionary("/Names", null);
             if (namesDictionary != null)
             {
-                PDFDictionary embeddedFiles = namesDictionary.GetItemAsDictionary("/EmbeddedFiles");
+                PDFDictionary embeddedFiles = namesDictionary.GetDictionary("/EmbeddedFiles", null);
                 if (embeddedFiles != null)
                 {
                     m_documentAttachmentArray = GetAttachmentArray(embeddedFiles);
@@ -39,7 +39,7 @@ namespace GARSALIX.Components.PDF4NET
             {
                 // Only the value slot is wrapped; the name at the even slot is kept in the array
                 // but not exposed on the item.
-                PDFCosObject attDict = m_documentAttachmentArray.GetItemAsCosObject(start + 1);
+                PDFCosObject attDict = m_documentAttachmentArray.GetCosObject(start + 1);
                 PDFDocumentAttachment documentAttachment = new PDFDocumentAttachment(attDict);
                 // Base insert is called directly so the override does not add a second name/value
                 // pair for entries already in the array.
@@ -78,18 +78,18 @@ namespace GARSALIX.Components.PDF4NET
                 {
                     continue;
                 }
-                PDFArray names = node.GetItemAsArray("/Names");
+                PDFArray names = node.GetArray("/Names", null);
                 if (names != null)
                 {
                     for (int start = 0; start < names.Length; start += 2)
                     {
-                        string str = names.GetItemAsString(start);
-                        PDFCosObject attChd = names.GetItemAsCosObject(start + 1);
+                        string str = names.GetString(start);
+                        PDFCosObject attChd = names.GetCosObject(start + 1);
                         // Entries stored as direct dictionaries instead of object references are
                         // wrapped so every value slot holds a cos object.
                         if (attChd == null)
                         {
-                            PDFDictionary attDict = names.GetItemAsDictionary(start + 1);
+                            PDFDictionary attDict = names.GetDictionary(start + 1);
                             if (attDict != null)
                             {
                                 attChd = new PDFCosObject(attDict);
@@ -104,14 +104,14 @@ namespace GARSALIX.Components.PDF4NET
                         }
                     }
                 }
-                PDFArray kids = node.GetItemAsArray("/Kids");
+                PDFArray kids = node.GetArray("/Kids", null);
                 if (kids != null)
                 {
                     // Kids are pushed in reverse so the stack pops them in their original order,
                     // keeping tree order in the output.
                     for (int i = kids.Length - 1; i >= 0; i--)
                     {
-                        PDFDictionary kidsDict = kids.GetItemAsDictionary(i);
+                        PDFDictionary kidsDict = kids.GetDictionary(i);
                         pending.Push(kidsDict);
                     }
                 }

@@ -72,7 +72,7 @@ namespace GARSALIX.Components.PDF4NET
             get
             {
                 // A missing entry reads as an empty string, not null.
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Title", "");
+                return m_rawDocInfo.Dictionary.GetString("/Title", "");
             }
             set
             {
@@ -87,7 +87,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Author", "");
+                return m_rawDocInfo.Dictionary.GetString("/Author", "");
             }
             set
             {
@@ -102,7 +102,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Subject", "");
+                return m_rawDocInfo.Dictionary.GetString("/Subject", "");
             }
             set
             {
@@ -117,7 +117,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Keywords", "");
+                return m_rawDocInfo.Dictionary.GetString("/Keywords", "");
             }
             set
             {
@@ -132,7 +132,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Creator", "");
+                return m_rawDocInfo.Dictionary.GetString("/Creator", "");
             }
             set
             {
@@ -147,7 +147,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_rawDocInfo.Dictionary.GetItemAsString("/Producer", "");
+                return m_rawDocInfo.Dictionary.GetString("/Producer", "");
             }
             set
             {
@@ -162,20 +162,20 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                string strValue = m_rawDocInfo.Dictionary.GetItemAsString("/CreationDate", "");
+                string strValue = m_rawDocInfo.Dictionary.GetString("/CreationDate", "");
                 if (strValue.Length == 0)
                 {
                     // A missing or empty date reads as DateTime.MinValue, the same value the
                     // setter uses to remove the entry.
                     return DateTime.MinValue;
                 }
-                return PDFDate.ConvertFromPDFDate(strValue);
+                return CommonMethods.ParsePdfDate(strValue);
             }
             set
             {
                 // Setting DateTime.MinValue removes /CreationDate, so it round-trips with the
                 // getter.
-                string strValue = value == DateTime.MinValue ? null : PDFDate.ConvertToPDFDate(value);
+                string strValue = value == DateTime.MinValue ? null : CommonMethods.ToPdfDateString(value);
                 SetTextStringItem("/CreationDate", strValue);
             }
         }
@@ -187,17 +187,17 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                string strValue = m_rawDocInfo.Dictionary.GetItemAsString("/ModDate", "");
+                string strValue = m_rawDocInfo.Dictionary.GetString("/ModDate", "");
                 if (strValue.Length == 0)
                 {
                     return DateTime.MinValue;
                 }
-                return PDFDate.ConvertFromPDFDate(strValue);
+                return CommonMethods.ParsePdfDate(strValue);
             }
             set
             {
                 // Setting DateTime.MinValue removes /ModDate instead of writing a date.
-                string strValue = value == DateTime.MinValue ? null : PDFDate.ConvertToPDFDate(value);
+                string strValue = value == DateTime.MinValue ? null : CommonMethods.ToPdfDateString(value);
                 SetTextStringItem("/ModDate", strValue);
             }
         }
@@ -220,11 +220,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             if (value == null)
             {
-                m_rawDocInfo.Dictionary.RemoveItem(key);
+                m_rawDocInfo.Dictionary.Remove(key);
             }
             else
             {
-                m_rawDocInfo.Dictionary.SetTextStringItem(key, value);
+                m_rawDocInfo.Dictionary.SetString(key, value);
             }
         }
     }

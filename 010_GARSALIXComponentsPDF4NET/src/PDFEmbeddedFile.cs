@@ -50,16 +50,16 @@ namespace GARSALIX.Components.PDF4NET
                 }
                 // Data is always stored Flate-compressed; /DL and /Params /Size both record the
                 // uncompressed length, e.g. 1000 for a 1000-byte input.
-                m_efObject.Stream = PDFCodecUtils.FlateEncode(value);
-                m_efObject.Dictionary.SetNameItem("/Filter", "/FlateDecode");
-                m_efObject.Dictionary.SetItem("/DL", value.Length);
-                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetItemAsDictionary("/Params");
+                m_efObject.Stream = pdf4net_symbol04.pdf4net_symbol05(value);
+                m_efObject.Dictionary.SetName("/Filter", "/FlateDecode");
+                m_efObject.Dictionary.SetInteger("/DL", value.Length);
+                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);
                 if (pdfParamsDict == null)
                 {
                     pdfParamsDict = new PDFDictionary();
-                    m_efObject.Dictionary.SetItem("/Params", pdfParamsDict);
+                    m_efObject.Dictionary.SetDictionary("/Params", pdfParamsDict);
                 }
-                pdfParamsDict.SetItem("/Size", value.Length);
+                pdfParamsDict.SetInteger("/Size", value.Length);
                 // Every data change stamps the modification date with the local time.
                 ModifyDate = DateTime.Now;
             }
@@ -72,7 +72,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                string sub = m_efObject.Dictionary.GetItemAsString("/Subtype", "");
+                string sub = m_efObject.Dictionary.GetString("/Subtype", "");
                 if (sub.Length > 0)
                 {
                     // The stored name keeps its leading slash, which is removed before the type is
@@ -85,7 +85,7 @@ namespace GARSALIX.Components.PDF4NET
             {
                 string mime = PDFClipboardStream.ConvertMimeTypeStrFromPDFToSystem(value);
                 // The name is stored with a leading slash after the type is converted.
-                m_efObject.Dictionary.SetNameItem("/Subtype", "/" + mime);
+                m_efObject.Dictionary.SetName("/Subtype", "/" + mime);
             }
         }
 
@@ -98,28 +98,28 @@ namespace GARSALIX.Components.PDF4NET
             {
                 // With no /Params or no date in it, the getter returns DateTime.MinValue.
                 DateTime creationDate = DateTime.MinValue;
-                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetItemAsDictionary("/Params");
+                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);
                 if (pdfParamsDict != null)
                 {
-                    string strDate = pdfParamsDict.GetItemAsString("/CreationDate", "");
+                    string strDate = pdfParamsDict.GetString("/CreationDate", "");
                     if (strDate != "")
                     {
-                        creationDate = PDFDate.ConvertFromPDFDate(strDate);
+                        creationDate = CommonMethods.ParsePdfDate(strDate);
                     }
                 }
                 return creationDate;
             }
             set
             {
-                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetItemAsDictionary("/Params");
+                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);
                 if (pdfParamsDict == null)
                 {
                     pdfParamsDict = new PDFDictionary();
-                    m_efObject.Dictionary.SetItem("/Params", pdfParamsDict);
+                    m_efObject.Dictionary.SetDictionary("/Params", pdfParamsDict);
                 }
                 // Unlike the document information setters, DateTime.MinValue is written as a date
                 // here and is not removed.
-                pdfParamsDict.SetTextStringItem("/CreationDate", value);
+                pdfParamsDict.SetDate("/CreationDate", value);
             }
         }
 
@@ -131,26 +131,26 @@ namespace GARSALIX.Components.PDF4NET
             get
             {
                 DateTime modDate = DateTime.MinValue;
-                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetItemAsDictionary("/Params");
+                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);
                 if (pdfParamsDict != null)
                 {
-                    string strDate = pdfParamsDict.GetItemAsString("/ModDate", "");
+                    string strDate = pdfParamsDict.GetString("/ModDate", "");
                     if (strDate != "")
                     {
-                        modDate = PDFDate.ConvertFromPDFDate(strDate);
+                        modDate = CommonMethods.ParsePdfDate(strDate);
                     }
                 }
                 return modDate;
             }
             set
             {
-                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetItemAsDictionary("/Params");
+                PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);
                 if (pdfParamsDict == null)
                 {
                     pdfParamsDict = new PDFDictionary();
-                    m_efObject.Dictionary.SetItem("/Params", pdfParamsDict);
+                    m_efObject.Dictionary.SetDictionary("/Params", pdfParamsDict);
                 }
-                pdfParamsDict.SetTextStringItem("/ModDate", value);
+                pdfParamsDict.SetDate("/ModDate", value);
             }
         }
     }

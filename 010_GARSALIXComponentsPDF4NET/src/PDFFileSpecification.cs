@@ -20,7 +20,7 @@ namespace GARSALIX.Components.PDF4NET
         {
             // Only newly created specifications get /Type; a wrapped existing object is left
             // unchanged.
-            m_fileSpecificationObject.Dictionary.SetNameItem("/Type", "/Filespec");
+            m_fileSpecificationObject.Dictionary.SetName("/Type", "/Filespec");
         }
 
         internal PDFFileSpecification(PDFCosObject fileSpecificationObject)
@@ -40,11 +40,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_fileSpecificationObject.Dictionary.GetItemAsString("/F", "");
+                return m_fileSpecificationObject.Dictionary.GetString("/F", "");
             }
             set
             {
-                m_fileSpecificationObject.Dictionary.SetTextStringItem("/F", value);
+                m_fileSpecificationObject.Dictionary.SetString("/F", value);
             }
         }
 
@@ -61,18 +61,18 @@ namespace GARSALIX.Components.PDF4NET
                 m_embeddedFile = value;
                 if (m_embeddedFile != null)
                 {
-                    PDFDictionary efDict = m_fileSpecificationObject.Dictionary.GetItemAsDictionary("/EF");
+                    PDFDictionary efDict = m_fileSpecificationObject.Dictionary.GetDictionary("/EF", null);
                     if (efDict == null)
                     {
                         efDict = new PDFDictionary();
-                        m_fileSpecificationObject.Dictionary.SetItem("/EF", efDict);
+                        m_fileSpecificationObject.Dictionary.SetDictionary("/EF", efDict);
                     }
-                    efDict.SetItem("/F", m_embeddedFile.EmbeddedFileObject);
+                    efDict.SetCosObject("/F", m_embeddedFile.EmbeddedFileObject);
                 }
                 else
                 {
                     // Setting null removes the whole /EF dictionary, not just its /F entry.
-                    m_fileSpecificationObject.Dictionary.RemoveItem("/EF");
+                    m_fileSpecificationObject.Dictionary.Remove("/EF");
                 }
             }
         }

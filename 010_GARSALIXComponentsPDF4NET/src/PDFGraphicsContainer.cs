@@ -43,7 +43,7 @@ namespace GARSALIX.Components.PDF4NET
 					string[] keys = xObjs.Keys;
 					foreach (string k in keys)
 					{
-						xo = xObjs.GetObject(k, null);
+						xo = xObjs.GetCosObject(k, null);
 
 						n0 = xo.Dictionary.GetString("/Name", "");
 						n1 = img.Dictionary.GetString("/Name", "");
@@ -60,13 +60,13 @@ namespace GARSALIX.Components.PDF4NET
 							t0 = xo.Dictionary.GetString("/Subtype", "");
 							s0 = xo.Dictionary.GetString("/Src", "");
 
-						m0 = (xo.Dictionary.Get("/Mask") != null);
-						m1 = (xo.Dictionary.Get("/SMask") != null);
+						m0 = (xo.Dictionary.GetObject("/Mask") != null);
+						m1 = (xo.Dictionary.GetObject("/SMask") != null);
 
 						s1 = img.Dictionary.GetString("/Src", "");
 
-						h1 = (img.Dictionary.Get("/Mask") != null);
-						h0 = (img.Dictionary.Get("/SMask") != null);
+						h1 = (img.Dictionary.GetObject("/Mask") != null);
+						h0 = (img.Dictionary.GetObject("/SMask") != null);
 
 						if (t0 == "/Image" && (s0 == s1))
 						{
@@ -101,7 +101,7 @@ namespace GARSALIX.Components.PDF4NET
 
 				foreach (string k in keys)
 				{
-					PDFCosObject fo = fonts.GetObject(k, null);
+					PDFCosObject fo = fonts.GetCosObject(k, null);
 
 					var fontSubType = fo.Dictionary.GetString("/Subtype", "");
 					var newSubType = font.Dictionary.GetString("/Subtype", "");
@@ -140,7 +140,7 @@ namespace GARSALIX.Components.PDF4NET
 			if (resources == null)
 			{
 				resources = new PDFDictionary();
-				this.RawGraphicsContainer.Dictionary.SetValue("/Resources", resources);
+				this.RawGraphicsContainer.Dictionary.SetDictionary("/Resources", resources);
 			}
 
 			PDFObject result = null;
@@ -152,10 +152,10 @@ namespace GARSALIX.Components.PDF4NET
 				if (csDictionary == null)
 				{
 					csDictionary = new PDFDictionary();
-					resources.SetValue("/ColorSpace", csDictionary);
+					resources.SetDictionary("/ColorSpace", csDictionary);
 				}
 
-				if (csDictionary.Get(colorSpace.Name) != null)
+				if (csDictionary.GetObject(colorSpace.Name) != null)
 					return colorSpace.RawColorSpace;
 
 				//	Now scan the existing color space arrays to see if we have a logical match
@@ -176,7 +176,7 @@ namespace GARSALIX.Components.PDF4NET
 				}
 
 				if (csName == null)
-					csDictionary.SetValue(colorSpace.Name, colorSpace.RawColorSpace);
+					csDictionary.SetObject(colorSpace.Name, colorSpace.RawColorSpace);
 			}
 			else
 			{
@@ -185,16 +185,16 @@ namespace GARSALIX.Components.PDF4NET
 				if (patternDictionary == null)
 				{
 					patternDictionary = new PDFDictionary();
-					resources.SetValue("/Pattern", patternDictionary);
+					resources.SetDictionary("/Pattern", patternDictionary);
 				}
 
 				//	If the pattern already exists on the page resources then do not process it any further.
-				if (patternDictionary.Get(colorSpace.Name) != null)
+				if (patternDictionary.GetObject(colorSpace.Name) != null)
 					return colorSpace.RawColorSpace;
 
 				// Patterns are registered under the pattern's own name, while the existence check
 				// uses the colour space name.
-				patternDictionary.SetValue(((PDFPatternColorSpace)colorSpace).Pattern.Name, colorSpace.RawColorSpace);
+				patternDictionary.SetObject(((PDFPatternColorSpace)colorSpace).Pattern.Name, colorSpace.RawColorSpace);
 			}
 
 			return result;
@@ -213,9 +213,9 @@ namespace GARSALIX.Components.PDF4NET
 					{
 						// A graphic state is reused only by an exact /Name key in /ExtGState; its
 						// contents are not compared.
-						if (gss.Get(n) != null)
+						if (gss.GetObject(n) != null)
 						{
-							result = gss.GetObject(n, null);
+							result = gss.GetCosObject(n, null);
 						}
 					}
 				}
@@ -224,5 +224,46 @@ namespace GARSALIX.Components.PDF4NET
 			return result;
 		}
 
+
+		/// <summary>
+		/// Finds in a resource category an object equal to resourceKey; gives resourceKey itself
+		/// when there is none.
+		/// </summary>
+		internal virtual PDFCosObject FindResource(PDFDictionary resourceCategory, PDFCosObject resourceKey)
+		{
+			if (resourceCategory != null)
+				foreach (string key in resourceCategory.Keys)
+				{
+					PDFCosObject resource = resourceCategory.GetCosObject(key, null);
+					if (resource != null && (resource == resourceKey || resource.IsLogicalMatch(resourceKey)))
+						return resource;
+				}
+			return resourceKey;
+		}
+
+		/// <summary>
+		/// Finds in a resource category an object with the same /Name as resourceKey; gives
+		/// resourceKey itself when there is none.
+		/// </summary>
+		internal virtual PDFCosObject FindNamedResource(PDFDictionary resourceCategory, PDFCosObject resourceKey)
+		{
+			string name = resourceKey.Dictionary.GetString("/Name", "");
+			if (resourceCategory != null && name != "")
+				foreach (string key in resourceCategory.Keys)
+				{
+					PDFCosObject resource = resourceCategory.GetCosObject(key, null);
+					if (resource != null && resource.Dictionary.GetString("/Name", "") == name)
+						return resource;
+				}
+			return resourceKey;
+		}
+
+		/// <summary>
+		/// Maps a rectangle given from the top-left corner to PDF space [llx lly urx ury].
+		/// </summary>
+		internal virtual double[] TransformPoint(double x, double y, double width, double height)
+		{
+			return new double[] { x, y, x + width, y + height };
+		}
 	}
 }

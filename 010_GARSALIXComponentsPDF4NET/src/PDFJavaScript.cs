@@ -24,8 +24,8 @@ namespace GARSALIX.Components.PDF4NET
         {
             PDFCosObject javaScriptStreamObject = new PDFCosObject();
             m_jsObject = new PDFCosObject();
-            m_jsObject.Dictionary.SetNameItem("/S", "/JavaScript");
-            m_jsObject.Dictionary.SetItem("/JS", javaScriptStreamObject);
+            m_jsObject.Dictionary.SetName("/S", "/JavaScript");
+            m_jsObject.Dictionary.SetCosObject("/JS", javaScriptStreamObject);
         }
 
         /// <summary>
@@ -43,11 +43,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             // The parameterless constructor has already built a fresh action; only /JS is taken
             // over from the source object.
-            PDFObject javaScriptItem = javaScriptObject.Dictionary.GetItem("/JS");
+            PDFObject javaScriptItem = javaScriptObject.Dictionary.GetObject("/JS");
             if (javaScriptItem == null)
             {
                 javaScriptItem = new PDFCosObject();
-                m_jsObject.Dictionary.SetItem("/JS", javaScriptItem);
+                m_jsObject.Dictionary.SetObject("/JS", javaScriptItem);
             }
             else
             {
@@ -57,14 +57,14 @@ namespace GARSALIX.Components.PDF4NET
                     // A script stored as a string is moved into a new stream so reading and
                     // writing always go through a stream.
                     javaScriptItem = new PDFCosObject();
-                    m_jsObject.Dictionary.SetItem("/JS", javaScriptItem);
+                    m_jsObject.Dictionary.SetObject("/JS", javaScriptItem);
                     this.Script = jsString.Value;
                 }
                 else
                 {
                     // An existing stream is shared with the source object, so changes to Script
                     // write into it.
-                    m_jsObject.Dictionary.SetItem("/JS", javaScriptItem);
+                    m_jsObject.Dictionary.SetObject("/JS", javaScriptItem);
                 }
             }
         }
@@ -85,9 +85,9 @@ namespace GARSALIX.Components.PDF4NET
             get
             {
                 string jsStr = "";
-                PDFCosObject jsItem = m_jsObject.Dictionary.GetItemAsCosObject("/JS");
+                PDFCosObject jsItem = m_jsObject.Dictionary.GetCosObject("/JS", null);
                 // Throws if /JS is not a cos object, which the constructors never allow.
-                jsStr = PDFStringUtils.ParseString(jsItem.DecodedStream);
+                jsStr = CommonMethods.DecodePdfString(jsItem.DecodedStream);
                 return jsStr;
             }
             set
@@ -100,13 +100,13 @@ namespace GARSALIX.Components.PDF4NET
                 //javaScriptcontained in the PDF string object is encoded using 
                 //UTF-16BE, 
                 byte[] jsBytes = System.Text.Encoding.BigEndianUnicode.GetBytes("\uFEFF" + value);
-                PDFCosObject jsItem = m_jsObject.Dictionary.GetItemAsCosObject("/JS");
+                PDFCosObject jsItem = m_jsObject.Dictionary.GetCosObject("/JS", null);
                 if (jsBytes.Length > 32)
                 {
-                    jsBytes = PDFCodecUtils.FlateEncode(jsBytes);
+                    jsBytes = pdf4net_symbol04.pdf4net_symbol05(jsBytes);
                     // A shorter script written after a longer one keeps the /Filter set earlier
                     // while its stream is uncompressed.
-                    jsItem.Dictionary.SetNameItem("/Filter", "/FlateDecode");
+                    jsItem.Dictionary.SetName("/Filter", "/FlateDecode");
                 }
                 jsItem.Stream = jsBytes;
             }

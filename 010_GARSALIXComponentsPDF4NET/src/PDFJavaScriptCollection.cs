@@ -22,10 +22,10 @@ namespace GARSALIX.Components.PDF4NET
         internal PDFJavaScriptCollection(PDFCosObject catalogObject)
             : base(null)
         {
-            PDFDictionary namesDictionary = catalogObject.Dictionary.GetItemAsDictionary("/Names");
+            PDFDictionary namesDictionary = catalogObject.Dictionary.GetDictionary("/Names", null);
             if (namesDictionary != null)
             {
-                PDFDictionary jsDict = namesDictionary.GetItemAsDictionary("/JavaScript");
+                PDFDictionary jsDict = namesDictionary.GetDictionary("/JavaScript", null);
                 if (jsDict != null)
                 {
                     m_jsArray = GetJSArray(jsDict);
@@ -37,7 +37,7 @@ namespace GARSALIX.Components.PDF4NET
             }
             for (int start = 0; start < m_jsArray.Length; start += 2)
             {
-                PDFCosObject jsObject = m_jsArray.GetItemAsCosObject(start + 1);
+                PDFCosObject jsObject = m_jsArray.GetCosObject(start + 1);
                 PDFJavaScript javaScript = new PDFJavaScript(jsObject);
                 // Base insert is used so loaded entries do not get a second generated name.
                 base.InsertItem(start / 2, javaScript);
@@ -75,7 +75,7 @@ namespace GARSALIX.Components.PDF4NET
                 {
                     continue;
                 }
-                PDFArray names = node.GetItemAsArray("/Names");
+                PDFArray names = node.GetArray("/Names", null);
                 if (names != null)
                 {
                     // An odd trailing entry with no value is ignored because of the integer
@@ -83,12 +83,12 @@ namespace GARSALIX.Components.PDF4NET
                     int count = names.Length / 2;
                     for (int i = 0; i < count; i++)
                     {
-                        string name = names.GetItemAsString(2 * i);
-                        PDFCosObject jsObject = names.GetItemAsCosObject(2 * i + 1);
+                        string name = names.GetString(2 * i);
+                        PDFCosObject jsObject = names.GetCosObject(2 * i + 1);
                         // A value stored as a direct dictionary is wrapped into a cos object.
                         if (jsObject == null)
                         {
-                            PDFDictionary jsDict = names.GetItemAsDictionary(2 * i + 1);
+                            PDFDictionary jsDict = names.GetDictionary(2 * i + 1);
                             if (jsDict != null)
                             {
                                 jsObject = new PDFCosObject(jsDict);
@@ -101,13 +101,13 @@ namespace GARSALIX.Components.PDF4NET
                         }
                     }
                 }
-                PDFArray kids = node.GetItemAsArray("/Kids");
+                PDFArray kids = node.GetArray("/Kids", null);
                 if (kids != null)
                 {
                     // Reverse pushing keeps the kids in their original order when they are popped.
                     for (int i = kids.Length - 1; i >= 0; i--)
                     {
-                        PDFDictionary kidsDict = kids.GetItemAsDictionary(i);
+                        PDFDictionary kidsDict = kids.GetDictionary(i);
                         pending.Push(kidsDict);
                     }
                 }

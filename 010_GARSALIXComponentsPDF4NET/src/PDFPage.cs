@@ -59,7 +59,7 @@ namespace GARSALIX.Components.PDF4NET
 			// come from the crop box or the media box.
 			InitializePageBoxes(this.RawGraphicsContainer);
 			PDFArray contents = null;
-			if (this.RawGraphicsContainer.Dictionary.GetElement("/Contents") == null)
+			if (this.RawGraphicsContainer.Dictionary.GetObject("/Contents") == null)
 			{
 				contents = new PDFArray();
 				this.RawGraphicsContainer.Dictionary.SetArray("/Contents", contents);
@@ -72,7 +72,7 @@ namespace GARSALIX.Components.PDF4NET
 			if (contents == null)
 			{
 				contents = new PDFArray();
-				PDFCosObject temp = RawGraphicsContainer.Dictionary.GetElement("/Contents", null);
+				PDFCosObject temp = RawGraphicsContainer.Dictionary.GetCosObject("/Contents", null);
 				if (temp != null)
 				{
 					contents.Add(temp);
@@ -108,7 +108,7 @@ namespace GARSALIX.Components.PDF4NET
 			m_annotations = new PDFAnnotationCollection(this);
 			// The dictionary is marked as not yet initialized once the page setup has finished
 			// editing it.
-			rawPage.Dictionary.SetInitialized(false);
+			rawPage.Dictionary.SetModified(false);
 		}
 
 		/// <summary>
@@ -253,7 +253,7 @@ namespace GARSALIX.Components.PDF4NET
 				// Null removes /CropBox, so the canvas falls back to the media box.
 				if (value == null)
 				{
-					RawGraphicsContainer.Dictionary.RemoveElement("/CropBox");
+					RawGraphicsContainer.Dictionary.Remove("/CropBox");
 					m_cropBox = value;
 				}
 				else if (m_cropBox != value)
@@ -280,7 +280,7 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				if (value == null)
 				{
-					RawGraphicsContainer.Dictionary.RemoveElement("/ArtBox");
+					RawGraphicsContainer.Dictionary.Remove("/ArtBox");
 					m_artBox = value;
 				}
 				else if (m_artBox != value)
@@ -305,7 +305,7 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				if (value == null)
 				{
-					RawGraphicsContainer.Dictionary.RemoveElement("/TrimBox");
+					RawGraphicsContainer.Dictionary.Remove("/TrimBox");
 					m_trimBox = value;
 				}
 				else if (m_trimBox != value)
@@ -330,7 +330,7 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				if (value == null)
 				{
-					RawGraphicsContainer.Dictionary.RemoveElement("/BleedBox");
+					RawGraphicsContainer.Dictionary.Remove("/BleedBox");
 					m_bleedBox = value;
 				}
 				else if (m_bleedBox != value)
@@ -644,9 +644,9 @@ namespace GARSALIX.Components.PDF4NET
 				if (actions == null)
 				{
 					actions = new PDFDictionary();
-					Dictionary.SetElement("/AA", actions);
+					Dictionary.SetDictionary("/AA", actions);
 				}
-				actions.SetElement(actionKey, action.Dictionary);
+				actions.SetDictionary(actionKey, action.Dictionary);
 			}
 			else
 			{
@@ -654,9 +654,9 @@ namespace GARSALIX.Components.PDF4NET
 				PDFDictionary actions = Dictionary.GetDictionary("/AA", null);
 				if (actions != null)
 				{
-					actions.RemoveElement(actionKey);
+					actions.Remove(actionKey);
 					if (actions.Count == 0)
-						Dictionary.RemoveElement("/AA");
+						Dictionary.Remove("/AA");
 				}
 			}
 		}
@@ -667,7 +667,7 @@ namespace GARSALIX.Components.PDF4NET
 			// here.
 			PDFDictionary resources = Dictionary.GetDictionary("/Resources", null);
 			if (resources != null)
-				PageUtilities.UpdateResources(resources);
+				PdfLayout.PageGeometry.SubsetFonts(resources);
 			for (int i = 0; i < m_annotations.Count; i++)
 				m_annotations[i].PrepareForSaving();
 		}
@@ -729,13 +729,13 @@ namespace GARSALIX.Components.PDF4NET
 			if (resources == null)
 			{
 				resources = new PDFDictionary();
-				Dictionary.SetElement("/Resources", resources);
+				Dictionary.SetDictionary("/Resources", resources);
 			}
 			PDFDictionary pageFonts = resources.GetDictionary("/Font", null);
 			if (pageFonts == null)
 			{
 				pageFonts = new PDFDictionary();
-				resources.SetElement("/Font", pageFonts);
+				resources.SetDictionary("/Font", pageFonts);
 			}
 			// A new Helvetica font is registered as /Helv in every case, replacing any entry with
 			// that name, because the text stream uses /Helv.
@@ -744,7 +744,7 @@ namespace GARSALIX.Components.PDF4NET
 			helveticaFont.Dictionary.SetName("/Subtype", "/Type1");
 			helveticaFont.Dictionary.SetName("/Encoding", "/WinAnsiEncoding");
 			helveticaFont.Dictionary.SetName("/BaseFont", "/Helvetica");
-			pageFonts.SetElement("/Helv", helveticaFont);
+			pageFonts.SetCosObject("/Helv", helveticaFont);
 		}
 		internal override PDFCosObject FindResource(PDFDictionary resourceCategory, PDFCosObject resourceKey)
 		{
@@ -798,7 +798,7 @@ namespace GARSALIX.Components.PDF4NET
 		internal override double[] TransformPoint(double x, double y, double width, double height)
 		{
             DisplayRectangle rect = new DisplayRectangle(x, y, width, height);
-            PDFRectangle r = PageUtilities.RotateRectangle(rect, this);
+            PDFRectangle r = PdfLayout.PageGeometry.ToPdfRectangle(rect, this);
             return r.ToArray();
 		}
 	}

@@ -17,7 +17,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			// The catalog's /Pages node is the root every page added here is parented to; a file
 			// without it cannot be edited, so construction fails early.
-			this.m_pages = document.File.Parser.DocumentCatalog.Dictionary.GetElement("/Pages", (PDFCosObject)null);
+			this.m_pages = document.File.Parser.DocumentCatalog.Dictionary.GetCosObject("/Pages", (PDFCosObject)null);
 			if (this.m_pages == null)
 				throw new ArgumentException("Invalid PDF file. The file has no pages.");
 			// A /Pages node without /Kids gets an empty array and a zero /Count, so the insert and
@@ -50,7 +50,7 @@ namespace GARSALIX.Components.PDF4NET
 			if (kids.IndexOf(newItem.RawPage) == -1)
 			{
 				kids.Insert(index, newItem.RawPage);
-				newItem.RawGraphicsContainer.Dictionary.SetElement("/Parent", m_pages);
+				newItem.RawGraphicsContainer.Dictionary.SetCosObject("/Parent", m_pages);
 				// /Count always follows the length of /Kids after each change.
 				m_pages.Dictionary.SetInteger("/Count", kids.Length);
 				newItem.Document = this.Parent;
@@ -64,7 +64,7 @@ namespace GARSALIX.Components.PDF4NET
 			base.SetItem(index, newItem);
 			PDFArray kids = m_pages.Dictionary.GetArray("/Kids", null);
 			kids[index] = newItem.RawPage;
-			newItem.RawGraphicsContainer.Dictionary.SetElement("/Parent", m_pages);
+			newItem.RawGraphicsContainer.Dictionary.SetCosObject("/Parent", m_pages);
 			m_pages.Dictionary.SetInteger("/Count", kids.Length);
 			newItem.Document = this.Parent;
 		}
@@ -85,8 +85,8 @@ namespace GARSALIX.Components.PDF4NET
 			PDFArray kids = m_pages.Dictionary.GetArray("/Kids", null);
 			// /Kids still holds the page at this index, so its /Parent link is cut before the
 			// array entry is removed.
-			PDFCosObject pageDictionary = kids.GetElement(index) as PDFCosObject;
-			pageDictionary.Dictionary.RemoveElement("/Parent");
+			PDFCosObject pageDictionary = kids.GetItem(index) as PDFCosObject;
+			pageDictionary.Dictionary.Remove("/Parent");
 			kids.RemoveAt(index);
 			m_pages.Dictionary.SetInteger("/Count", kids.Length);
 		}

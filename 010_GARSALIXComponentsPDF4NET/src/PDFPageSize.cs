@@ -43,6 +43,11 @@ namespace GARSALIX.Components.PDF4NET
 
 		Quarto,
 
-		Size10x14
+		Size10x14,
+
+		/// <summary>
+		/// A size set by the user.
+		/// </summary>
+		User
     }
 }

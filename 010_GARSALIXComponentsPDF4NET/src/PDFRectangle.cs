@@ -76,7 +76,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			get
 			{
-				return this.rectangle.GetNumber(0);
+				return this.rectangle.GetDouble(0);
 			}
 			set
 			{
@@ -90,7 +90,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			get
 			{
-				return this.rectangle.GetNumber(1);
+				return this.rectangle.GetDouble(1);
 			}
 			set
 			{
@@ -104,7 +104,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			get
 			{
-				return this.rectangle.GetNumber(2);
+				return this.rectangle.GetDouble(2);
 			}
 			set
 			{
@@ -118,7 +118,7 @@ namespace GARSALIX.Components.PDF4NET
 		{
 			get
 			{
-				return this.rectangle.GetNumber(3);
+				return this.rectangle.GetDouble(3);
 			}
 			set
 			{
@@ -172,7 +172,7 @@ namespace GARSALIX.Components.PDF4NET
 
 		internal double[] ToArray()
 		{
-			return this.rectangle.ToArray();
+			return this.rectangle.ToDoubleArray();
 		}
 
 		/// <summary>

@@ -16,6 +16,11 @@ namespace GARSALIX.Components.PDF4NET
 
 		Rotate180Degrees = 180,
 
-		Rotate270Degrees = 270
+		Rotate270Degrees = 270,
+
+		/// <summary>
+		/// No rotation is given; the page rotation applies.
+		/// </summary>
+		NotSpecified = -1
 	}
 }

@@ -45,12 +45,12 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/HideToolbar", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/HideToolbar", false);
             }
             set
             {
                 // Setting false still writes an explicit false entry instead of removing the key.
-                m_viewerPreferencesDictionary.SetItem("/HideToolbar", value);
+                m_viewerPreferencesDictionary.SetBoolean("/HideToolbar", value);
             }
         }
 
@@ -61,11 +61,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/HideMenubar", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/HideMenubar", false);
             }
             set
             {
-                m_viewerPreferencesDictionary.SetItem("/HideMenubar", value);
+                m_viewerPreferencesDictionary.SetBoolean("/HideMenubar", value);
             }
         }
 
@@ -76,11 +76,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/HideWindowUI", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/HideWindowUI", false);
             }
             set
             {
-                m_viewerPreferencesDictionary.SetItem("/HideWindowUI", value);
+                m_viewerPreferencesDictionary.SetBoolean("/HideWindowUI", value);
             }
         }
 
@@ -91,11 +91,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/FitWindow", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/FitWindow", false);
             }
             set
             {
-                m_viewerPreferencesDictionary.SetItem("/FitWindow", value);
+                m_viewerPreferencesDictionary.SetBoolean("/FitWindow", value);
             }
         }
 
@@ -106,11 +106,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/CenterWindow", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/CenterWindow", false);
             }
             set
             {
-                m_viewerPreferencesDictionary.SetItem("/CenterWindow", value);
+                m_viewerPreferencesDictionary.SetBoolean("/CenterWindow", value);
             }
         }
 
@@ -122,11 +122,11 @@ namespace GARSALIX.Components.PDF4NET
         {
             get
             {
-                return m_viewerPreferencesDictionary.GetItemAsBool("/DisplayDocTitle", false);
+                return m_viewerPreferencesDictionary.GetBoolean("/DisplayDocTitle", false);
             }
             set
             {
-                m_viewerPreferencesDictionary.SetItem("/DisplayDocTitle", value);
+                m_viewerPreferencesDictionary.SetBoolean("/DisplayDocTitle", value);
             }
         }
 
@@ -142,7 +142,7 @@ namespace GARSALIX.Components.PDF4NET
                 {
                     // The leading slash is removed before parsing; any unknown or malformed value
                     // falls back to UseNone because all errors are swallowed.
-                    string pageModeName = m_viewerPreferencesDictionary.GetItemAsString("/NonFullScreenPageMode", "/UseNone").Substring(1);
+                    string pageModeName = m_viewerPreferencesDictionary.GetString("/NonFullScreenPageMode", "/UseNone").Substring(1);
                     nonFullScreenPageMode = (PDFDisplayMode)Enum.Parse(typeof(PDFDisplayMode), pageModeName, true);
                 }
                 catch { }
@@ -154,7 +154,7 @@ namespace GARSALIX.Components.PDF4NET
                 // dictionary without the key adds nothing.
                 if (this.NonFullScreenPageMode != value)
                 {
-                    m_viewerPreferencesDictionary.SetNameItem("/NonFullScreenPageMode", "/" + value.ToString());
+                    m_viewerPreferencesDictionary.SetName("/NonFullScreenPageMode", "/" + value.ToString());
                 }
             }
         }
@@ -172,7 +172,7 @@ namespace GARSALIX.Components.PDF4NET
                 {
                     // A missing entry reads as AppDefault; unknown values also fall back to it
                     // because parse errors are swallowed.
-                    string printScalingName = m_viewerPreferencesDictionary.GetItemAsString("/PrintScaling", "/AppDefault").Substring(1);
+                    string printScalingName = m_viewerPreferencesDictionary.GetString("/PrintScaling", "/AppDefault").Substring(1);
                     scaling = (PDFPrintScaling)Enum.Parse(typeof(PDFPrintScaling), printScalingName, true);
                 }
                 catch { }
@@ -183,7 +183,7 @@ namespace GARSALIX.Components.PDF4NET
                 // Only a change is written, so an absent key stays absent when AppDefault is set.
                 if (this.PrintScaling != value)
                 {
-                    m_viewerPreferencesDictionary.SetNameItem("/PrintScaling", "/" + value.ToString());
+                    m_viewerPreferencesDictionary.SetName("/PrintScaling", "/" + value.ToString());
                 }
             }
         }

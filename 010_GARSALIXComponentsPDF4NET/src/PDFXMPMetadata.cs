@@ -80,14 +80,14 @@ namespace GARSALIX.Components.PDF4NET
         {
             // The packet header, the Dublin Core block, then each schema's content must be written
             // in this order so every rdf:Description stays inside rdf:RDF before the closing tags.
-            StringUtility.WriteString(stream, "<?xpacket begin=\"\" id=\"W5M0MpCehiHzreSzNTczkc9d\"?>\r\n<x:xmpmeta xmlns:x=\"adobe:ns:meta/\" x:xmptk=\"Adobe XMP Core 4.2.1-c041\">\r\n<rdf:RDF xmlns:rdf=\"http://www.w3.org/1999/02/22-rdf-syntax-ns#\" >\r\n");            
+            pdf4net_symbol04.pdf4net_symbol00(stream, "<?xpacket begin=\"\" id=\"W5M0MpCehiHzreSzNTczkc9d\"?>\r\n<x:xmpmeta xmlns:x=\"adobe:ns:meta/\" x:xmptk=\"Adobe XMP Core 4.2.1-c041\">\r\n<rdf:RDF xmlns:rdf=\"http://www.w3.org/1999/02/22-rdf-syntax-ns#\" >\r\n");            
             ApplyDublinCoreChanges(stream, doc);
-            StringUtility.WriteString(stream, "\r\n");
+            pdf4net_symbol04.pdf4net_symbol00(stream, "\r\n");
             for (int i = 0; i < schemas.Count; i++)
             {
-                schemas[i].WriteContent(stream);
+                schemas[i].SaveAsXMLMetadata(stream);
             }
-            StringUtility.WriteString(stream, "</rdf:RDF>\r\n</x:xmpmeta>\r\n<?xpacket end=\"w\"?>\r\n");
+            pdf4net_symbol04.pdf4net_symbol00(stream, "</rdf:RDF>\r\n</x:xmpmeta>\r\n<?xpacket end=\"w\"?>\r\n");
         }
 
         internal void ApplyChanges(PDFDocumentInformation info)
@@ -114,8 +114,8 @@ namespace GARSALIX.Components.PDF4NET
         {
             // These defaults apply only when the document has no information object; the modify
             // date is one second after the create date so the two never match.
-            string createDate = PDFDateUtility.PDFDateToXMPDate(DateTime.Now);
-            string modDate = PDFDateUtility.PDFDateToXMPDate(DateTime.Now.AddSeconds(1));
+            string createDate = CommonMethods.ToXmpDateString(DateTime.Now);
+            string modDate = CommonMethods.ToXmpDateString(DateTime.Now.AddSeconds(1));
 
             string author = "";
             string title = "";
@@ -133,8 +133,8 @@ namespace GARSALIX.Components.PDF4NET
                 keywords = doc.DocumentInformation.Keywords;
                 creator = doc.DocumentInformation.Creator;
                 producer = doc.DocumentInformation.Producer;
-                createDate = PDFDateUtility.PDFDateToXMPDate(doc.DocumentInformation.CreationDate);
-                modDate = PDFDateUtility.PDFDateToXMPDate(doc.DocumentInformation.ModDate);
+                createDate = CommonMethods.ToXmpDateString(doc.DocumentInformation.CreationDate);
+                modDate = CommonMethods.ToXmpDateString(doc.DocumentInformation.ModDate);
             }
 
             // The writer is flushed but not closed, because closing it would also close the

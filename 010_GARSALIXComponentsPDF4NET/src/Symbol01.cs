@@ -1,17 +1,6 @@
 namespace GARSALIX.Components.PDF4NET
 {
 	/// <summary>
-	/// Specifies the format for saving PDF document.
-	/// </summary>
-	public enum PDFDocumentSaveFormat
-	{
-		/// <summary>
-		/// Regular format.
-		/// </summary>
-		Regular,
-	}
-
-	/// <summary>
 	/// The PDFDocumentSaveOptions class.
 	/// </summary>
 	public class PDFDocumentSaveOptions

@@ -261,7 +261,7 @@ namespace GARSALIX.Components.PDF4NET
             try
             {
                 MemoryStream outStm = new MemoryStream();
-                global::pdf4net_symbol02.pdf4net_symbol02 zlibStm = new global::pdf4net_symbol02.pdf4net_symbol02(new MemoryStream(data));
+                IO.ZlibInputStream zlibStm = new IO.ZlibInputStream(new MemoryStream(data));
                 int num = 2048;
                 byte[] decompressedData = new byte[num];
                 while (true)
@@ -290,8 +290,8 @@ namespace GARSALIX.Components.PDF4NET
                 return null;
             }
 
-            global::pdf4net_symbol00.pdf4net_symbol03 decoder = new global::pdf4net_symbol00.pdf4net_symbol03();
-            return decoder.pdf4net_symbol00(data);
+            IO.LzwDecoder decoder = new IO.LzwDecoder();
+            return decoder.Decode(data);
         }
 
         internal static byte[] pdf4net_symbol00(byte[] data, string filter)
@@ -659,11 +659,11 @@ namespace GARSALIX.Components.PDF4NET
             }
 
             MemoryStream memStream = new MemoryStream();
-            global::pdf4net_symbol05.pdf4net_symbol01 encoder = new global::pdf4net_symbol05.pdf4net_symbol01(memStream, new global::pdf4net_symbol00.pdf4net_symbol07());
+            IO.ZlibOutputStream encoder = new IO.ZlibOutputStream(memStream);
 
             encoder.Write(data, 0, data.Length);
             encoder.Flush();
-            encoder.pdf4net_symbol00();
+            encoder.Finish();
 
             memStream.Seek(0, SeekOrigin.Begin);
             byte[] array = memStream.ToArray();
@@ -679,7 +679,7 @@ namespace GARSALIX.Components.PDF4NET
                 return b;
             }
 
-            return securityManager.bqo(b, index, offset);
+            return securityManager.EncryptData(b, index, offset);
         }
 
         internal static byte[] pdf4net_symbol01(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
@@ -691,7 +691,7 @@ namespace GARSALIX.Components.PDF4NET
                 return cosString;
             }
 
-            return securityManager.bqo(cosString, index, offset);
+            return securityManager.EncryptData(cosString, index, offset);
         }
 
         internal static byte[] pdf4net_symbol02(Security.PDFSecurityManager securityManager, int arrayIndex, int arrayOffset, byte[] arrayElement)
@@ -703,7 +703,7 @@ namespace GARSALIX.Components.PDF4NET
                 return arrayElement;
             }
 
-            return securityManager.pdf4net_symbol01(arrayElement, arrayIndex, arrayOffset);
+            return securityManager.DecryptData(arrayElement, arrayIndex, arrayOffset);
         }
 
         /// <summary>
@@ -718,21 +718,21 @@ namespace GARSALIX.Components.PDF4NET
         {
             byte[] data = pdf4net_symbol00(securityManager, index, offset, cosString);
 
-            return GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(data);
+            return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
         internal static string brb(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
             byte[] data = pdf4net_symbol01(securityManager, index, offset, cosString);
 
-            return GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(data);
+            return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
         internal static string brc(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
             byte[] data = pdf4net_symbol02(securityManager, index, offset, cosString);
 
-            return GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(data);
+            return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
         internal static string bqx(string text)
@@ -901,8 +901,8 @@ namespace GARSALIX.Components.PDF4NET
             StringBuilder sb = new StringBuilder();
             for (int i = 0; i < name.Length; i++)
             {
-                if ((Cos.pdf4net_symbol09.pdf4net_symbol01((byte)name[i])
-                    || Cos.pdf4net_symbol09.pdf4net_symbol00((byte)name[i])
+                if ((Cos.CosParser.IsDelimiter((byte)name[i])
+                    || Cos.CosParser.IsWhiteSpace((byte)name[i])
                     || (byte)name[i] > 0x7F || name[i] == '#'))
                 {
                     sb.AppendFormat(CultureInfo.InvariantCulture, "#{0:X2}", (byte)name[i]);
@@ -970,33 +970,33 @@ namespace GARSALIX.Components.PDF4NET
             return true;
         }
 
-        internal static global::pdf4net_symbol00.pdf4net_symbol00 bqy(string text)
+        internal static Languages bqy(string text)
         {
             // Default encoding
-            global::pdf4net_symbol00.pdf4net_symbol00 encoding = global::pdf4net_symbol00.pdf4net_symbol00.WesternAnsi;
+            Languages encoding = Languages.WesternAnsi;
 
             for (int i = 0; i < text.Length; i++)
             {
-                if (text[i] > 255 && encoding == global::pdf4net_symbol00.pdf4net_symbol00.WesternAnsi)
+                if (text[i] > 255 && encoding == Languages.WesternAnsi)
                 {
-                    encoding = global::pdf4net_symbol00.pdf4net_symbol00.WesternUnicode;
+                    encoding = Languages.WesternUnicode;
                 }
 
                 if ((text[i] >= 0x1100 && text[i] <= 0x11FF)
                     || (text[i] >= 0x3130 && text[i] <= 0x318F)
                     || (text[i] >= 0xAC00 && text[i] <= 0xD7A3))
                 {
-                    encoding = global::pdf4net_symbol00.pdf4net_symbol00.Korean;
+                    encoding = Languages.Korean;
                     break;
                 }
                 else if (text[i] >= 0x3400 && text[i] <= 0x9FFF)
                 {
-                    encoding = global::pdf4net_symbol00.pdf4net_symbol00.Chinese;
+                    encoding = Languages.Chinese;
                 }
 
                 if (text[i] >= 0x3040 && text[i] <= 0x30FF)
                 {
-                    encoding = global::pdf4net_symbol00.pdf4net_symbol00.Japanese;
+                    encoding = Languages.Japanese;
                     break;
                 }
             }

@@ -37,12 +37,12 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			// the loaded dictionary already holds.
 			m_annotation = new PDFCosObject();
 			RawAnnotation.SetName("/Type", "/Annot");
-			RawAnnotation.SetValue("/F", (int)PDFAnnotationFlags.Print);
-			RawAnnotation.SetValue("/M", DateTime.Now);
-			RawAnnotation.SetValue("/NM", Guid.NewGuid().ToString("D"));
+			RawAnnotation.SetInteger("/F", (int)PDFAnnotationFlags.Print);
+			RawAnnotation.SetDate("/M", DateTime.Now);
+			RawAnnotation.SetString("/NM", Guid.NewGuid().ToString("D"));
 			// Starts as an empty rectangle so that PDFRectangle never returns null before the
 			// caller sets bounds.
-			RawAnnotation.SetValue("/Rect", new PDFArray(new double[] { 0, 0, 0, 0 }));
+			RawAnnotation.SetArray("/Rect", new PDFArray(new double[] { 0, 0, 0, 0 }));
 			this.annotationType = PDFAnnotationType.Unknown;
 			this.CreationDate = DateTime.Now;
 		}
@@ -133,7 +133,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 
 				// Setting MouseUp also drops any /A action, so only the /AA entry under /U is left
 				// for the mouse-up trigger.
-				RawAnnotation.RemoveValue("/A");
+				RawAnnotation.Remove("/A");
 			}
 		}
 
@@ -209,7 +209,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			{
 				// A stored -90 is read as 270. Any other value is cast to the enum as it is, so it
 				// must match one of the enum values.
-				var iRot = this.RawAnnotation.GetInt("/Rotate", 0);
+				var iRot = this.RawAnnotation.GetInteger("/Rotate", 0);
 				if (iRot == -90)
 					return PDFRotationMode.Rotate270Degrees;
 
@@ -219,7 +219,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			{
 				if (value != this.Rotation)
 				{
-					this.RawAnnotation.SetValue("/Rotate", (int)value);
+					this.RawAnnotation.SetInteger("/Rotate", (int)value);
 					if (this.appearance != null)
 						this.appearance.Rotation = value;
 					// The appearance is rebuilt after every real rotation change, because
@@ -235,7 +235,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			set
 			{
 				if (value != this.Contents)
-					RawAnnotation.SetValue("/Contents", value);
+					RawAnnotation.SetString("/Contents", value);
 			}
 		}
 
@@ -244,12 +244,12 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			get
 			{
 				var d = RawAnnotation.GetString("/CreationDate", "");
-				return PDFDate.Date(d);
+				return CommonMethods.ParsePdfDate(d);
 			}
 			set
 			{
 				if (value != this.CreationDate)
-					RawAnnotation.SetValue("/CreationDate", value);
+					RawAnnotation.SetDate("/CreationDate", value);
 			}
 		}
 
@@ -258,12 +258,12 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			get
 			{
 				var d = RawAnnotation.GetString("/M", "");
-				return PDFDate.Date(d);
+				return CommonMethods.ParsePdfDate(d);
 			}
 			set
 			{
 				if (value != this.ModifiedDate)
-					RawAnnotation.SetValue("/M", value);
+					RawAnnotation.SetDate("/M", value);
 			}
 		}
 
@@ -272,11 +272,11 @@ namespace GARSALIX.Components.PDF4NET.Annotations
         /// </summary>
 		public PDFAnnotationFlags Flags
 		{
-			get { return (PDFAnnotationFlags)RawAnnotation.GetInt("/F", 0); }
+			get { return (PDFAnnotationFlags)RawAnnotation.GetInteger("/F", 0); }
 			set
 			{
 				if (value != this.Flags)
-					RawAnnotation.SetValue("/F", (int)value);
+					RawAnnotation.SetInteger("/F", (int)value);
 			}
 		}
 
@@ -285,7 +285,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
             get
             {
                 var cArray = RawAnnotation.GetArray("/C", null);
-                return PDFDeviceColor.Create(cArray);
+                return PDFDeviceColor.FromColorComponents(cArray);
             }
 			set
 			{
@@ -295,12 +295,12 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 				{
 					if (value != null)
 					{
-						var c = value.ColorArray();
-						this.RawAnnotation.SetValue("/C", new PDFArray(c));
+						var c = value.ToColorComponents();
+						this.RawAnnotation.SetArray("/C", new PDFArray(c));
 					}
 					else
 					{
-						this.RawAnnotation.RemoveValue("/C");
+						this.RawAnnotation.Remove("/C");
 					}
                     // A colour change regenerates the standard appearance. A custom appearance is
                     // kept, because InitializeAppearance leaves it alone.
@@ -341,7 +341,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 					value.LLY = value.URY;
 					value.URY = tmp;
 				}
-				RawAnnotation.SetValue("/Rect", value.RawRectangle);
+				RawAnnotation.SetArray("/Rect", value.RawRectangle);
 				// The new size is read back from /Rect. The old-size parameters of SetSize receive
 				// the new width and height.
 				this.SetSize(this.PDFRectangle.Width, this.PDFRectangle.Height);
@@ -374,13 +374,13 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			{
 				if (this.page == null)
 					return rectangle;
-				return this.PDFRectangle.ToDisplayRectangle(this.Page);
+				return PdfLayout.PageGeometry.ToDisplayRectangle(this.PDFRectangle, this.Page);
 			}
 			set
 			{
 				rectangle = value;
 				if (this.page != null)
-					this.PDFRectangle = value.ToPDFRectangle(this.page);
+					this.PDFRectangle = PdfLayout.PageGeometry.ToPdfRectangle(value, this.page);
 			}
 		}
 
@@ -397,14 +397,14 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 					{
 						var apDict = new PDFDictionary();
 						apDict.SetObject("/N", this.appearance.RawGraphicsContainer);
-						RawAnnotation.SetValue("/AP", apDict);
+						RawAnnotation.SetDictionary("/AP", apDict);
 						// An appearance set from outside is marked custom. InitializeAppearance
 						// then no longer replaces it.
 						this.isStandardAppearance = false;
 					}
 					else
 					{
-						RawAnnotation.RemoveValue("/AP");
+						RawAnnotation.Remove("/AP");
 					}
 				}
 			}
@@ -421,7 +421,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			if (apDict != null)
 			{
 				PDFDictionary dictN = null;
-				normalAP = apDict.GetObject("/N", null);
+				normalAP = apDict.GetCosObject("/N", null);
 				if (normalAP == null)
 				{
 					dictN = apDict.GetDictionary("/N", null);
@@ -433,7 +433,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 				var asName = RawAnnotation.GetString("/AS", "");
 				if (asName != "" && dictN != null)
 				{
-					normalAP = dictN.GetObject(asName, null);
+					normalAP = dictN.GetCosObject(asName, null);
 				}
 			}
 			return normalAP;
@@ -501,7 +501,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 				// Any /D (down) appearance is removed, so that a stale pressed-state stream does
 				// not survive a regenerated normal one.
 				if (apDict != null)
-					apDict.RemoveValue("/D");
+					apDict.Remove("/D");
 			}
 		}
 
@@ -521,7 +521,7 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			var ap = RawAnnotation.GetDictionary("/AP", null);
 			if (ap != null)
 			{
-				var n = ap.GetObject("/N", null);
+				var n = ap.GetCosObject("/N", null);
 				if (n != null)
 				{
 					this.appearance = new PDFAnnotationAppearance(n);
@@ -541,19 +541,19 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 				if (aa == null)
 				{
 					aa = new PDFDictionary();
-					RawAnnotation.SetValue("/AA", aa);
+					RawAnnotation.SetDictionary("/AA", aa);
 				}
-				aa.SetValue(key, action.Dictionary);
+				aa.SetDictionary(key, action.Dictionary);
 			}
 			else
 			{
 				var aa = RawAnnotation.GetDictionary("/AA", null);
 				if (aa != null)
 				{
-					aa.RemoveValue(key);
+					aa.Remove(key);
 					// An empty /AA dictionary is removed instead of being kept.
 					if (aa.Count == 0)
-						RawAnnotation.RemoveValue("/AA");
+						RawAnnotation.Remove("/AA");
 				}
 			}
 		}
@@ -601,6 +601,17 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			return a;
 		}
 
+
+		/// <summary>
+		/// Prepares the annotation for saving: a missing appearance gets the standard one, and the
+		/// appearance streams' resources are visited.
+		/// </summary>
+		internal virtual void PrepareForSaving()
+		{
+			if (this.Appearance == null)
+				this.InitializeAppearance();
+			this.VisitAppearanceStreams();
+		}
 
 		//	Scans the supplied appearance dictionary.
 		private void VisitAppearanceDictionary(PDFDictionary apDict)

@@ -9,18 +9,18 @@ namespace BlockCipherModes
 		private byte[] cbcV;
 		private byte[] cbcNextV;
 		private int blockSize;
-		private global::pdf4net_symbol04.pdf4net_symbol01 cipher;
+		private AesEngine cipher;
 	    private bool encrypting;
 
 	    public CbcBlockCipher() 
         {
-			cipher = new global::pdf4net_symbol04.pdf4net_symbol01();
-			blockSize = cipher.bqf();
+			cipher = new AesEngine();
+			blockSize = cipher.GetBlockSize();
 			iv = new byte[blockSize];
 			cbcV = new byte[blockSize];
 			cbcNextV = new byte[blockSize];
         }
-		public global::pdf4net_symbol04.pdf4net_symbol01 GetUnderlyingCipher()
+		public AesEngine GetUnderlyingCipher()
 		{
 			return cipher;
 		}
@@ -31,7 +31,7 @@ namespace BlockCipherModes
 
 			Reset();
 
-			cipher.pdf4net_symbol00(encrypting, key);
+			cipher.Init(encrypting, key);
         }
         public bool IsPartialBlockOkay 
 		{
@@ -42,7 +42,7 @@ namespace BlockCipherModes
         }
 		public int GetBlockSize()
 		{
-			return cipher.bqf();
+			return cipher.GetBlockSize();
 		}
 		public int ProcessBlock(byte[] input, int inOff, byte[] output, int outOff)
 		{
@@ -55,7 +55,7 @@ namespace BlockCipherModes
         public void Reset()
         {
             Array.Copy(iv, 0, cbcV, 0, iv.Length);
-            cipher.bqg();
+            cipher.Reset();
         }
         private int EncryptBlock(byte[] input, int inOff, byte[] output, int outOff)
         {
@@ -69,7 +69,7 @@ namespace BlockCipherModes
 				cbcV[i] ^= input[inOff + i];
 			}
 
-			int length = cipher.pdf4net_symbol00(cbcV, 0, output, outOff);
+			int length = cipher.ProcessBlock(cbcV, 0, output, outOff);
 
 			Array.Copy(output, outOff, cbcV, 0, cbcV.Length);
 
@@ -84,7 +84,7 @@ namespace BlockCipherModes
 
             Array.Copy(input, inOff, cbcNextV, 0, blockSize);
 
-			int length = cipher.pdf4net_symbol00(input, inOff, output, outOff);
+			int length = cipher.ProcessBlock(input, inOff, output, outOff);
 
 			for (int i = 0; i < blockSize; i++)
 			{

@@ -26,7 +26,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             get
             {
-                byte[] bKey = GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(key);
+                byte[] bKey = GARSALIX.Components.PDF4NET.CommonMethods.ToRawBytes(key);
                 if (ContainsKey(bKey))
                     return this[bKey];
                 else
@@ -34,7 +34,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             }
             set
             {
-                byte[] bKey = GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(key);
+                byte[] bKey = GARSALIX.Components.PDF4NET.CommonMethods.ToRawBytes(key);
                 this[bKey] = value;
             }
         }

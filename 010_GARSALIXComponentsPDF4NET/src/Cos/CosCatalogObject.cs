@@ -24,7 +24,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// next unassigned ID. For example, starting at 5 with two new child objects returns 7,
         /// assuming each child takes one ID.
         /// </summary>
-        internal override long pdf4net_symbol04(PDFDictionary dic, CosSaveSession sessions, long firstUnassignedObjID)
+        internal override long AssignDictionaryObjectIDs(PDFDictionary dic, CosSaveSession sessions, long firstUnassignedObjID)
         {
             string[] keys = dic.Keys;
             // IndexOf returns -1 when /Pages is absent, and 0 when it is already first. Neither
@@ -46,27 +46,27 @@ namespace GARSALIX.Components.PDF4NET.Cos
             //   dictionary and assign a unique object ID
             foreach (string key in keys)
             {
-                PDFCosObject chObj = dic.pdf4net_symbol01(key, (PDFCosObject)null);
+                PDFCosObject chObj = dic.GetCosObject(key, (PDFCosObject)null);
 
                 if (chObj != null)
                 {
-                    firstUnassignedObjID = chObj.pdf4net_symbol03(sessions, firstUnassignedObjID);
+                    firstUnassignedObjID = chObj.AssignObjectID(sessions, firstUnassignedObjID);
                 }
                 else
                 {
                     // object is not COS object butis a dictionary so may contain some 
                     //  COS object somewhere so lets search folder to be safe
-                    PDFDictionary chDic = dic.pdf4net_symbol01(key, (PDFDictionary)null);
+                    PDFDictionary chDic = dic.GetDictionary(key, (PDFDictionary)null);
 
                     if (chDic != null)
                     {
-                        firstUnassignedObjID = pdf4net_symbol04(chDic, sessions, firstUnassignedObjID);
+                        firstUnassignedObjID = AssignDictionaryObjectIDs(chDic, sessions, firstUnassignedObjID);
                     }
                     else
                     {
-                        PDFArray array = dic.pdf4net_symbol01(key, (PDFArray)null);
+                        PDFArray array = dic.GetArray(key, (PDFArray)null);
                         if (array != null)
-                            firstUnassignedObjID = pdf4net_symbol07(array, sessions, firstUnassignedObjID);
+                            firstUnassignedObjID = AssignArrayObjectIDs(array, sessions, firstUnassignedObjID);
                     }
                 }
             }
@@ -78,10 +78,10 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Writes the catalog's reachable COS objects in the same /Pages-first order used for ID
         /// assignment.
         /// </summary>
-        internal override void pdf4net_symbol05(PDFDictionary dictionary, CosSaveSession sessions, PDFSecurityManager securityManager)
+        internal override void SaveDictionary(PDFDictionary dictionary, CosSaveSession sessions, PDFSecurityManager securityManager)
         {
             // The /Type entry is set before the keys are read, so it is part of this traversal.
-            dictionary.pdf4net_symbol01("/Type", "");
+            dictionary.GetString("/Type", "");
 
             string[] keys = dictionary.Keys;
             int pageIdx = Array.IndexOf(keys, "/Pages");
@@ -98,28 +98,28 @@ namespace GARSALIX.Components.PDF4NET.Cos
             //   dictionary and write the actual dictionary object
             foreach (string key in keys)
             {
-                PDFCosObject chObj = dictionary.pdf4net_symbol01(key, (PDFCosObject)null);
+                PDFCosObject chObj = dictionary.GetCosObject(key, (PDFCosObject)null);
 
                 if (chObj != null)
                 {
                     // write the actual embedded object
-                    chObj.pdf4net_symbol00(sessions, securityManager, 0);
+                    chObj.Save(sessions, securityManager, 0);
                 }
                 else
                 {
                     // object is not COS object butis a dictionary so may contain some 
                     //  COS object somewhere so lets search folder to be safe
-                    PDFDictionary chDic = dictionary.pdf4net_symbol01(key, (PDFDictionary)null);
+                    PDFDictionary chDic = dictionary.GetDictionary(key, (PDFDictionary)null);
 
                     if (chDic != null)
                     {
-                        pdf4net_symbol05(chDic, sessions, securityManager);
+                        SaveDictionary(chDic, sessions, securityManager);
                     }
                     else
                     {
-                        PDFArray array = dictionary.pdf4net_symbol01(key, (PDFArray)null);
+                        PDFArray array = dictionary.GetArray(key, (PDFArray)null);
                         if (array != null)
-                            pdf4net_symbol03(array, sessions, securityManager);
+                            SaveArray(array, sessions, securityManager);
                     }
                 }
             }
@@ -129,9 +129,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Same /Pages-first traversal as the writer above, but calls the single-argument overloads
         /// that take only the session.
         /// </summary>
-        internal override void pdf4net_symbol06(PDFDictionary dictionary, CosSaveSession sessions)
+        internal override void SaveDictionaryXref(PDFDictionary dictionary, CosSaveSession sessions)
         {
-            dictionary.pdf4net_symbol01("/Type", "");
+            dictionary.GetString("/Type", "");
 
             string[] keys = dictionary.Keys;
             int pageIdx = Array.IndexOf(keys, "/Pages");
@@ -148,28 +148,28 @@ namespace GARSALIX.Components.PDF4NET.Cos
             // dictionary and write the actual dictionary object
             foreach (string key in keys)
             {
-                PDFCosObject chObj = dictionary.pdf4net_symbol01(key, (PDFCosObject)null);
+                PDFCosObject chObj = dictionary.GetCosObject(key, (PDFCosObject)null);
 
                 if (chObj != null)
                 {
                     // write the actual embedded object
-                    chObj.pdf4net_symbol01(sessions);
+                    chObj.SaveXref(sessions);
                 }
                 else
                 {
                     // object is not COS object butis a dictionary so may contain some 
                     //  COS object somewhere so lets search folder to be safe
-                    PDFDictionary chDic = dictionary.pdf4net_symbol01(key, (PDFDictionary)null);
+                    PDFDictionary chDic = dictionary.GetDictionary(key, (PDFDictionary)null);
 
                     if (chDic != null)
                     {
-                        pdf4net_symbol06(chDic, sessions);
+                        SaveDictionaryXref(chDic, sessions);
                     }
                     else
                     {
-                        PDFArray array = dictionary.pdf4net_symbol01(key, (PDFArray)null);
+                        PDFArray array = dictionary.GetArray(key, (PDFArray)null);
                         if (array != null)
-                            pdf4net_symbol03(array, sessions);
+                            SaveArrayXref(array, sessions);
                     }
                 }
             }

@@ -149,7 +149,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// </summary>        
         /// <param name="data">Data to check</param>       
         /// <returns>One of the syntactic entity types</returns>
-        internal static pdf4net_symbol08 GetSyntaxType(byte[] data)
+        internal static CosTokenType GetSyntaxType(byte[] data)
         {
             return GetSyntaxType(data, 0, 0);
         }
@@ -162,11 +162,11 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// </summary>        
         /// <param name="pos">Stream position</param>       
         /// <returns>One of the syntactic entity types</returns>
-        internal static pdf4net_symbol08 GetSyntaxType(byte[] data, int pos, int nestCount)
+        internal static CosTokenType GetSyntaxType(byte[] data, int pos, int nestCount)
         {
             // Returns None for null data, or when only white space remains from pos onward.
             if (data == null)
-                return pdf4net_symbol08.None;
+                return CosTokenType.None;
 
             // pos is assumed to be within the array or at its end; a negative pos would throw.
             int pEnd = pos;
@@ -175,22 +175,22 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 pEnd++;
 
             if (pEnd >= data.Length)
-                return pdf4net_symbol08.None;
+                return CosTokenType.None;
 
-            pdf4net_symbol08 syntaxType = pdf4net_symbol08.None;
+            CosTokenType syntaxType = CosTokenType.None;
 
             byte c = data[pEnd];
 
             switch (c)
             {
                 case (byte)'%':
-                    syntaxType = pdf4net_symbol08.Comment;
+                    syntaxType = CosTokenType.Comment;
                     break;
                 case (byte)'/':
-                    syntaxType = pdf4net_symbol08.Name;
+                    syntaxType = CosTokenType.Name;
                     break;
                 case (byte)'[':
-                    syntaxType = pdf4net_symbol08.Array;
+                    syntaxType = CosTokenType.Array;
                     break;
                 case (byte)'<':
                     if (pEnd + 1 < data.Length)
@@ -198,18 +198,18 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         // "<<" starts a dictionary, and a single '<' starts a hex string. A lone
                         // '<' as the last byte is Invalid.
                         if (data[pEnd + 1] == c)
-                            syntaxType = pdf4net_symbol08.Dictionary;
+                            syntaxType = CosTokenType.Dictionary;
                         else
-                            syntaxType = pdf4net_symbol08.String;
+                            syntaxType = CosTokenType.String;
                     }
                     else
                     {
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
                     }
                     break;
                 case (byte)'#':
                 case (byte)'(':
-                    syntaxType = pdf4net_symbol08.String;
+                    syntaxType = CosTokenType.String;
                     break;
                 case (byte)'.':
                 case (byte)'0':
@@ -233,7 +233,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                     // A number at the end of the data, or one followed directly by a delimiter, is
                     // just a number.
                     if ((pEnd == data.Length) || IsDelimiter(data[pEnd]))
-                        syntaxType = pdf4net_symbol08.Number;
+                        syntaxType = CosTokenType.Number;
                     else if (nestCount < 2)
                     {
                         // Looks ahead up to two tokens. "1 0 R" reaches 'R' at nestCount 2 and
@@ -241,15 +241,15 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         // result collapses back to Number.
                         syntaxType = GetSyntaxType(data, pEnd, nestCount + 1);
 
-                        if ((syntaxType != pdf4net_symbol08.Number) &&
-                            (syntaxType != pdf4net_symbol08.IndirectReference) &&
-                            (syntaxType != pdf4net_symbol08.ObjectStart))
+                        if ((syntaxType != CosTokenType.Number) &&
+                            (syntaxType != CosTokenType.IndirectReference) &&
+                            (syntaxType != CosTokenType.ObjectStart))
                         {
-                            syntaxType = pdf4net_symbol08.Number;
+                            syntaxType = CosTokenType.Number;
                         }
                     }
                     else
-                        syntaxType = pdf4net_symbol08.Number;
+                        syntaxType = CosTokenType.Number;
                     break;
 
                 case (byte)'R':
@@ -257,9 +257,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
                     // 'R' counts as a reference only when reached as the third token of a number
                     // look-ahead.
                     if (nestCount == 2)
-                        syntaxType = pdf4net_symbol08.IndirectReference;
+                        syntaxType = CosTokenType.IndirectReference;
                     else
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
                     break;
                 case (byte)'F':
                 case (byte)'T':
@@ -284,11 +284,11 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         (data[pEnd + 6] == 'r'));
 
                     if (bTrue || bFalse)
-                        syntaxType = pdf4net_symbol08.Boolean;
+                        syntaxType = CosTokenType.Boolean;
                     else if (bTrailer)
-                        syntaxType = pdf4net_symbol08.Trailer;
+                        syntaxType = CosTokenType.Trailer;
                     else
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
                     break;
 
                 case (byte)'e':
@@ -297,9 +297,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         (data[pEnd + 3] == 'o') && (data[pEnd + 4] == 'b') && (data[pEnd + 5] == 'j'));
 
                     if (bEndObj)
-                        syntaxType = pdf4net_symbol08.ObjectEnd;
+                        syntaxType = CosTokenType.ObjectEnd;
                     else
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
 
                     break;
                 case (byte)'o':
@@ -307,14 +307,14 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         (data[pEnd] == 'o') && (data[pEnd + 1] == 'b') && (data[pEnd + 2] == 'j'));
 
                     if (b)
-                        syntaxType = pdf4net_symbol08.ObjectStart;
+                        syntaxType = CosTokenType.ObjectStart;
                     else
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
 
                     break;
 
                 case (byte)'{':
-                    syntaxType = pdf4net_symbol08.PostscriptFunction;
+                    syntaxType = CosTokenType.PostscriptFunction;
                     break;
 
                 case (byte)'n':
@@ -323,12 +323,12 @@ namespace GARSALIX.Components.PDF4NET.Cos
                                   (data[pEnd + 3] == 'l'));
 
                     if (bNull)
-                        syntaxType = pdf4net_symbol08.Null;
+                        syntaxType = CosTokenType.Null;
                     else
-                        syntaxType = pdf4net_symbol08.Invalid;
+                        syntaxType = CosTokenType.Invalid;
                     break;
                 default:
-                    syntaxType = pdf4net_symbol08.Invalid;
+                    syntaxType = CosTokenType.Invalid;
                     break;
             }
 

@@ -45,7 +45,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return string.Format(CultureInfo.InvariantCulture, "{0} {1} R", refObjectId, refSeqNo);
         }
 
-        internal override void pdf4net_symbol00(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             WriteValueToStream(sessions.DestinationStream, this.ToString());
         }

@@ -29,17 +29,17 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             String[] sourceKeys = source.Keys;
             foreach (String key in sourceKeys)
-                pdf4net_symbol01(key, source[key].pdf4net_symbol03());
+                SetObject(key, source[key].Duplicate());
 
             PDFString contents = source["/Contents"] as PDFString;
             if (contents != null)
             {
-                String strContents = GARSALIX.Components.PDF4NET.pdf4net_symbol03.pdf4net_symbol01(contents.BinaryValue);
-                pdf4net_symbol05("/Contents", strContents);
+                String strContents = GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(contents.BinaryValue);
+                SetObject("/Contents", new CosSymbol(strContents));
             }
             // The blank-padded array reserves room in the output so the real byte range can be
             // written over it later without shifting any following bytes.
-            pdf4net_symbol05("/ByteRange", "[                                ]");
+            SetObject("/ByteRange", new CosSymbol("[                                ]"));
         }
 
         internal long ContentsStartOffset
@@ -65,7 +65,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// else is written in place, and the positions of the signature entries are captured around
         /// them.
         /// </summary>
-        internal override void pdf4net_symbol00(CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             string[] keys = this.Keys;
 
@@ -73,7 +73,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
 
             foreach (string key in keys)
             {
-                PDFObject val = bok(key);
+                PDFObject val = GetObject(key);
                 PDFCosObject cosObj = val as PDFCosObject;
 
                 if (cosObj != null)
@@ -92,7 +92,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                         contentsStartOffset = sessions.DestinationStream.Position;
                     // The start and end offsets bracket exactly the bytes written for the
                     // /Contents value.
-                    val.pdf4net_symbol00(sessions, securityManager, objId);
+                    val.Save(sessions, securityManager, objId);
                     // for digital signature
                     if (key == "/Contents")
                         contentsEndOffset = sessions.DestinationStream.Position;

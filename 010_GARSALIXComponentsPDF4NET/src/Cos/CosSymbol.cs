@@ -39,7 +39,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return fsValue;
         }
 
-        internal override void pdf4net_symbol00(CosSaveSession sessions, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager securityManager, long objId)
+        internal override void Save(CosSaveSession sessions, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager securityManager, long objId)
         {
             WriteValueToStream(sessions.DestinationStream, this.ToString());
         }

@@ -3,7 +3,6 @@ using System.Collections;
 using System.Collections.ObjectModel;
 using System.Globalization;
 using System.Text;
-using pdf4net_symbol02;
 using System.Collections.Generic;
 
 namespace GARSALIX.Components.PDF4NET.Cos
@@ -123,7 +122,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 PDFDictionary dict = items[i] as PDFDictionary;
                 if (dict != null)
                 {
-                    dict.pdf4net_symbol04(value);
+                    dict.SetModified(value);
                 }
                 else
                 {
@@ -394,7 +393,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Saves the object to the stream.
         /// </summary>
         /// <param name="saveContext">The save context which points to the destionation file stream.</param>
-        internal override void Save(pdf4net_symbol021 saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
+        internal override void Save(CosSaveSession saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
         {
             this.WriteValueToStream(saveContext.DestinationStream, "[");
             for (int i = 0; i < this.items.Count; i++)

@@ -1,5 +1,4 @@
 using System.Collections;
-using pdf4net_symbol02;
 
 namespace GARSALIX.Components.PDF4NET.Cos
 {
@@ -60,7 +59,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Saves the object to the stream.
         /// </summary>
         /// <param name="saveContext">The save context which points to the destionation file stream.</param>
-        internal override void Save(pdf4net_symbol021 saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
+        internal override void Save(CosSaveSession saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
         {
             // No separator is written here; a containing array adds the trailing space.
             this.WriteValueToStream(saveContext.DestinationStream, this.ToString());

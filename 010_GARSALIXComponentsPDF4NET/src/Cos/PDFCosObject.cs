@@ -199,7 +199,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 // With no /Filter the empty string is passed, and the stream is decoded with that
                 // filter.
                 string filter = this.dictionary.GetString("/Filter", "");
-                return PDFUtility.DecodeStream(this.Stream, filter);
+                return pdf4net_symbol04.pdf4net_symbol00(this.Stream, filter);
             }
         }
 
@@ -224,7 +224,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="objectID">The object ID.</param>
         /// <param name="recursive">Is the method running in recursion?</param>
         /// <returns>The next sequential number for processing next object.</returns>
-        internal long AssignObjectID(PDFSaveContext context, long objectID, bool recursive)
+        internal long AssignObjectID(CosSaveSession context, long objectID, bool recursive)
         {
             // With recursive false nothing is numbered and the same ID is returned, so nested
             // objects reached through the private walkers keep their IDs.
@@ -259,7 +259,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return objectID;
         }
 
-        private long AssignNestedObjectIDs(PDFDictionary dictionary, PDFSaveContext context, long objectID)
+        private long AssignNestedObjectIDs(PDFDictionary dictionary, CosSaveSession context, long objectID)
         {
             string[] keys = dictionary.Keys;
 
@@ -290,7 +290,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return objectID;
         }
 
-        private long AssignNestedObjectIDs(PDFArray array, PDFSaveContext context, long objectID)
+        private long AssignNestedObjectIDs(PDFArray array, CosSaveSession context, long objectID)
         {
             for (int i = 0; i < array.Length; i++)
             {
@@ -323,7 +323,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="context">The save context.</param>
         /// <param name="objectID">The object ID.</param>
         /// <returns>The next sequential number for processing next object.</returns>
-        internal long AssignObjectID(PDFSaveContext context, long objectID)
+        internal long AssignObjectID(CosSaveSession context, long objectID)
         {
             // Stops cycles and shared references: an object already seen in this session is
             // skipped and the counter stays the same.
@@ -363,7 +363,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="context">The save context.</param>
         /// <param name="objectID">The object ID.</param>
         /// <returns>The next sequential number for processing next object.</returns>
-        internal long AssignCatalogObjectIDs(PDFSaveContext context, long objectID)
+        internal long AssignCatalogObjectIDs(CosSaveSession context, long objectID)
         {
             // Throws if /Pages or its /Kids is missing; the catalog must already contain both.
             PDFCosObject pagesCatalog = this.Dictionary.GetCosObject("/Pages", null);
@@ -422,7 +422,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="context">The context.</param>
         /// <param name="objectID">The object ID.</param>
         /// <returns>The next sequential number for processing next object.</returns>
-        internal virtual long AssignDictionaryObjectIDs(PDFDictionary dictionary, PDFSaveContext context, long objectID)
+        internal virtual long AssignDictionaryObjectIDs(PDFDictionary dictionary, CosSaveSession context, long objectID)
         {
             // Keys are copied up front so the dictionary can change during the walk without
             // breaking the loop.
@@ -464,7 +464,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="context">The context.</param>
         /// <param name="objectID">The object ID.</param>
         /// <returns>The next sequential number for processing next object.</returns>
-        internal long AssignArrayObjectIDs(PDFArray array, PDFSaveContext context, long objectID)
+        internal long AssignArrayObjectIDs(PDFArray array, CosSaveSession context, long objectID)
         {
             for (int i = 0; i < array.Length; i++)
             {
@@ -494,7 +494,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Writes the object to the PDF file.
         /// </summary>
-        internal override void Save(PDFSaveContext context, PDFSecurityManager securityManager, long parentObjectID)
+        internal override void Save(CosSaveSession context, PDFSecurityManager securityManager, long parentObjectID)
         {
             // Each object is written once per session, even if it is reached from many places.
             if (this.IsObjectSaved(context.SessionID))
@@ -513,7 +513,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 {
                     // The object number is used in encryption, and the generation number is always
                     // 0, so IDs must be assigned before saving.
-                    data = PDFUtility.EncryptStream(securityManager, (int)this.cosObjectID, 0, diskData);
+                    data = pdf4net_symbol04.pdf4net_symbol00(securityManager, (int)this.cosObjectID, 0, diskData);
                     // /Length is set to the encrypted size before the dictionary is written, since
                     // encryption can change the length.
                     this.dictionary.SetInteger("/Length", data.Length);
@@ -571,7 +571,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="dictionary">The dictionary.</param>
         /// <param name="context">The context.</param>
         /// <param name="securityManager">The security manager.</param>
-        internal virtual void SaveDictionary(PDFDictionary dictionary, PDFSaveContext context,
+        internal virtual void SaveDictionary(PDFDictionary dictionary, CosSaveSession context,
                                          PDFSecurityManager securityManager)
         {
             // The value that is read is thrown away.
@@ -607,7 +607,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Saves the objects referenced by the array.
         /// </summary>
-        internal void SaveArray(PDFArray array, PDFSaveContext context, PDFSecurityManager securityManager)
+        internal void SaveArray(PDFArray array, CosSaveSession context, PDFSecurityManager securityManager)
         {
             for (int i = 0; i < array.Length; i++)
             {
@@ -640,7 +640,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Writes the object to the cross reference table.
         /// </summary>
-        internal override void SaveXref(PDFSaveContext context)
+        internal override void SaveXref(CosSaveSession context)
         {
             if (this.IsXrefSaved(context.SessionID))
                 return;
@@ -688,7 +688,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// </summary>
         /// <param name="dictionary">The dictionary object to save.</param>
         /// <param name="context">The context.</param>
-        internal virtual void SaveDictionaryXref(PDFDictionary dictionary, PDFSaveContext context)
+        internal virtual void SaveDictionaryXref(PDFDictionary dictionary, CosSaveSession context)
         {
             dictionary.GetString("/Type", "");
 
@@ -724,7 +724,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// </summary>
         /// <param name="array">The array.</param>
         /// <param name="context">The context.</param>
-        internal void SaveArrayXref(PDFArray array, PDFSaveContext context)
+        internal void SaveArrayXref(PDFArray array, CosSaveSession context)
         {
             for (int i = 0; i < array.Length; i++)
             {
@@ -755,7 +755,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Flushes the object resources.
         /// </summary>
-        internal override void Flush()
+        internal override void Release()
         {
             // Avoid flushing the object twice
             if (this.isFlushed)
@@ -771,7 +771,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 this.streamData = null;
             }
 
-            this.dictionary.Flush();
+            this.dictionary.Release();
         }
 
         /// <summary>
@@ -839,7 +839,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
 
             // Object IDs are ignored; two objects match when their dictionaries and stream bytes
             // are equal.
-            return PDFUtility.EqualsArrays(this.Stream, cosObjectToMatch.Stream);
+            return pdf4net_symbol04.pdf4net_symbol00(this.Stream, cosObjectToMatch.Stream);
         }
     }
 }

@@ -19,7 +19,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// The dictionary items.
         /// </summary>
-        private PDFObjectDictionary items;
+        private CosByteKeyDictionary items;
 
         /// <summary>
         /// Creates a new empty dictionary.
@@ -28,7 +28,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             // Keys are stored as raw bytes, compared by DictionaryKeyComparer, and looked up by
             // string through the indexer.
-            this.items = new PDFObjectDictionary(new DictionaryKeyComparer());
+            this.items = new CosByteKeyDictionary(new DictionaryKeyComparer());
             this.isModified = true;
         }
 
@@ -93,7 +93,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 // follows.
                 foreach (byte[] key in this.items.Keys)
                 {
-                    keys[index] = PDFStringConversions.GetString(key);
+                    keys[index] = CommonMethods.ToRawString(key);
                     index++;
                 }
 
@@ -137,12 +137,12 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 if (cosObject != null)
                 {
                     sb.AppendFormat(CultureInfo.InvariantCulture, "{0} {1} 0 R\n",
-                                    PDFStringConversions.GetString(item.Key), cosObject.ObjectID);
+                                    CommonMethods.ToRawString(item.Key), cosObject.ObjectID);
                 }
                 else
                 {
                     sb.AppendFormat(CultureInfo.InvariantCulture, "{0} {1}\n",
-                                    PDFStringConversions.GetString(item.Key), item.Value.ToString());
+                                    CommonMethods.ToRawString(item.Key), item.Value.ToString());
                 }
             }
             sb.Append(">>");
@@ -176,14 +176,14 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Creates a copy of the element based on this element.
         /// </summary>
         /// <returns>Copy of the element.</returns>
-        internal override PDFObject Copy()
+        internal override PDFObject Duplicate()
         {
             PDFDictionary copy = new PDFDictionary();
             string[] keys = this.Keys;
             foreach (string key in keys)
             {
                 // This relies on Copy of each value; COS objects are handled by their own Copy.
-                copy.SetObject(key, this[key].Copy());
+                copy.SetObject(key, this[key].Duplicate());
             }
             return copy;
         }
@@ -280,7 +280,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Writes the object to the PDF file.
         /// </summary>
-        internal override void Save(PDFSaveContext context, PDFSecurityManager securityManager,
+        internal override void Save(CosSaveSession context, PDFSecurityManager securityManager,
                                           long parentObjectID)
         {
             WriteValueToStream(context.DestinationStream, "<<\r\n");
@@ -326,12 +326,12 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Flushes the object resources.
         /// </summary>
-        internal override void Flush()
+        internal override void Release()
         {
             // release all objects owned by this collection because they are not being released anywhere else
             foreach (KeyValuePair<byte[], PDFObject> entry in this.items)
             {
-                entry.Value.Flush();
+                entry.Value.Release();
             }
 
             // Flush empties the dictionary, so it cannot be saved or read after this.
@@ -544,7 +544,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <param name="value">The value.</param>
         internal void SetDate(string key, System.DateTime value)
         {
-            this.SetString(key, PDFStringConversions.FormatDate(value));
+            this.SetString(key, CommonMethods.ToPdfDateString(value));
             this.isModified = true;
         }
 
@@ -698,7 +698,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             this.ValidateKey(key); // validate
 
-            byte[] keyBuffer = PDFStringConversions.GetBytes(key);
+            byte[] keyBuffer = CommonMethods.ToRawBytes(key);
 
             // The modified flag is set only if a key was really removed; removing a missing key
             // leaves it unchanged.
@@ -712,6 +712,14 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Removes all elements.
         /// </summary>
+        /// <summary>
+        /// Gives a copy of the dictionary in which the nested dictionaries are copies too.
+        /// </summary>
+        internal PDFDictionary AsFlatDictionary()
+        {
+            return (PDFDictionary)this.Duplicate();
+        }
+
         internal void Clear()
         {
             // Unlike Remove, this does not set the modified flag.

@@ -57,11 +57,11 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return fsValue;
         }
 
-        internal override void pdf4net_symbol00(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             // Byte data set through BinaryValue or the byte constructor takes priority over the
             // string value.
-            byte[] data = GARSALIX.Components.PDF4NET.pdf4net_symbol03.bqt(fsValue);
+            byte[] data = GARSALIX.Components.PDF4NET.CommonMethods.EncodePdfString(fsValue);
 
             if (byteValue != null)
                 data = byteValue;

@@ -59,7 +59,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return fsValue;
         }
 
-        internal override void pdf4net_symbol00(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             // Written exactly as stored, including the leading slash.
             WriteValueToStream(sessions.DestinationStream, this.ToString());
@@ -88,7 +88,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return (Value == objToName.Value);
         }
 
-        internal override PDFObject pdf4net_symbol03()
+        internal override PDFObject Duplicate()
         {
             return new PDFName(fsValue);
         }

@@ -26,7 +26,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return "null";
         }
 
-        internal override void pdf4net_symbol00(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             WriteValueToStream(sessions.DestinationStream, this.ToString());
         }

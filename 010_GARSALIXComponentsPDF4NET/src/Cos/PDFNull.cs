@@ -6,7 +6,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
     /// <summary>
     /// The internal class which represents PDF NULL Object.
     /// </summary>
-    internal class PDFNull : PDFObject
+    public class PDFNull : PDFObject
     {
         /// <summary>
         /// The Data
@@ -16,7 +16,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Creates a new null object.
         /// </summary>
-        internal PDFNull()
+        public PDFNull()
         {
         }
 
@@ -50,7 +50,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <summary>
         /// Writes the object to the PDF file.
         /// </summary>
-        internal override void Save(PDFSaveContext context, PDFSecurityManager securityManager,
+        internal override void Save(CosSaveSession context, PDFSecurityManager securityManager,
                                           long parentObjectID)
         {
             WriteValueToStream(context.DestinationStream, this.ToString());

@@ -53,7 +53,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return fdValue.ToString("0.#########", CultureInfo.InvariantCulture);
         }
 
-        internal override void pdf4net_symbol00(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(GARSALIX.Components.PDF4NET.Cos.CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             WriteValueToStream(sessions.DestinationStream, this.ToString());
         }
@@ -81,7 +81,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return (Value == objToNum.Value);
         }
 
-        internal override PDFObject pdf4net_symbol03()
+        internal override PDFObject Duplicate()
         {
             return new PDFNumber(this.Value);
         }

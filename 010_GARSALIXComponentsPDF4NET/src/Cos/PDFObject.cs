@@ -2,7 +2,6 @@ using System;
 using System.Collections;
 using System.IO;
 using System.Text;
-using pdf4net_symbol02;
 
 namespace GARSALIX.Components.PDF4NET.Cos
 {
@@ -57,7 +56,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Saves the object to the stream.
         /// </summary>
         /// <param name="saveContext">The save context which points to the destionation file stream.</param>
-        internal virtual void Save(pdf4net_symbol021 saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
+        internal virtual void Save(CosSaveSession saveContext, GARSALIX.Components.PDF4NET.Security.PDFSecurityManager secManager, long objNo)
         {
             // The base records the session and writes nothing.
             saveObjectSessionID = saveContext.SessionID;
@@ -67,7 +66,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Marks the cross reference entry of the object as saved in the current session.
         /// </summary>
         /// <param name="saveContext">The save context.</param>
-        internal virtual void SaveXref(pdf4net_symbol021 saveContext)
+        internal virtual void SaveXref(CosSaveSession saveContext)
         {
             saveXrefSessionID = saveContext.SessionID;
         }

@@ -67,11 +67,11 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// Writes a literal string. The bytes are passed through the security call first, then
         /// escaped as they are written.
         /// </summary>
-        internal override void pdf4net_symbol00(CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
+        internal override void Save(CosSaveSession sessions, PDFSecurityManager securityManager, long objId)
         {
             // The string is converted even when BinaryValue will replace it, so a null value still
             // goes through that call.
-            byte[] data = GARSALIX.Components.PDF4NET.pdf4net_symbol03.bqt(fsValue);
+            byte[] data = GARSALIX.Components.PDF4NET.CommonMethods.EncodePdfString(fsValue);
 
             if (byteValue != null)
                 data = byteValue;
@@ -163,7 +163,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             return (Value == objToStr.Value);
         }
 
-        internal override PDFObject pdf4net_symbol03()
+        internal override PDFObject Duplicate()
         {
             return new PDFString(fsValue);
         }

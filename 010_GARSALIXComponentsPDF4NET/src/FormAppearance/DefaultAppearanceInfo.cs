@@ -1,5 +1,4 @@
 using GARSALIX.Components.PDF4NET;
-using GARSALIX.Components.PDF4NET.Filters;
 using GARSALIX.Components.PDF4NET.Cos;
 using GARSALIX.Components.PDF4NET.Graphics.Fonts;
 

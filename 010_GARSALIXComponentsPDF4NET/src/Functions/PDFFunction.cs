@@ -87,7 +87,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = rawFunction.Dictionary.GetArray("/Domain", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -98,7 +98,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 if (value == null)
                     throw new ArgumentNullException("Domain", "Domain cannot be null.");
 
-                rawFunction.Dictionary.Set("/Domain", new PDFArray(value));
+                rawFunction.Dictionary.SetArray("/Domain", new PDFArray(value));
             }
         }
 
@@ -113,7 +113,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = rawFunction.Dictionary.GetArray("/Range", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -121,7 +121,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 if (value != null)
                 {
-                    rawFunction.Dictionary.Set("/Range", new PDFArray(value));
+                    rawFunction.Dictionary.SetArray("/Range", new PDFArray(value));
                 }
                 else
                 {
@@ -138,7 +138,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             PDFFunction fnc = null;
             // A missing /FunctionType reads as -1, which, like type 1 or any other unknown number,
             // falls through and returns null.
-            int type = rawFunction.Dictionary.GetInt("/FunctionType", -1);
+            int type = rawFunction.Dictionary.GetInteger("/FunctionType", -1);
             switch (type)
             {
                 case 0:

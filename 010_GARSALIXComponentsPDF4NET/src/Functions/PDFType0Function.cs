@@ -29,7 +29,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
         {
             // The type marker is written at construction so CreateFunction recognises the object
             // when read back.
-            this.RawFunction.Dictionary.Set("/FunctionType", 0);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 0);
         }
 
         /// <summary>
@@ -81,7 +81,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/Size", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfInts();
+                    rngs = rngsArray.ToIntArray();
                 }
                 return rngs;
             }
@@ -90,7 +90,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 if (value == null)
                     throw new ArgumentNullException("Size", "Size cannot be null.");
 
-                this.RawFunction.Dictionary.Set("/Size", new PDFArray(value));
+                this.RawFunction.Dictionary.SetArray("/Size", new PDFArray(value));
             }
         }
 
@@ -106,7 +106,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/Encode", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -114,7 +114,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 if (value != null)
                 {
-                    this.RawFunction.Dictionary.Set("/Encode", new PDFArray(value));
+                    this.RawFunction.Dictionary.SetArray("/Encode", new PDFArray(value));
                 }
                 else
                 {
@@ -135,7 +135,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/Decode", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -143,7 +143,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 if (value != null)
                 {
-                    this.RawFunction.Dictionary.Set("/Decode", new PDFArray(value));
+                    this.RawFunction.Dictionary.SetArray("/Decode", new PDFArray(value));
                 }
                 else
                 {
@@ -157,8 +157,8 @@ namespace GARSALIX.Components.PDF4NET.Functions
         /// </summary>
         public int BitsPerSample
         {
-            get { return this.RawFunction.Dictionary.GetInt("/BitsPerSample", 0); }
-            set { this.RawFunction.Dictionary.Set("/BitsPerSample", value); }
+            get { return this.RawFunction.Dictionary.GetInteger("/BitsPerSample", 0); }
+            set { this.RawFunction.Dictionary.SetInteger("/BitsPerSample", value); }
         }
 
         /// <summary>
@@ -167,8 +167,8 @@ namespace GARSALIX.Components.PDF4NET.Functions
         public InterpolationMode InterpolationMode
         {
             // A missing /Order reads as 1, which is the linear interpolation default.
-            get { return (InterpolationMode)this.RawFunction.Dictionary.GetInt("/Order", 1); }
-            set { this.RawFunction.Dictionary.Set("/Order", (int)(value)); }
+            get { return (InterpolationMode)this.RawFunction.Dictionary.GetInteger("/Order", 1); }
+            set { this.RawFunction.Dictionary.SetInteger("/Order", (int)(value)); }
         }
         #endregion
 

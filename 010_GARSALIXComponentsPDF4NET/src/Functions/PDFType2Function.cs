@@ -27,7 +27,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             : base()
         {
             // The type marker is written so CreateFunction recognises the object when read back.
-            this.RawFunction.Dictionary.Set("/FunctionType", 2);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 2);
         }
 
         internal PDFType2Function(bool cmykInit) : this()
@@ -38,7 +38,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             this.Range = new double[] { 0, 1, 0, 1, 0, 1, 0, 1 };
             this.Exponent = 1;
             this.C0 = new double[] { 0, 0, 0, 0 };
-            this.RawFunction.Dictionary.Set("/FunctionType", 2);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 2);
         }
         
         /// <summary>
@@ -54,7 +54,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             this.C0 = c0;
             this.C1 = c1;
             this.Exponent = exponent;
-            this.RawFunction.Dictionary.Set("/FunctionType", 2);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 2);
         }
         #endregion
 
@@ -70,7 +70,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/C0", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -78,7 +78,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 if (value != null)
                 {
-                    this.RawFunction.Dictionary.Set("/C0", new PDFArray(value));
+                    this.RawFunction.Dictionary.SetArray("/C0", new PDFArray(value));
                 }
                 else
                 {
@@ -98,7 +98,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/C1", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -106,7 +106,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 if (value != null)
                 {
-                    this.RawFunction.Dictionary.Set("/C1", new PDFArray(value));
+                    this.RawFunction.Dictionary.SetArray("/C1", new PDFArray(value));
                 }
                 else
                 {
@@ -123,7 +123,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             // A missing /N reads as 0, making Process return C1 minus C0 plus C0, i.e. C1, for any
             // nonzero input.
             get { return this.RawFunction.Dictionary.GetNumber("/N", 0); }
-            set { this.RawFunction.Dictionary.Set("/N", value); }
+            set { this.RawFunction.Dictionary.SetNumber("/N", value); }
         }
         #endregion
 

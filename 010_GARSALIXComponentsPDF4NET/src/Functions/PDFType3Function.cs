@@ -35,7 +35,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             if (rawFunctions == null)
             {
                 rawFunctions = new PDFArray();
-                this.RawFunction.Dictionary.Set("/Functions", rawFunctions);
+                this.RawFunction.Dictionary.SetArray("/Functions", rawFunctions);
             }
             this.functions = new PDFFunctionCollection(rawFunctions);
         }
@@ -48,9 +48,9 @@ namespace GARSALIX.Components.PDF4NET.Functions
             // The collection wraps the same array stored in the dictionary, so edits to Functions
             // are written through.
             PDFArray functions = new PDFArray();
-            this.RawFunction.Dictionary.Set("/Functions", functions);
+            this.RawFunction.Dictionary.SetArray("/Functions", functions);
             this.functions = new PDFFunctionCollection(functions);
-            this.RawFunction.Dictionary.Set("/FunctionType", 3);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 3);
         }
 
         /// <summary>
@@ -69,7 +69,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/Bounds", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -80,7 +80,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 if (value == null)
                     throw new ArgumentNullException("Bounds", "Bounds cannot be null.");
 
-                this.RawFunction.Dictionary.Set("/Bounds", new PDFArray(value));
+                this.RawFunction.Dictionary.SetArray("/Bounds", new PDFArray(value));
             }
         }
 
@@ -95,7 +95,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 PDFArray rngsArray = this.RawFunction.Dictionary.GetArray("/Encode", null);
                 if (rngsArray != null)
                 {
-                    rngs = rngsArray.GetArrayOfDoubles();
+                    rngs = rngsArray.ToDoubleArray();
                 }
                 return rngs;
             }
@@ -104,7 +104,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 if (value == null)
                     throw new ArgumentNullException("Encode", "Encode cannot be null.");
 
-                this.RawFunction.Dictionary.Set("/Encode", new PDFArray(value));
+                this.RawFunction.Dictionary.SetArray("/Encode", new PDFArray(value));
             }
         }       
     }

@@ -25,7 +25,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
         public PDFType4Function()
             : base()
         {
-           this.RawFunction.Dictionary.Set("/FunctionType", 4);
+           this.RawFunction.Dictionary.SetInteger("/FunctionType", 4);
         }
 
         /// <summary>
@@ -36,7 +36,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
         {
             // Setting the stream rejects null, so code must be supplied.
             this.Stream = code;
-            this.RawFunction.Dictionary.Set("/FunctionType", 4);
+            this.RawFunction.Dictionary.SetInteger("/FunctionType", 4);
         }
         #endregion
 

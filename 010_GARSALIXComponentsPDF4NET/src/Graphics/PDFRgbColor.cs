@@ -60,13 +60,13 @@ namespace GARSALIX.Components.PDF4NET.Graphics
             return ((((this.r << 0x10) + (this.g << 8)) + this.b).GetHashCode());
         }
 
-        internal override double[] GetValues()
+        internal override double[] ToColorComponents()
         {
             // Each byte is divided by 255, so 0 maps to 0 and 255 maps to exactly 1.
             return new double[] { ((double) this.r) / 255.0, ((double) this.g) / 255.0, ((double) this.b) / 255.0 };
         }
 
-        internal override PDFRgbColor ToRgb()
+        internal override PDFRgbColor ToRgbColor()
         {
             // Returns this same instance rather than a copy, so a caller that changes the result
             // also changes this colour.

@@ -58,23 +58,23 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			return tint.GetHashCode();
 		}
 
-		internal override string pdf4net_symbol00()
+		internal override string ToStrokeColorString()
 		{
 			// Uppercase SCN sets the stroking colour; lowercase scn sets the fill.
 			return ToString() + " SCN";
 		}
 
-		internal override string pdf4net_symbol01()
+		internal override string ToFillColorString()
 		{
 			return ToString() + " scn";
 		}
 
-		internal override double[] pdf4net_symbol02()
+		internal override double[] ToColorComponents()
 		{
 			return new double[] { tint };
 		}
 
-		internal override PDFRgbColor pdf4net_symbol04()
+		internal override PDFRgbColor ToRgbColor()
 		{
 			return null;
 		}

@@ -36,17 +36,17 @@ namespace GARSALIX.Components.PDF4NET.Graphics
             return this.Pattern.GetHashCode();
         }
 
-        internal override string GetOperator()
+        internal override string ToStrokeColorString()
         {
             return (this.ToString() + " SCN");
         }
 
-        internal override string GetOperatorNonstroke()
+        internal override string ToFillColorString()
         {
             return (this.ToString() + " scn");
         }
 
-        internal override double[] GetValues()
+        internal override double[] ToColorComponents()
         {
             // This returns a single zero component. No real component values are held, because the
             // colour is fully described by its pattern.
@@ -58,7 +58,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
         /// For a linear gradient, this adjusts only the axis the gradient runs along and zeroes the
         /// other. Any other pattern type is left unchanged.
         /// </summary>
-        internal override void SetValues(double[] values)
+        internal override void SetColorComponents(double[] values)
         {
             PDFLinearGradientPattern pattern = this.Pattern as PDFLinearGradientPattern;
             if (pattern != null)

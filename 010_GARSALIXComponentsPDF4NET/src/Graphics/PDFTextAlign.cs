@@ -58,6 +58,19 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 
 		MiddleJustified = 74,
 
-		BottomJustified = 76
+		BottomJustified = 76,
+
+		/// <summary>Single flags that the composite values above are made of.</summary>
+		Top = 1,
+		Middle = 2,
+		Bottom = 4,
+		Left = 8,
+		Center = 16,
+		Right = 32,
+		JustifyAlign = 64,
+		BorderBottom = 128,
+		BorderCenter = 256,
+		CenterTop = TopCenter,
+		CenterBottom = BottomCenter
     }
 }

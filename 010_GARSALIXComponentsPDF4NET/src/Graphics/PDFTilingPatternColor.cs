@@ -36,17 +36,17 @@ namespace GARSALIX.Components.PDF4NET.Graphics
             return this.Pattern.GetHashCode();
         }
 
-        internal override string GetOperator()
+        internal override string ToStrokeColorString()
         {
             return (this.ToString() + " SCN");
         }
 
-        internal override string GetOperatorNonstroke()
+        internal override string ToFillColorString()
         {
             return (this.ToString() + " scn");
         }
 
-        internal override double[] GetValues()
+        internal override double[] ToColorComponents()
         {
             // This returns a single zero placeholder component, because the pattern carries all
             // the colour information.

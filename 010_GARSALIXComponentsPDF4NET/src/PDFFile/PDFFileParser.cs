@@ -19,7 +19,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 
 		PDFCosObject documentInformation;
 		PDFCosObject encryptDict;
-		PDFCosCatalog documentCatalog;
+		CosCatalogObject documentCatalog;
 
 		/// <summary>
 		/// Constructor.
@@ -28,16 +28,16 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 		{
 			// A fresh catalog points at an empty page tree with Count 0 and no Kids.
 			PDFCosObject pages = new PDFCosObject();
-			pages.Dictionary.SetAttributeWithoutRecord("/Type", "/Pages");
-			pages.Dictionary.SetAttributeWithoutRecord("/Count", 0);
-			pages.Dictionary.SetAttributeWithoutRecord("/Kids", new PDFArray());
+			pages.Dictionary.SetName("/Type", "/Pages");
+			pages.Dictionary.SetInteger("/Count", 0);
+			pages.Dictionary.SetArray("/Kids", new PDFArray());
 
-			documentCatalog = new PDFCosCatalog();
-			documentCatalog.Dictionary.SetAttributeWithoutRecord("/Type", "/Catalog");
+			documentCatalog = new CosCatalogObject();
+			documentCatalog.Dictionary.SetName("/Type", "/Catalog");
 			// The version is stored as a name; Save strips the leading slash, so "/1.4" gives
 			// header version "1.4".
-			documentCatalog.Dictionary.SetAttributeWithoutRecord("/Version", "/1.4");
-			documentCatalog.Dictionary.SetAttributeWithoutRecord("/Pages", pages);
+			documentCatalog.Dictionary.SetName("/Version", "/1.4");
+			documentCatalog.Dictionary.SetCosObject("/Pages", pages);
 		}
 
 		/// <summary>
@@ -60,7 +60,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 		/// <summary>
 		/// Saves the document to the writer.
 		/// </summary>
-		internal void SaveAsync(PDFCosWriter writer, PDFSecurityManager security, byte[] docID)
+		internal void SaveAsync(CosSaveSession writer, PDFSecurityManager security, byte[] docID)
 		{
 			Save(writer, security, docID);
 		}
@@ -68,7 +68,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 		/// <summary>
 		/// Saves the document to the writer.
 		/// </summary>
-		private void Save(PDFCosWriter writer, PDFSecurityManager security, byte[] docID)
+		private void Save(CosSaveSession writer, PDFSecurityManager security, byte[] docID)
 		{
 			// A missing ID is replaced by 16 random bytes; the same ID goes to the security
 			// manager and to both entries of the trailer /ID.
@@ -78,13 +78,13 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 				security.DocumentID = this.document_id;
 				// Encryption is set up before any object is written, because the object writers
 				// are given this manager.
-				security.Encrypt((byte[])null);
+				security.Initialize((byte[])null);
 			}
 
 			// Determine the output version
 			bool append_xref_table = false;
-			string version = this.documentCatalog.Dictionary.GetAttribute("/Version", "/1.4").Substring(1);
-			byte[] ver = PDFFileHeader.GetHeaderBytes(version);
+			string version = this.documentCatalog.Dictionary.GetString("/Version", "/1.4").Substring(1);
+			byte[] ver = pdf4net_symbol04.pdf4net_symbol00(version);
 			writer.DestinationStream.Write(ver, 0, ver.Length);
 			if (append_xref_table)
 				writer.Xref = new Dictionary<long, long>();
@@ -98,14 +98,14 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 		/// <summary>
 		/// Saves the document objects to the writer and returns the size of the cross reference table.
 		/// </summary>
-		private long Save(PDFCosWriter writer, PDFSecurityManager security)
+		private long Save(CosSaveSession writer, PDFSecurityManager security)
 		{
 			// The returned size is the next unused object number and becomes /Size in the trailer.
 			long size = 1; // object 0 is the head of the free objects list
 			this.encryptDict = null;			
 			if (security != null)
 			{
-				encryptDict = security.GetEncryptDict();				
+				encryptDict = security.CreateEncryptionDictionary();				
 				// When present, the encryption dictionary always takes object 1, ahead of the info
 				// and catalog objects.
 				encryptDict.ObjectID = size;
@@ -119,12 +119,12 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 					// On an incremental update the info dictionary keeps its existing object
 					// number and no new numbers are assigned for it.
 					if(!writer.IsIncrementalUpdate)
-						size = documentInformation.GetAllDictionaries(writer, size);
+						size = documentInformation.AssignObjectID(writer, size);
 					// In incremental mode an unmodified info dictionary is not rewritten.
 					documentInformation.Save(writer, security, documentInformation.ObjectID);
 				}
 			}			
-			size = documentCatalog.GetAllDictionaries(writer, size);
+			size = documentCatalog.AssignCatalogObjectIDs(writer, size);
 			documentCatalog.Save(writer, security, size);
 			return size;
 		}
@@ -132,7 +132,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 		/// <summary>
 		/// Writes the cross reference table.
 		/// </summary>
-		private void Save(PDFCosWriter writer, long size)
+		private void Save(CosSaveSession writer, long size)
 		{
 			long freeObjNum = 0;
 			string xref = "";
@@ -225,7 +225,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 				docInfoID = string.Format(CultureInfo.InvariantCulture, "/Info {0} 0 R\n", documentInformation.ObjectID);
 			}
 
-			string hexDocumentID = PDFHexEncoder.ToHexString(this.document_id);
+			string hexDocumentID = CommonMethods.ToHexString(this.document_id);
 			// The ID array repeats the same hex string for both entries.
 			string trailer = string.Format(CultureInfo.InvariantCulture, "trailer\n<<\n/Size {0}\n/Root {1} 0 R\n{4}{5}{6}/ID [{3}{3}]\n>>\nstartxref\n{2}\n%%EOF", size, documentCatalog.ObjectID, tailer_position, hexDocumentID, encryptDictID, docInfoID, oldTrailer);
 			byte[] buff_trailer = Encoding.ASCII.GetBytes(trailer);

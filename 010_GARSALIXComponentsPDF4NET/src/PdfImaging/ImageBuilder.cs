@@ -18,9 +18,9 @@ namespace PdfImaging {
 
         internal static void SetOpacity(PDFCosObject image, double opacity)
         {
-            int width = image.Dictionary.pdf4net_symbol01("/Width", 0);
-            int height = image.Dictionary.pdf4net_symbol01("/Height", 0);
-            PDFCosObject softMask = image.Dictionary.pdf4net_symbol01("/SMask", (PDFCosObject)null);
+            int width = image.Dictionary.GetInteger("/Width", 0);
+            int height = image.Dictionary.GetInteger("/Height", 0);
+            PDFCosObject softMask = image.Dictionary.GetCosObject("/SMask", (PDFCosObject)null);
             // With no /Width or /Height the defaults of 0 give an empty mask array, and the mask
             // is still attached.
             if (softMask == null)
@@ -35,21 +35,21 @@ namespace PdfImaging {
 
                 // Create the Image Object
                 softMask = new PDFCosObject();
-                softMask.Dictionary.bop("/Width", width);
-                softMask.Dictionary.bop("/Height", height);
-                softMask.Dictionary.bop("/BitsPerComponent", 8);
-                softMask.Dictionary.boq("/Filter", "/FlateDecode");
-                softMask.Dictionary.boq("/Subtype", "/Image");
-                softMask.Dictionary.boq("/ColorSpace", "/DeviceGray");
+                softMask.Dictionary.SetInteger("/Width", width);
+                softMask.Dictionary.SetInteger("/Height", height);
+                softMask.Dictionary.SetInteger("/BitsPerComponent", 8);
+                softMask.Dictionary.SetName("/Filter", "/FlateDecode");
+                softMask.Dictionary.SetName("/Subtype", "/Image");
+                softMask.Dictionary.SetName("/ColorSpace", "/DeviceGray");
                 softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(maskData);
-                softMask.Dictionary.bop("/Length", softMask.Stream.Length);
+                softMask.Dictionary.SetInteger("/Length", softMask.Stream.Length);
 
                 // Add the Soft Mask
-                image.Dictionary.bon("/SMask", softMask);
+                image.Dictionary.SetCosObject("/SMask", softMask);
             }
             else
             {
-                String filter = softMask.Dictionary.pdf4net_symbol01("/Filter", "");
+                String filter = softMask.Dictionary.GetString("/Filter", "");
                 byte[] data = pdf4net_symbol04.pdf4net_symbol00(softMask.Stream, filter);
                 // Change the transparency
                 byte alpha = (byte)(255.0 * opacity + 0.5);
@@ -64,7 +64,7 @@ namespace PdfImaging {
                 // /Filter entry must already name the encoding this call produces.
                 softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(data);
                 // /Length must match the re-encoded stream, otherwise readers misread the object.
-                softMask.Dictionary.bop("/Length", softMask.Stream.Length);
+                softMask.Dictionary.SetInteger("/Length", softMask.Stream.Length);
             }
         }
 
@@ -97,21 +97,21 @@ namespace PdfImaging {
 
             PDFCosObject image = new PDFCosObject();
 
-            image.Dictionary.bop("/Width", width);
-            image.Dictionary.bop("/Height", height);
-            image.Dictionary.bop("/BitsPerComponent", 8);
-            image.Dictionary.boq("/Subtype", "/Image");
-            image.Dictionary.boq("/ColorSpace", "/DeviceCMYK");
+            image.Dictionary.SetInteger("/Width", width);
+            image.Dictionary.SetInteger("/Height", height);
+            image.Dictionary.SetInteger("/BitsPerComponent", 8);
+            image.Dictionary.SetName("/Subtype", "/Image");
+            image.Dictionary.SetName("/ColorSpace", "/DeviceCMYK");
             // The decode array inverts all four CMYK components, matching JPEG encoders that write
             // inverted CMYK.
-            image.Dictionary.pdf4net_symbol05("/Decode", "[1 0 1 0 1 0 1 0]");
-            image.Dictionary.boq("/Filter", "/DCTDecode");
+            image.Dictionary.SetObject("/Decode", new CosSymbol("[1 0 1 0 1 0 1 0]"));
+            image.Dictionary.SetName("/Filter", "/DCTDecode");
 
             MemoryStream stream = new MemoryStream();
             bitmap.Save(stream, ImageFormat.Jpeg);
             image.Stream = stream.ToArray();
             stream.Close();
-            image.Dictionary.bop("/Length", image.Stream.Length);
+            image.Dictionary.SetInteger("/Length", image.Stream.Length);
 
             return image;
         }
@@ -123,15 +123,15 @@ namespace PdfImaging {
 
             PDFCosObject image = new PDFCosObject();
 
-            image.Dictionary.bop("/Width", width);
-            image.Dictionary.bop("/Height", height);
-            image.Dictionary.bop("/BitsPerComponent", 8);
-            image.Dictionary.boq("/Subtype", "/Image");
-            image.Dictionary.boq("/ColorSpace", "/DeviceRGB");
+            image.Dictionary.SetInteger("/Width", width);
+            image.Dictionary.SetInteger("/Height", height);
+            image.Dictionary.SetInteger("/BitsPerComponent", 8);
+            image.Dictionary.SetName("/Subtype", "/Image");
+            image.Dictionary.SetName("/ColorSpace", "/DeviceRGB");
 
             if (compression == PDFImageCompression.JPEG)
             {
-                image.Dictionary.boq("/Filter", "/DCTDecode");
+                image.Dictionary.SetName("/Filter", "/DCTDecode");
                 MemoryStream stream = new MemoryStream();
                 bitmap.Save(stream, ImageFormat.Jpeg);
                 image.Stream = stream.ToArray();
@@ -139,7 +139,7 @@ namespace PdfImaging {
             }
             // Stream is only filled in the JPEG branch, so any other compression value reaches
             // this line with no stream set.
-            image.Dictionary.bop("/Length", image.Stream.Length);
+            image.Dictionary.SetInteger("/Length", image.Stream.Length);
 
             return image;
         }

@@ -185,7 +185,7 @@ namespace PdfLayout
 
             // The page box is the CropBox when one exists, otherwise the MediaBox. Coordinates are
             // made relative to its lower-left corner.
-            int rotate = page.Dictionary.pdf4net_symbol01("/Rotate", 0);
+            int rotate = page.Dictionary.GetInteger("/Rotate", 0);
             PDFRectangle rect = page.CropBox;
             if (rect == null) rect = page.MediaBox;
             double pageLLX = rect.LLX;
@@ -267,7 +267,7 @@ namespace PdfLayout
             double pageHeight = page.Height;
             double pageWidth = page.Width;
 
-            int rotate = page.Dictionary.pdf4net_symbol01("/Rotate", 0);
+            int rotate = page.Dictionary.GetInteger("/Rotate", 0);
 
             
                 if (rotate == 0)
@@ -351,22 +351,22 @@ namespace PdfLayout
         {
             // A resource type missing from source adds nothing, so no empty subdictionary is
             // created for it.
-            if (source == null || source.bok(resourceType) == null) return;
+            if (source == null || source.GetObject(resourceType) == null) return;
 
-            PDFDictionary targetEntries = target.pdf4net_symbol01(resourceType, (PDFDictionary)null);
+            PDFDictionary targetEntries = target.GetDictionary(resourceType, (PDFDictionary)null);
             if (targetEntries == null)
             {
                 targetEntries = new PDFDictionary();
-                target.bos(resourceType, targetEntries);
+                target.SetDictionary(resourceType, targetEntries);
             }
             // Copy every entry of this resource type
-            source = source.pdf4net_symbol01(resourceType, (PDFDictionary)null);
+            source = source.GetDictionary(resourceType, (PDFDictionary)null);
             if (source != null)
             {
                 String[] keys = source.Keys;
                 foreach (String key in keys)
                 {
-                    targetEntries.pdf4net_symbol01(key, source.bok(key));
+                    targetEntries.SetObject(key, source.GetObject(key));
                 }
             }
         }
@@ -384,66 +384,66 @@ namespace PdfLayout
             if (resources["/SubsetInProgress"] != null) return;
             resources["/SubsetInProgress"] = new PDFBoolean(true);
 
-            PDFDictionary fonts = resources.pdf4net_symbol01("/Font", (PDFDictionary)null);
+            PDFDictionary fonts = resources.GetDictionary("/Font", (PDFDictionary)null);
             if (fonts != null)
             {
                 String[] fontNames = fonts.Keys;
                 for (int i = 0; i<fontNames.Length; i++)
                 {
-                    PDFDictionary font = fonts.pdf4net_symbol01(fontNames[i], (PDFDictionary)null);
+                    PDFDictionary font = fonts.GetDictionary(fontNames[i], (PDFDictionary)null);
                     if (font != null)
                     {
-                        GARSALIX.Components.PDF4NET.Cos.pdf4net_symbol02 fontProgram = font["/PDF4NET:TTP"] as GARSALIX.Components.PDF4NET.Cos.pdf4net_symbol02;
+                        GARSALIX.Components.PDF4NET.Cos.PDFNull fontProgram = font["/PDF4NET:TTP"] as GARSALIX.Components.PDF4NET.Cos.PDFNull;
                         if (fontProgram != null)
                         {
-                            pdf4net_symbol03.h trueTypeFont = fontProgram.Data as pdf4net_symbol03.h;
-                            String encoding = font.pdf4net_symbol01("/Encoding", "");
+                            TrueTypeFonts.TrueTypeFontParser trueTypeFont = fontProgram.Data as TrueTypeFonts.TrueTypeFontParser;
+                            String encoding = font.GetString("/Encoding", "");
                             // Only /Identity-H fonts get a /ToUnicode map, because their character
                             // codes are glyph IDs and do not map to text on their own.
-                            if (encoding == "/Identity-H") font["/ToUnicode"] = trueTypeFont.bpj();
+                            if (encoding == "/Identity-H") font["/ToUnicode"] = trueTypeFont.CreateToUnicodeMap();
 
-                            byte[] fontData = trueTypeFont.bpo();
+                            byte[] fontData = trueTypeFont.GetFontProgram();
                             bool isSubset = trueTypeFont.IsFontSubset;
                             byte[] cidSet = trueTypeFont.CIDSet;
                     
-                            String baseFont = font.pdf4net_symbol01("/BaseFont", "");
+                            String baseFont = font.GetString("/BaseFont", "");
                             if (!isSubset)
                             {
                                 // Substring(8) drops an eight-character prefix. This assumes
                                 // /BaseFont is at least 8 characters long, otherwise it throws.
                                 baseFont = "/" + baseFont.Substring(8);
-                                font.boq("/BaseFont", baseFont);
+                                font.SetName("/BaseFont", baseFont);
                             }
 
-                            PDFDictionary fontDescriptor = font.pdf4net_symbol01("/FontDescriptor", (PDFDictionary)null);
+                            PDFDictionary fontDescriptor = font.GetDictionary("/FontDescriptor", (PDFDictionary)null);
                             if (fontDescriptor == null)
                             {
                                 // Composite (Type0) fonts keep their descriptor on the first
                                 // descendant font rather than on the font itself.
-                                PDFArray descendantFonts = font.pdf4net_symbol01("/DescendantFonts", (PDFArray)null);
+                                PDFArray descendantFonts = font.GetArray("/DescendantFonts", (PDFArray)null);
                                 if (descendantFonts != null)
                                 {
-                                    font = descendantFonts.boi(0);
-                                    if (font != null) fontDescriptor = font.pdf4net_symbol01("/FontDescriptor", (PDFDictionary)null);
+                                    font = descendantFonts.GetDictionary(0);
+                                    if (font != null) fontDescriptor = font.GetDictionary("/FontDescriptor", (PDFDictionary)null);
                                 }
                             }
                             if (fontDescriptor != null)
                             {
-                                fontDescriptor.boq("/FontName", baseFont);
+                                fontDescriptor.SetName("/FontName", baseFont);
                                 PDFCosObject fontFile = new PDFCosObject();
                                 fontFile.Stream = pdf4net_symbol04.pdf4net_symbol05(fontData);
-                                fontFile.Dictionary.boq("/Filter", "/FlateDecode");
+                                fontFile.Dictionary.SetName("/Filter", "/FlateDecode");
                                 // /Length1 is the uncompressed font size that FontFile2 requires,
                                 // not the length of the compressed stream.
-                                fontFile.Dictionary.bop("/Length1", fontData.Length);
-                                fontDescriptor.bon("/FontFile2", fontFile);
+                                fontFile.Dictionary.SetInteger("/Length1", fontData.Length);
+                                fontDescriptor.SetCosObject("/FontFile2", fontFile);
                                 // A /CIDSet is only replaced when one already exists, so it stays
                                 // consistent with the subset glyphs.
                                 if (fontDescriptor["/CIDSet"] != null)
                                 {
                                     PDFCosObject cidSetStream = new PDFCosObject();
                                     cidSetStream.Stream = pdf4net_symbol04.pdf4net_symbol05(cidSet);
-                                    cidSetStream.Dictionary.boq("/Filter", "/FlateDecode");
+                                    cidSetStream.Dictionary.SetName("/Filter", "/FlateDecode");
                                     fontDescriptor["/CIDSet"] = cidSetStream;
                                 }
 
@@ -453,19 +453,19 @@ namespace PdfLayout
                 }
             }
 
-            PDFDictionary xObjects = resources.pdf4net_symbol01("/XObject", (PDFDictionary)null);
+            PDFDictionary xObjects = resources.GetDictionary("/XObject", (PDFDictionary)null);
             if (xObjects != null)
             {
                 String[] xObjectNames = xObjects.Keys;
                 for (int i = 0; i<xObjectNames.Length; i++)
                 {
-                    PDFDictionary xObject = xObjects.pdf4net_symbol01(xObjectNames[i], (PDFDictionary)null);
+                    PDFDictionary xObject = xObjects.GetDictionary(xObjectNames[i], (PDFDictionary)null);
                     if (xObject != null)
                     {
-                        String subtype = xObject.pdf4net_symbol01("/Subtype", "");
+                        String subtype = xObject.GetString("/Subtype", "");
                         if (subtype == "/Form")
                         {
-                            PDFDictionary formResources = xObject.pdf4net_symbol01("/Resources", (PDFDictionary)null);
+                            PDFDictionary formResources = xObject.GetDictionary("/Resources", (PDFDictionary)null);
                             if (formResources != null)
                             {
                                 SubsetFonts(formResources);
@@ -477,7 +477,7 @@ namespace PdfLayout
 
             // The marker is removed and Modified is reset, so this temporary entry leaves no trace
             // of a change.
-            resources.pdf4net_symbol04("/SubsetInProgress");
+            resources.Remove("/SubsetInProgress");
             resources.Modified = false;
         }
     }

@@ -23,7 +23,7 @@ namespace PdfContent
     {
         internal static void RotatePoint(double centerX, double centerY, double pointX, double pointY, double angle, out double rotatedX, out double rotatedY)
         {
-            RotatePoint(centerX, centerY, pointX, pointY, angle, global::pdf4net_symbol07.pdf4net_symbol06.LeftToRight, global::pdf4net_symbol03.pdf4net_symbol07.TopToBottom, out rotatedX, out rotatedY);
+            RotatePoint(centerX, centerY, pointX, pointY, angle, GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection.LeftToRight, GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection.TopToBottom, out rotatedX, out rotatedY);
         }
 
         /// <summary>
@@ -32,7 +32,7 @@ namespace PdfContent
         /// are not read by this body. Example: centre (0,0), point (10,0), angle 90 gives distance
         /// 10 and base angle 0, so the result is (0,-10).
         /// </summary>
-        internal static void RotatePoint(double centerX, double centerY, double pointX, double pointY, double angle, global::pdf4net_symbol07.pdf4net_symbol06 horizontalDirection, global::pdf4net_symbol03.pdf4net_symbol07 verticalDirection, out double rotatedX, out double rotatedY)
+        internal static void RotatePoint(double centerX, double centerY, double pointX, double pointY, double angle, GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection horizontalDirection, GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection verticalDirection, out double rotatedX, out double rotatedY)
         {
             rotatedX = pointX;
             rotatedY = pointY;
@@ -197,13 +197,13 @@ namespace PdfContent
 
         internal static void WriteStrokeColor(MemoryStream stream, GARSALIX.Components.PDF4NET.Graphics.PDFColor color)
         {
-            byte[] buffer = Encoding.ASCII.GetBytes(string.Format(System.Globalization.CultureInfo.InvariantCulture, "{0}\n", new object[] { color.pdf4net_symbol00() }));
+            byte[] buffer = Encoding.ASCII.GetBytes(string.Format(System.Globalization.CultureInfo.InvariantCulture, "{0}\n", new object[] { color.ToStrokeColorString() }));
             stream.Write(buffer, 0, buffer.Length);
         }
 
         internal static void WriteFillColor(MemoryStream stream, GARSALIX.Components.PDF4NET.Graphics.PDFColor color)
         {
-            byte[] buffer = Encoding.ASCII.GetBytes(string.Format(System.Globalization.CultureInfo.InvariantCulture, "{0}\n", new object[] { color.pdf4net_symbol01() }));
+            byte[] buffer = Encoding.ASCII.GetBytes(string.Format(System.Globalization.CultureInfo.InvariantCulture, "{0}\n", new object[] { color.ToFillColorString() }));
             stream.Write(buffer, 0, buffer.Length);
         }
 

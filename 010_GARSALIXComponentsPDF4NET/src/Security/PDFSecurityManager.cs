@@ -87,7 +87,7 @@ namespace GARSALIX.Components.PDF4NET.Security
             set
             {
                 algorithm = value;
-                if (algorithm == EncryptionAlgorithm.AES128)
+                if (algorithm == EncryptionAlgorithm.Aes)
                     key = EncryptionKeySize.Use128BitKey;
             }
         }
@@ -116,7 +116,7 @@ namespace GARSALIX.Components.PDF4NET.Security
             get { return key; }
             set
             {
-                if (algorithm != EncryptionAlgorithm.AES128)//AES-128 is always 128-bit
+                if (algorithm != EncryptionAlgorithm.Aes)//AES-128 is always 128-bit
                     key = value;
             }
         }
@@ -438,7 +438,7 @@ namespace GARSALIX.Components.PDF4NET.Security
             ms.Write(key_salt, 0, key_salt.Length);
             ms.Write(key_data, 0, key_data.Length);
 
-            if (algorithm == EncryptionAlgorithm.AES128)
+            if (algorithm == EncryptionAlgorithm.Aes)
             {
                 // Append "sAlT" (AES only)
                 ms.Write(sAdobe, 0, sAdobe.Length);
@@ -574,7 +574,7 @@ namespace GARSALIX.Components.PDF4NET.Security
                 result = new byte[data.Length];
                 Rc4Crypt(data, 0, data.Length, result);
             }
-            else if (algorithm == EncryptionAlgorithm.AES128)
+            else if (algorithm == EncryptionAlgorithm.Aes)
             {
                 byte[] iv = new byte[16];
 
@@ -585,9 +585,9 @@ namespace GARSALIX.Components.PDF4NET.Security
                 }
 
                 byte[] key = ComputeKeyData(objectID, generationID);
-                global::pdf4net_symbol00.pdf4net_symbol08 proxy = new global::pdf4net_symbol00.pdf4net_symbol08(true, key, iv);
+                GARSALIX.Components.PDF4NET.Cos.Filters.AESEncryption proxy = new GARSALIX.Components.PDF4NET.Cos.Filters.AESEncryption(true, key, iv);
 
-                result = proxy.pdf4net_symbol00(data);
+                result = proxy.decryptData(data);
             }
 
             return result;
@@ -605,7 +605,7 @@ namespace GARSALIX.Components.PDF4NET.Security
                 result = new byte[data.Length];
                 Rc4Crypt(data, 0, data.Length, result);
             }
-            else if (algorithm == EncryptionAlgorithm.AES128)
+            else if (algorithm == EncryptionAlgorithm.Aes)
             {
                 // Data must hold the 16-byte IV followed by encrypted bytes
                 if (data.Length <= 16)
@@ -618,11 +618,11 @@ namespace GARSALIX.Components.PDF4NET.Security
                 Array.Copy(data, iv.Length, data2, 0, data2.Length);
 
                 byte[] key = ComputeKeyData(objectID, generationID);
-                global::pdf4net_symbol00.pdf4net_symbol08 proxy = new global::pdf4net_symbol00.pdf4net_symbol08(false, key, iv);
+                GARSALIX.Components.PDF4NET.Cos.Filters.AESEncryption proxy = new GARSALIX.Components.PDF4NET.Cos.Filters.AESEncryption(false, key, iv);
 
                 try
                 {
-                    result = proxy.pdf4net_symbol00(data2);
+                    result = proxy.decryptData(data2);
                 }
                 catch
                 {
@@ -640,7 +640,7 @@ namespace GARSALIX.Components.PDF4NET.Security
 
             string cfm;//Encryption algorithm
 
-            if (algorithm == EncryptionAlgorithm.AES128)
+            if (algorithm == EncryptionAlgorithm.Aes)
             {
                 simpleLength = 128;
 

@@ -32,7 +32,7 @@ namespace pdf4net_symbol07
     return num;
 		}
 
-		internal static void AdjustTextPosition(string arg , PDFFontBase font, PDFTextAlign textAlign, ref double x, ref double y, double baseAngle, pdf4net_symbol06 writingMode, global::pdf4net_symbol03.pdf4net_symbol07 verticalAlign )
+		internal static void AdjustTextPosition(string arg , PDFFontBase font, PDFTextAlign textAlign, ref double x, ref double y, double baseAngle, GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection writingMode, GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection verticalAlign )
 		{
 			// get the text width
 			double textLength = font.MeasureString(arg) ;
@@ -44,15 +44,15 @@ namespace pdf4net_symbol07
 		/// overrides BorderBottom, Bottom overrides Middle and Top, and Right overrides Center and
 		/// Left. Vertical offsets are negated unless the vertical direction is TopToBottom.
 		/// </summary>
-		internal static void AdjustTextPosition(double arg , PDFFontBase font, PDFTextAlign textAlign, ref double x, ref double y, double baseAngle, pdf4net_symbol06 writingMode, global::pdf4net_symbol03.pdf4net_symbol07 verticalAlign )
+		internal static void AdjustTextPosition(double arg , PDFFontBase font, PDFTextAlign textAlign, ref double x, ref double y, double baseAngle, GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection writingMode, GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection verticalAlign )
 		{
 			double width = 0;
 			double height = 0;
 			if ((textAlign & PDFTextAlign.Top) == PDFTextAlign.Top)
-				height = verticalAlign == global::pdf4net_symbol03.pdf4net_symbol07.TopToBottom ? font.AbsoluteHeight :- font.AbsoluteHeight;
+				height = verticalAlign == GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection.TopToBottom ? font.AbsoluteHeight :- font.AbsoluteHeight;
 
 			if ((textAlign & PDFTextAlign.Middle) == PDFTextAlign.Middle)
-				height = verticalAlign == global::pdf4net_symbol03.pdf4net_symbol07.TopToBottom ? font.AbsoluteHeight / 2 :- font.AbsoluteHeight / 2;
+				height = verticalAlign == GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection.TopToBottom ? font.AbsoluteHeight / 2 :- font.AbsoluteHeight / 2;
 
 			if ((textAlign & PDFTextAlign.Bottom) == PDFTextAlign.Bottom)
 				height = 0;
@@ -60,10 +60,10 @@ namespace pdf4net_symbol07
 			// Metrics are in 1/1000 units of the font size. For example, Descent -200 at size 10
 			// gives 1.2 * -200 * 10 / 1000 = -2.4.
 			if ((textAlign & PDFTextAlign.BorderBottom) == PDFTextAlign.BorderBottom)
-				height = verticalAlign == global::pdf4net_symbol03.pdf4net_symbol07.TopToBottom ? 1.2 * font.Metrics.Descent * font.Size / 1000 :-1.2 * font.Metrics.Descent * font.Size / 1000;
+				height = verticalAlign == GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection.TopToBottom ? 1.2 * font.Metrics.Descent * font.Size / 1000 :-1.2 * font.Metrics.Descent * font.Size / 1000;
 
 			if ((textAlign & PDFTextAlign.BorderCenter ) == PDFTextAlign.BorderCenter)
-				height = verticalAlign == global::pdf4net_symbol03.pdf4net_symbol07.TopToBottom ? (font.AbsoluteHeight + font.Metrics.Descent * font.Size / 1000) / 2 :-(font.AbsoluteHeight + font.Metrics.Descent * font.Size / 1000) / 2;
+				height = verticalAlign == GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection.TopToBottom ? (font.AbsoluteHeight + font.Metrics.Descent * font.Size / 1000) / 2 :-(font.AbsoluteHeight + font.Metrics.Descent * font.Size / 1000) / 2;
 
 			if ((textAlign & PDFTextAlign.Left ) == PDFTextAlign.Left)
 				width = 0;
@@ -80,7 +80,7 @@ namespace pdf4net_symbol07
 			TranslatePosition( ref x, ref y, width, height, baseAngle, writingMode, verticalAlign );
 		}
 
-		internal static void TranslatePosition( ref double x , ref double y , double hOffset , double vOffset , double baseAngle, pdf4net_symbol06 writingMode, global::pdf4net_symbol03.pdf4net_symbol07 verticalAlign )
+		internal static void TranslatePosition( ref double x , ref double y , double hOffset , double vOffset , double baseAngle, GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection writingMode, GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection verticalAlign )
 		{
 			// The horizontal offset is subtracted and the vertical offset added before the base
 			// angle is applied.
@@ -88,7 +88,7 @@ namespace pdf4net_symbol07
 			double dy = y + vOffset;
 
 			// calculate it according to base angle
-			global::pdf4net_symbol07.pdf4net_symbol00.yj ( x , y , dx, dy , baseAngle , writingMode, verticalAlign, out x , out y );
+			PdfContent.ContentStreamWriter.RotatePoint( x , y , dx, dy , baseAngle , writingMode, verticalAlign, out x , out y );
 		}
 
 		

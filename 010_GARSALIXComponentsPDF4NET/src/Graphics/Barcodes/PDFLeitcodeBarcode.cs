@@ -1,5 +1,4 @@
 using GARSALIX.Components.PDF4NET.Graphics.Shapes;
-using GARSALIX.Components.PDF4NET.Graphics.Text;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {

@@ -1,6 +1,5 @@
 using GARSALIX.Components.PDF4NET.Graphics.Shapes;
 using System.Text;
-using GARSALIX.Components.PDF4NET.Graphics.Text;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {

@@ -16,7 +16,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 		{
             // An indirect reference is replaced by its dictionary, so the getters below can read
             // index 1 directly.
-            PDFCosObject cosObject = RawCalGrayColorSpace.GetObject(1) as PDFCosObject;
+            PDFCosObject cosObject = RawCalGrayColorSpace.GetItem(1) as PDFCosObject;
 
             if (cosObject != null)
             {
@@ -66,7 +66,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 
                 if (array != null)
                 {
-                    whitePoint = array.ToArray();
+                    whitePoint = array.ToDoubleArray();
                 }
 
                 return whitePoint;
@@ -86,7 +86,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 }
 
                 PDFDictionary calGray = RawCalGrayColorSpace.GetDictionary(1);
-                calGray.Add("/WhitePoint", new PDFArray(value));
+                calGray.SetArray("/WhitePoint", new PDFArray(value));
             }
         }
 
@@ -101,7 +101,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 
                 if (array != null)
                 {
-                    blackPoint = array.ToArray();
+                    blackPoint = array.ToDoubleArray();
                 }
 
                 return blackPoint;
@@ -119,11 +119,11 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 
                 if (value != null)
                 {
-                    calGray.Add("/BlackPoint", new PDFArray(value));
+                    calGray.SetArray("/BlackPoint", new PDFArray(value));
                 }
                 else
                 {
-                    calGray.RemoveEntry("/BlackPoint");
+                    calGray.Remove("/BlackPoint");
                 }
             }
         }
@@ -142,7 +142,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             {
                 PDFDictionary calGray = RawCalGrayColorSpace.GetDictionary(1);
 
-                calGray.Add("/Gamma", value);
+                calGray.SetNumber("/Gamma", value);
             }
         }
         #endregion

@@ -2,7 +2,6 @@ using System;
 
 using GARSALIX.Components.PDF4NET;
 using GARSALIX.Components.PDF4NET.Cos;
-using GARSALIX.Components.PDF4NET.Documents;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 {
@@ -112,7 +111,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 
                 if (rawArray.Length > 0)
                 {
-                    string arrayType = rawArray.GetName(0);
+                    string arrayType = rawArray.GetString(0);
 
                     switch (arrayType)
                     {

@@ -27,7 +27,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
         internal PDFLabColorSpace(PDFArray rawColorSpace)
             : base(rawColorSpace)
         {
-            PDFCosObject tempLabDict = RawLabColorSpace.ToPdfCosObject(1);
+            PDFCosObject tempLabDict = RawLabColorSpace.GetCosObject(1);
             if (tempLabDict != null)
             {
                 RawLabColorSpace[1] = tempLabDict.Dictionary;
@@ -77,7 +77,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             {
                 double[] result = null;
                 
-                PDFDictionary LabParams = RawLabColorSpace.ToPdfDictionary(1);
+                PDFDictionary LabParams = RawLabColorSpace.GetDictionary(1);
                 PDFArray WhitParam = LabParams.GetArray("/WhitePoint", null);
                 if (WhitParam != null)
                 {
@@ -99,8 +99,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                     throw new ArgumentOutOfRangeException("WhitePoint",
                         "WhitePoint array must have 3 elements.");
                 }
-                PDFDictionary LabParams = RawLabColorSpace.ToPdfDictionary(1);
-                LabParams.SetByName("/WhitePoint", new PDFArray(value));
+                PDFDictionary LabParams = RawLabColorSpace.GetDictionary(1);
+                LabParams.SetArray("/WhitePoint", new PDFArray(value));
             }
         }
         #endregion
@@ -116,7 +116,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             {
                 double[] result = null;
 
-                PDFDictionary LabParams = RawLabColorSpace.ToPdfDictionary(1);
+                PDFDictionary LabParams = RawLabColorSpace.GetDictionary(1);
                 PDFArray BlackParam = LabParams.GetArray("/BlackPoint", null);
                 if (BlackParam != null)
                 {
@@ -133,14 +133,14 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                     throw new ArgumentOutOfRangeException("BlackPoint",
                         "BlackPoint array must have 3 elements.");
                 }
-                PDFDictionary LabParams = RawLabColorSpace.ToPdfDictionary(1);
+                PDFDictionary LabParams = RawLabColorSpace.GetDictionary(1);
                 if (value != null)
                 {
-                    LabParams.SetByName("/BlackPoint", new PDFArray(value));
+                    LabParams.SetArray("/BlackPoint", new PDFArray(value));
                 }
                 else
                 {
-                    LabParams.RemoveByName("/BlackPoint");
+                    LabParams.Remove("/BlackPoint");
                 }
             }
         }
@@ -158,7 +158,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             get
             {
                 double[] result = null;
-                PDFDictionary labParams=RawLabColorSpace.ToPdfDictionary(1);
+                PDFDictionary labParams=RawLabColorSpace.GetDictionary(1);
                 PDFArray rangeParam = labParams.GetArray("/Range", null);
                 if (rangeParam != null)
                 {
@@ -175,14 +175,14 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                     throw new ArgumentOutOfRangeException("Range",
                         "range array must have 4 elements.");
                 }
-                PDFDictionary LabParams = RawLabColorSpace.ToPdfDictionary(1);
+                PDFDictionary LabParams = RawLabColorSpace.GetDictionary(1);
                 if (value != null)
                 {
-                    LabParams.SetByName("/Range", new PDFArray(value));
+                    LabParams.SetArray("/Range", new PDFArray(value));
                 }
                 else
                 {
-                    LabParams.RemoveByName("/Range");
+                    LabParams.Remove("/Range");
                 }
             }
         }
@@ -195,7 +195,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
         /// <param name="colorComponents">The color components to convert. This array
         /// must contain the three values L*, a* and b*.</param>
         /// <returns>PDFRgbColor object</returns>
-        internal override PDFRgbColor ToRgb(double[] colorComponents)
+        internal override PDFRgbColor GetColor(double[] colorComponents)
         {
             // A null array or one whose length is not 3 yields black (0, 0, 0).
             PDFRgbColor color = new PDFRgbColor(0, 0, 0);

@@ -8,7 +8,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 	/// <summary>
 	/// Class representing predefined Pantone colors.
 	/// </summary>
-	public class PDFPantoneColor: PDFSeparationColor
+	public partial class PDFPantoneColor : PDFSeparationColor
 	{
 		#region Properties
 

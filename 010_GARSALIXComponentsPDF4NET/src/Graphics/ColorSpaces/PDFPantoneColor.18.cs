@@ -9,7 +9,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
     /// Every entry repeats the same four steps, so a new ink needs only another copy with its own
     /// name and C1.
     /// </summary>
-    public class PDFPantoneColor : PDFSeparationColor
+    public partial class PDFPantoneColor : PDFSeparationColor
     {
         /// <summary>
         /// Every read builds a new function, a new colour space and a new colour. Two reads never

@@ -6,7 +6,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
     /// Each catalogue entry is a separation colour whose colorant is the ink name and whose tint
     /// transform gives the four-component equivalent carried in C1.
     /// </summary>
-    public class PDFPantoneColor : PDFSeparationColor
+    public partial class PDFPantoneColor : PDFSeparationColor
     {
         /// <summary>
         /// Every getter builds a new function, colour space and colour on each call, so changing

@@ -11,7 +11,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 	/// steps: name the ink, give its fallback mix as the function's C1 values, attach the function
 	/// as the tint transform, and wrap the result.
 	/// </summary>
-	public class PDFPantoneColor : PDFSeparationColor
+	public partial class PDFPantoneColor : PDFSeparationColor
 	{
 
 		static public PDFPantoneColor PANTONE193

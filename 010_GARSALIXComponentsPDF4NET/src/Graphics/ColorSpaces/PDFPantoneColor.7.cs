@@ -1,6 +1,6 @@
 namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 {
-	public partial class PDFPantoneColor : GARSALIX.Components.PDF4NET.Graphics.ColorSpaces.PDFSeparationColor
+	public partial class PDFPantoneColor : PDFSeparationColor
 	{
 		#region PDFPantoneColor
 		#region PANTONE_292_C

@@ -10,7 +10,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 	/// available. All entries follow the same pattern and differ only in the colorant string and
 	/// the C1 array.
 	/// </summary>
-	public class PDFPantoneColor : PDFSeparationColor
+	public partial class PDFPantoneColor : PDFSeparationColor
 	{
 		/// <summary>
 		/// Every read of this property builds a new function, colour space and colour. Changing the

@@ -24,16 +24,16 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
         public PDFSeparationColorSpace(PDFArray rawColorSpace)
             : base(rawColorSpace)
         {
-            PDFObject alternateColorSpace = RawSeparationColorSpace.ToPdfObject(2);
-            this.alternateColorSpace = PDFColorSpace.FromPdfObject(alternateColorSpace);
+            PDFObject alternateColorSpace = RawSeparationColorSpace.GetItem(2);
+            this.alternateColorSpace = PDFColorSpace.GetColorSpace(alternateColorSpace);
 
             // A dictionary found in element 3 is wrapped and written back. Element 3 then holds
             // the same object the tint function is built from.
-            PDFCosObject tintTransformFunction = RawSeparationColorSpace.ToPdfCosObject(3);
+            PDFCosObject tintTransformFunction = RawSeparationColorSpace.GetCosObject(3);
             if (tintTransformFunction == null)
             {
                 //sometimes the tint transfrom function is put in there directly as a dictionary
-                PDFDictionary tintTransDict = RawSeparationColorSpace.ToPdfDictionary(3);
+                PDFDictionary tintTransDict = RawSeparationColorSpace.GetDictionary(3);
                 if (tintTransDict != null) 
                 {
                     tintTransformFunction = new PDFCosObject(tintTransDict);
@@ -43,7 +43,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             // If element 3 is neither form, tintTransform stays null and ToRgb returns black.
             if (tintTransformFunction != null)
             {
-                this.tintTransform = PDFFunction.FromPdfObject(tintTransformFunction);
+                this.tintTransform = PDFFunction.CreateFunction(tintTransformFunction);
             }
 
             this.type = PDFColorSpaceType.Separation;
@@ -121,8 +121,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
             {
                 // The stored name begins with "/", which is dropped before decoding. The setter
                 // encodes the value and adds the "/" back.
-                string colorantName = RawSeparationColorSpace.GetNameString(1).Substring(1);
-                return PDFNameHelper.DecodeName(colorantName);
+                string colorantName = RawSeparationColorSpace.GetString(1).Substring(1);
+                return pdf4net_symbol04.pdf4net_symbol02(colorantName);
             }
             set
             {
@@ -130,7 +130,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 {
                     throw new ArgumentException("Colorant name cannot be null or empty", "Colorant");
                 }
-                RawSeparationColorSpace[1] = new PDFName("/" + PDFNameHelper.EncodeName(value));
+                RawSeparationColorSpace[1] = new PDFName("/" + pdf4net_symbol04.pdf4net_symbol01(value));
             }
         }
         #endregion
@@ -166,7 +166,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
         /// <param name="colorComponents">The color components to convert. This array
         /// must contain the single tint value.</param>
         /// <returns>PDFRgbColor object</returns>
-        internal override PDFRgbColor ToRgb(double[] colorComponents)
+        internal override PDFRgbColor GetColor(double[] colorComponents)
         {
             // Any combination of output count and alternate type not handled below leaves this
             // black.
@@ -181,7 +181,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 // DeviceGray.
                 if (this.tintTransform.OutputValueCount == 4)
                 {
-                    double[] cmykValues = this.tintTransform.Evaluate(colorComponents);
+                    double[] cmykValues = this.tintTransform.Process(colorComponents);
                     if (this.alternateColorSpace.Type == PDFColorSpaceType.DeviceCMYK ||
                         this.alternateColorSpace.Type == PDFColorSpaceType.ICCBased)
                     {
@@ -194,7 +194,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 }
                 else if (tintTransform.OutputValueCount == 3)
                 {
-                    double[] rgbValues = this.tintTransform.Evaluate(colorComponents);
+                    double[] rgbValues = this.tintTransform.Process(colorComponents);
                     if (this.alternateColorSpace.Type == PDFColorSpaceType.DeviceRGB ||
                         this.alternateColorSpace.Type == PDFColorSpaceType.CalRGB ||
                         this.alternateColorSpace.Type == PDFColorSpaceType.ICCBased)
@@ -208,12 +208,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                     else if (this.alternateColorSpace.Type == PDFColorSpaceType.Lab)
                     {
                         // Lab conversion clamps a* and b* in the evaluated array in place.
-                        c = this.alternateColorSpace.ToRgb(rgbValues);
+                        c = this.alternateColorSpace.GetColor(rgbValues);
                     }
                 }
                 else if (tintTransform.OutputValueCount == 1)
                 {
-                    double[] grayValues = tintTransform.Evaluate(colorComponents);
+                    double[] grayValues = tintTransform.Process(colorComponents);
                     if (this.alternateColorSpace.Type == PDFColorSpaceType.DeviceGray)
                     {
                         c = new PDFGrayColor(grayValues[0]);

@@ -94,84 +94,84 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 			int faceIndex = (int) this.CJKFontFace;
 
 			PDFDictionary styleDictionary = new PDFDictionary();
-			styleDictionary.AddStringElement("/Panose", CJKFontsData.styles[faceIndex][3]);
+			styleDictionary.SetString("/Panose", CJKFontsData.styles[faceIndex][3]);
 
 			PDFCosObject fontDescriptorObject = new PDFCosObject();
-			fontDescriptorObject.Dictionary.AddElement("/Type", "/FontDescriptor");
-			fontDescriptorObject.Dictionary.AddElement("/FontName", CJKFontsData.faceNames[faceStyle]);
-			fontDescriptorObject.Dictionary.AddElement("/Flags", CJKFontsData.flags[faceIndex]);
-			fontDescriptorObject.Dictionary.AddRawElement("/FontBBox", CJKFontsData.boundingBox[faceIndex]);
-			fontDescriptorObject.Dictionary.AddElement("/ItalicAngle", CJKFontsData.Data[faceIndex][0]);
-			fontDescriptorObject.Dictionary.AddElement("/Ascent", CJKFontsData.Data[faceIndex][1]);
-			fontDescriptorObject.Dictionary.AddElement("/Descent", CJKFontsData.Data[faceIndex][2]);
-			fontDescriptorObject.Dictionary.AddElement("/Leading", CJKFontsData.Data[faceIndex][3]);
-			fontDescriptorObject.Dictionary.AddElement("/CapHeight", CJKFontsData.Data[faceIndex][4]);
-			fontDescriptorObject.Dictionary.AddElement("/XHeight", CJKFontsData.Data[faceIndex][5]);
-			fontDescriptorObject.Dictionary.AddElement("/StemV", CJKFontsData.Data[faceIndex][6]);
-			fontDescriptorObject.Dictionary.AddElement("/StemH", CJKFontsData.Data[faceIndex][7]);
-			fontDescriptorObject.Dictionary.AddElement("/AvgWidth", CJKFontsData.Data[faceIndex][8]);
-			fontDescriptorObject.Dictionary.AddElement("/MaxWidth", CJKFontsData.Data[faceIndex][9]);
-			fontDescriptorObject.Dictionary.AddElement("/MissingWidth", CJKFontsData.Data[faceIndex][10]);
-			fontDescriptorObject.Dictionary.AddElement("/Style", styleDictionary);
+			fontDescriptorObject.Dictionary.SetName("/Type", "/FontDescriptor");
+			fontDescriptorObject.Dictionary.SetName("/FontName", CJKFontsData.faceNames[faceStyle]);
+			fontDescriptorObject.Dictionary.SetInteger("/Flags", CJKFontsData.flags[faceIndex]);
+			fontDescriptorObject.Dictionary.SetObject("/FontBBox", new CosSymbol(CJKFontsData.boundingBox[faceIndex]));
+			fontDescriptorObject.Dictionary.SetNumber("/ItalicAngle", CJKFontsData.Data[faceIndex][0]);
+			fontDescriptorObject.Dictionary.SetNumber("/Ascent", CJKFontsData.Data[faceIndex][1]);
+			fontDescriptorObject.Dictionary.SetNumber("/Descent", CJKFontsData.Data[faceIndex][2]);
+			fontDescriptorObject.Dictionary.SetNumber("/Leading", CJKFontsData.Data[faceIndex][3]);
+			fontDescriptorObject.Dictionary.SetNumber("/CapHeight", CJKFontsData.Data[faceIndex][4]);
+			fontDescriptorObject.Dictionary.SetNumber("/XHeight", CJKFontsData.Data[faceIndex][5]);
+			fontDescriptorObject.Dictionary.SetNumber("/StemV", CJKFontsData.Data[faceIndex][6]);
+			fontDescriptorObject.Dictionary.SetNumber("/StemH", CJKFontsData.Data[faceIndex][7]);
+			fontDescriptorObject.Dictionary.SetNumber("/AvgWidth", CJKFontsData.Data[faceIndex][8]);
+			fontDescriptorObject.Dictionary.SetNumber("/MaxWidth", CJKFontsData.Data[faceIndex][9]);
+			fontDescriptorObject.Dictionary.SetNumber("/MissingWidth", CJKFontsData.Data[faceIndex][10]);
+			fontDescriptorObject.Dictionary.SetDictionary("/Style", styleDictionary);
 
 			PDFDictionary cidSystemInfoDictionary = new PDFDictionary();
-			cidSystemInfoDictionary.AddStringElement("/Registry", CJKFontsData.styles[faceIndex][0]);
-			cidSystemInfoDictionary.AddStringElement("/Ordering", CJKFontsData.styles[faceIndex][1]);
-			cidSystemInfoDictionary.AddRawElement("/Supplement", CJKFontsData.styles[faceIndex][2]);
+			cidSystemInfoDictionary.SetString("/Registry", CJKFontsData.styles[faceIndex][0]);
+			cidSystemInfoDictionary.SetString("/Ordering", CJKFontsData.styles[faceIndex][1]);
+			cidSystemInfoDictionary.SetObject("/Supplement", new CosSymbol(CJKFontsData.styles[faceIndex][2]));
 
 			PDFCosObject descendantFontObject = new PDFCosObject();
-			descendantFontObject.Dictionary.AddElement("/Type", "/Font");
-			descendantFontObject.Dictionary.AddElement("/Subtype", "/CIDFontType2");
-			descendantFontObject.Dictionary.AddElement("/BaseFont", CJKFontsData.faceNames[faceStyle]);
-			descendantFontObject.Dictionary.AddElement("/CIDSystemInfo", cidSystemInfoDictionary);
-			descendantFontObject.Dictionary.AddElement("/FontDescriptor", fontDescriptorObject);
-			descendantFontObject.Dictionary.AddRawElement("/W", CJKFontsData.pdfData[faceIndex]);
-			descendantFontObject.Dictionary.AddElement("/DW", 1000.0);
+			descendantFontObject.Dictionary.SetName("/Type", "/Font");
+			descendantFontObject.Dictionary.SetName("/Subtype", "/CIDFontType2");
+			descendantFontObject.Dictionary.SetName("/BaseFont", CJKFontsData.faceNames[faceStyle]);
+			descendantFontObject.Dictionary.SetDictionary("/CIDSystemInfo", cidSystemInfoDictionary);
+			descendantFontObject.Dictionary.SetCosObject("/FontDescriptor", fontDescriptorObject);
+			descendantFontObject.Dictionary.SetObject("/W", new CosSymbol(CJKFontsData.pdfData[faceIndex]));
+			descendantFontObject.Dictionary.SetNumber("/DW", 1000.0);
 
 			PDFCosObject cosObject = new PDFCosObject();
-			cosObject.Dictionary.AddElement("/Type", "/Font");
-			cosObject.Dictionary.AddElement("/Subtype", "/Type0");
-			cosObject.Dictionary.AddElement("/Encoding", CJKFontsData.encodings[faceIndex]);
-			cosObject.Dictionary.AddElement("/BaseFont", CJKFontsData.faceNames[faceStyle]);
+			cosObject.Dictionary.SetName("/Type", "/Font");
+			cosObject.Dictionary.SetName("/Subtype", "/Type0");
+			cosObject.Dictionary.SetName("/Encoding", CJKFontsData.encodings[faceIndex]);
+			cosObject.Dictionary.SetName("/BaseFont", CJKFontsData.faceNames[faceStyle]);
 
 			PDFArray fontObjectArray = new PDFArray();
 			fontObjectArray.Add(descendantFontObject);
-			cosObject.Dictionary.AddElement("/DescendantFonts", fontObjectArray);
-			cosObject.Dictionary.AddElement("/ResName", CJKFontsData.faceNames[faceStyle]);
+			cosObject.Dictionary.SetArray("/DescendantFonts", fontObjectArray);
+			cosObject.Dictionary.SetName("/ResName", CJKFontsData.faceNames[faceStyle]);
 
 			return cosObject;
 		}
 
 		private void SetupMetrics()
 		{
-			PDFArray descendantFonts = FontDictionaryObject.Dictionary.ExtractValue(
+			PDFArray descendantFonts = FontDictionaryObject.Dictionary.GetArray(
 				"/DescendantFonts", (PDFArray) null);
 			PDFDictionary descendantFont = descendantFonts.GetDictionary(0);
 
-			PDFDictionary fontDescriptor = descendantFont.ExtractValue(
+			PDFDictionary fontDescriptor = descendantFont.GetDictionary(
 				"/FontDescriptor", (PDFDictionary) null);
 
-			string name = PDFConverter.RemoveSlash(fontDescriptor.ExtractValue(
+			string name = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol02(fontDescriptor.GetString(
 			                                       	"/FontName", "/").Substring(1));
-			string boundingBox = fontDescriptor.ExtractValue(
+			string boundingBox = fontDescriptor.GetString(
 				"/FontBBox", "[0 0 0 0]");
-			double ascent = fontDescriptor.ExtractValue(
+			double ascent = fontDescriptor.GetNumber(
 				"/Ascent", 0.0);
-			double descent = fontDescriptor.ExtractValue(
+			double descent = fontDescriptor.GetNumber(
 				"/Descent", 0.0);
-			double leading = fontDescriptor.ExtractValue(
+			double leading = fontDescriptor.GetNumber(
 				"/Leading", 0.0);
-			double capHeight = fontDescriptor.ExtractValue(
+			double capHeight = fontDescriptor.GetNumber(
 				"/CapHeight", 0.0);
-			double xHeight = fontDescriptor.ExtractValue(
+			double xHeight = fontDescriptor.GetNumber(
 				"/XHeight", 0.0);
-			double stemV = fontDescriptor.ExtractValue(
+			double stemV = fontDescriptor.GetNumber(
 				"/StemV", 0.0);
-			double stemH = fontDescriptor.ExtractValue(
+			double stemH = fontDescriptor.GetNumber(
 				"/StemH", 0.0);
-			double avgWidth = fontDescriptor.ExtractValue(
+			double avgWidth = fontDescriptor.GetNumber(
 				"/AvgWidth", 0.0);
-			double maxWidth = fontDescriptor.ExtractValue(
+			double maxWidth = fontDescriptor.GetNumber(
 				"/MaxWidth", 0.0);
 
 			this.fontMetrics = new PDFFontMetrics(
@@ -184,7 +184,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 		{
 			int index = -1;
 
-			if (this.CJKFontFace == CJKFontFace.HeiseiKakuGoW5)
+			if (this.CJKFontFace == CJKFontFace.HeiseiKakuGothicW5)
 			{
 				if (Bold && Italic)
 					index = 3;
@@ -316,10 +316,10 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 			while (index < textLength)
 			{
-				Languages lang = PDFConverter.IdentifyStringLanguage(
+				Languages lang = GARSALIX.Components.PDF4NET.pdf4net_symbol04.bqy(
 					text[index].ToString());
 
-				if ((lang == Languages.NoLanguage) ||
+				if ((lang == Languages.WesternAnsi || lang == Languages.WesternUnicode) ||
 				    (lang == Languages.Japanese) ||
 				    (lang == Languages.Korean))
 				{

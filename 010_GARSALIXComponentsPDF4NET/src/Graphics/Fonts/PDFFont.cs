@@ -24,7 +24,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 		{
 			FontDictionaryObject = fontDictionaryObject;
 
-            string baseFont = fontDictionaryObject.Dictionary.GetKeyValue("/BaseFont", null);
+            string baseFont = fontDictionaryObject.Dictionary.GetString("/BaseFont", null);
 
 			// Each prefix test runs in turn, so fontFace keeps the face of the last prefix that
 			// matched; a /BaseFont matching none leaves the enum default.
@@ -316,7 +316,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 			PDFCosObject fontDict = new PDFCosObject();;
 
-			fontDict.Dictionary.SetNameValue("/Type", "/Font");
+			fontDict.Dictionary.SetName("/Type", "/Font");
 
 			// Indexes 12-19 (Arial and Verdana) are written as TrueType with their own widths and
 			// descriptor; the rest are Type1 standard fonts.
@@ -325,52 +325,52 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 				PDFCosObject fontDescriptor = new PDFCosObject();
 
 
-				fontDescriptor.Dictionary.SetNameValue("/Type", "/FontDescriptor");
-				fontDescriptor.Dictionary.SetNameValue("/FontName", PDFFontData.names[i]);
-				fontDescriptor.Dictionary.SetNumberValue("/CapHeight", PDFFontData.maxHeights[i]);
-				fontDescriptor.Dictionary.SetNumberValue("/Ascent", PDFFontData.ascents[i]);
-				fontDescriptor.Dictionary.SetNumberValue("/Descent", PDFFontData.descents[i]);
-				fontDescriptor.Dictionary.SetNumberValue("/Leading", 0);
-				fontDescriptor.Dictionary.SetNumberValue("/StemV", PDFFontData.stemVs[i]);
-				fontDescriptor.Dictionary.SetNumberValue("/ItalicAngle", 0);
-				fontDescriptor.Dictionary.SetKeyValue("/FontBBox", PDFFontData.bBoxes[i]);
+				fontDescriptor.Dictionary.SetName("/Type", "/FontDescriptor");
+				fontDescriptor.Dictionary.SetName("/FontName", PDFFontData.names[i]);
+				fontDescriptor.Dictionary.SetNumber("/CapHeight", PDFFontData.maxHeights[i]);
+				fontDescriptor.Dictionary.SetNumber("/Ascent", PDFFontData.ascents[i]);
+				fontDescriptor.Dictionary.SetNumber("/Descent", PDFFontData.descents[i]);
+				fontDescriptor.Dictionary.SetInteger("/Leading", 0);
+				fontDescriptor.Dictionary.SetNumber("/StemV", PDFFontData.stemVs[i]);
+				fontDescriptor.Dictionary.SetInteger("/ItalicAngle", 0);
+				fontDescriptor.Dictionary.SetObject("/FontBBox", new CosSymbol(PDFFontData.bBoxes[i]));
 				// Flag 32 marks the font as nonsymbolic, which fits the WinAnsi encoding set
 				// below.
-				fontDescriptor.Dictionary.SetNumberValue("/Flags", 32);
+				fontDescriptor.Dictionary.SetInteger("/Flags", 32);
 
-				fontDict.Dictionary.SetNameValue("/Subtype", "/TrueType");
-				fontDict.Dictionary.SetNumberValue("/FirstChar", 0);
+				fontDict.Dictionary.SetName("/Subtype", "/TrueType");
+				fontDict.Dictionary.SetInteger("/FirstChar", 0);
 				// Codes 0 to 255 match the 256-entry width row used for one 1252 byte per
 				// character.
-				fontDict.Dictionary.SetNumberValue("/LastChar", 255);
+				fontDict.Dictionary.SetInteger("/LastChar", 255);
 
 				fontDict.Dictionary["/Widths"] = new PDFArray(PDFFontData.widths[i]);
-				fontDict.Dictionary.SetObjectReference("/FontDescriptor", fontDescriptor);
+				fontDict.Dictionary.SetCosObject("/FontDescriptor", fontDescriptor);
 			}
 			else
-				fontDict.Dictionary.SetNameValue("/Subtype", "/Type1");
+				fontDict.Dictionary.SetName("/Subtype", "/Type1");
 
 			
 			// Symbol and ZapfDingbats keep their built-in encodings, so no /Encoding is written
 			// for them.
 			if (i < 20)
 			{
-				fontDict.Dictionary.SetNameValue("/Encoding", "/WinAnsiEncoding");
+				fontDict.Dictionary.SetName("/Encoding", "/WinAnsiEncoding");
 			}
 
-			fontDict.Dictionary.SetNameValue("/BaseFont", PDFFontData.names[i]);
+			fontDict.Dictionary.SetName("/BaseFont", PDFFontData.names[i]);
 
-			fontDict.Dictionary.SetNameValue("/ResName", PDFFontData.names[i]);
+			fontDict.Dictionary.SetName("/ResName", PDFFontData.names[i]);
             // Metrics are refreshed with every rebuild so they follow the current face and style.
             InitializeMetrics();
 
 			return fontDict;
 		}
 		
-		internal override byte[] GetEncodedText(string text)
+		internal override byte[] PrintCommands(string text)
 		{
 			// Text is written as a PDF literal string, octal-escaped inside the parentheses.
-			text = "(" + ConvertToOctal(text) + ")";
+			text = "(" + ReplaceSpecialChars(text) + ")";
             Encoding enc = System.Text.Encoding.GetEncoding(1252);
 			return enc.GetBytes(text);
 		}

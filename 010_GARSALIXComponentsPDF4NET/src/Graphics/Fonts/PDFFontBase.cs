@@ -68,7 +68,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 		internal string ResourceName
 		{
-			get { return this.fontDictionaryObject.Dictionary.ExtractValue("/ResName", ""); }
+			get { return this.fontDictionaryObject.Dictionary.GetString("/ResName", ""); }
 		}
 
 		internal string FontName
@@ -87,7 +87,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 		internal string BaseFont
 		{
-			get { return this.fontDictionaryObject.Dictionary.ExtractValue("/BaseFont", ""); }
+			get { return this.fontDictionaryObject.Dictionary.GetString("/BaseFont", ""); }
 		}
 
 		internal abstract double AbsoluteHeight { get; }

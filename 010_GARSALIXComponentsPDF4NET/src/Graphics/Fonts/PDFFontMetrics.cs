@@ -39,7 +39,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             try
             {
                 // ReadBBox is expected to return at least four numbers, read as two corners.
-                float[] bb = PDFCosParser.ReadBBox(Encoding.ASCII.GetBytes(bBox));
+                float[] bb = CosParser.ParseRealArray(Encoding.ASCII.GetBytes(bBox));
 
                 this.bBox = new PDFRectangle(bb[0], bb[1], bb[2], bb[3]);
             }

@@ -9,7 +9,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
     public class TrueTypeFont : PDFFontBase
     {
         // Fields
-        private global::pdf4net_symbol03.h parser;
+        private TrueTypeFonts.TrueTypeFontParser parser;
         private bool isFontSubset;
         private string fontName;
 
@@ -17,16 +17,16 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
         internal TrueTypeFont(PDFCosObject fontDictionaryObject, bool buildParser)
         {
             this.FontDictionaryObject = fontDictionaryObject;
-            PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+            PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.GetDictionary("/FontDescriptor", (PDFDictionary) null);
             if (fontDescriptor != null)
             {
-                PDFCosObject fontFile = fontDescriptor.pdf4net_symbol01("/FontFile2", (PDFCosObject) null);
+                PDFCosObject fontFile = fontDescriptor.GetCosObject("/FontFile2", (PDFCosObject) null);
                 if (fontFile != null)
                 {
                     if (buildParser)
                     {
                         MemoryStream fontStream = new MemoryStream(fontFile.DecodedStream);
-                        this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(fontStream);
+                        this.parser = new TrueTypeFonts.TrueTypeFontParser(fontStream);
                         fontStream.Close();
                     }
                 }
@@ -45,7 +45,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             using (FileStream fontStream = new FileStream(trueTypeFontFile, FileMode.Open, FileAccess.Read, FileShare.Read))
             {
                 this.Size = size;
-                this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(fontStream);
+                this.parser = new TrueTypeFonts.TrueTypeFontParser(fontStream);
                 this.InitializeFromParser(embed, unicode);
             }
         }
@@ -55,8 +55,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             using (FileStream fontStream = new FileStream(trueTypeCollectionFile, FileMode.Open, FileAccess.Read, FileShare.Read))
             {
                 this.Size = size;
-                this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(fontStream);
-                ((global::pdf4net_symbol04.pdf4net_symbol03) this.parser).FontIndex = fontIndex;
+                this.parser = new TrueTypeFonts.TrueTypeFontParser(fontStream);
+                ((TrueTypeFonts.TrueTypeFontParser) this.parser).FontIndex = fontIndex;
                 this.InitializeFromParser(embed, unicode);
             }
         }
@@ -68,15 +68,15 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
         public TrueTypeFont(Stream trueTypeFontStream, double size, bool embed, bool unicode)
         {
             this.Size = size;
-            this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(trueTypeFontStream);
+            this.parser = new TrueTypeFonts.TrueTypeFontParser(trueTypeFontStream);
             this.InitializeFromParser(embed, unicode);
         }
 
         public TrueTypeFont(Stream trueTypeCollectionStream, int fontIndex, double size, bool embed, bool unicode)
         {
             this.Size = size;
-            this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(trueTypeCollectionStream);
-            ((global::pdf4net_symbol04.pdf4net_symbol03) this.parser).FontIndex = fontIndex;
+            this.parser = new TrueTypeFonts.TrueTypeFontParser(trueTypeCollectionStream);
+            ((TrueTypeFonts.TrueTypeFontParser) this.parser).FontIndex = fontIndex;
             this.InitializeFromParser(embed, unicode);
         }
 
@@ -94,46 +94,46 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             // Fonts built from a file or stream start out as subsets; clearing IsFontSubset
             // afterwards embeds the full font.
             this.isFontSubset = true;
-            this.parser.bpk();
+            this.parser.Parse();
             this.fontName = this.parser.FriendlyName;
-            this.FontDictionaryObject = this.parser.pdf4net_symbol02(embed, unicode);
-            string baseFont = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/BaseFont", "");
+            this.FontDictionaryObject = this.parser.CreateFontDictionary(embed, unicode);
+            string baseFont = base.FontDictionaryObject.Dictionary.GetString("/BaseFont", "");
             // The resource name is taken from the base font name chosen by the parser.
-            base.FontDictionaryObject.Dictionary.boq("/ResName", baseFont);
+            base.FontDictionaryObject.Dictionary.SetName("/ResName", baseFont);
             this.LoadFontMetrics();
         }
 
         private void LoadFontMetrics()
         {
-            PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+            PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.GetDictionary("/FontDescriptor", (PDFDictionary) null);
             if (fontDescriptor == null)
             {
                 // Composite fonts keep their descriptor on the first descendant font, not on the
                 // top-level dictionary.
-                PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/DescendantFonts", (PDFArray) null);
+                PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.GetArray("/DescendantFonts", (PDFArray) null);
                 if (descendantFonts != null)
                 {
-                    PDFDictionary descendantFont = descendantFonts.boi(0);
+                    PDFDictionary descendantFont = descendantFonts.GetDictionary(0);
                     if (descendantFont != null)
                     {
-                        fontDescriptor = descendantFont.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+                        fontDescriptor = descendantFont.GetDictionary("/FontDescriptor", (PDFDictionary) null);
                     }
                 }
             }
             if (fontDescriptor != null)
             {
                 // The leading slash of the name object is removed before the name is decoded.
-                string name = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol02(fontDescriptor.pdf4net_symbol01("/FontName", "/").Substring(1));
-                string boundingBox = fontDescriptor.pdf4net_symbol01("/FontBBox", "[0 0 0 0]");
-                double ascent = fontDescriptor.pdf4net_symbol01("/Ascent", 0d);
-                double descent = fontDescriptor.pdf4net_symbol01("/Descent", 0d);
-                double leading = fontDescriptor.pdf4net_symbol01("/Leading", 0d);
-                double capHeight = fontDescriptor.pdf4net_symbol01("/CapHeight", 0d);
-                double xHeight = fontDescriptor.pdf4net_symbol01("/XHeight", 0d);
-                double stemV = fontDescriptor.pdf4net_symbol01("/StemV", 0d);
-                double stemH = fontDescriptor.pdf4net_symbol01("/StemH", 0d);
-                double avgWidth = fontDescriptor.pdf4net_symbol01("/AvgWidth", 0d);
-                double maxWidth = fontDescriptor.pdf4net_symbol01("/MaxWidth", 0d);
+                string name = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol02(fontDescriptor.GetString("/FontName", "/").Substring(1));
+                string boundingBox = fontDescriptor.GetString("/FontBBox", "[0 0 0 0]");
+                double ascent = fontDescriptor.GetNumber("/Ascent", 0d);
+                double descent = fontDescriptor.GetNumber("/Descent", 0d);
+                double leading = fontDescriptor.GetNumber("/Leading", 0d);
+                double capHeight = fontDescriptor.GetNumber("/CapHeight", 0d);
+                double xHeight = fontDescriptor.GetNumber("/XHeight", 0d);
+                double stemV = fontDescriptor.GetNumber("/StemV", 0d);
+                double stemH = fontDescriptor.GetNumber("/StemH", 0d);
+                double avgWidth = fontDescriptor.GetNumber("/AvgWidth", 0d);
+                double maxWidth = fontDescriptor.GetNumber("/MaxWidth", 0d);
                 this.fontMetrics = new PDFFontMetrics(name, ascent, descent, leading, capHeight, xHeight, stemV, stemH, avgWidth, maxWidth, boundingBox);
             }
         }
@@ -150,15 +150,15 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             TrueTypeFont font = new TrueTypeFont(base.FontDictionaryObject, false);
             if (this.parser == null)
             {
-                PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+                PDFDictionary fontDescriptor = base.FontDictionaryObject.Dictionary.GetDictionary("/FontDescriptor", (PDFDictionary) null);
                 if (fontDescriptor != null)
                 {
-                    PDFCosObject fontFile = fontDescriptor.pdf4net_symbol01("/FontFile2", (PDFCosObject) null);
+                    PDFCosObject fontFile = fontDescriptor.GetCosObject("/FontFile2", (PDFCosObject) null);
                     if (fontFile != null)
                     {
                         MemoryStream fontStream = new MemoryStream(fontFile.DecodedStream);
-                        this.parser = new global::pdf4net_symbol04.pdf4net_symbol03(fontStream);
-                        this.parser.bpk();
+                        this.parser = new TrueTypeFonts.TrueTypeFontParser(fontStream);
+                        this.parser.Parse();
                         fontStream = null;
                     }
                 }
@@ -166,38 +166,38 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             if (this.parser != null)
             {
                 font.Parser = this.parser;
-                font.FontDictionaryObject = this.parser.pdf4net_symbol02(true, true);
+                font.FontDictionaryObject = this.parser.CreateFontDictionary(true, true);
                 font.Size = this.Size;
                 font.LoadFontMetrics();
             }
             return font;
         }
 
-        internal override byte[] pdf4net_symbol03(string text)
+        internal override byte[] PrintCommands(string text)
         {
             byte[] bytes = null;
             if (this.IsWordSpacingSupported)
             {
                 // Simple TrueType fonts are written as literal strings in Windows code page 1252,
                 // one byte per character, after escaping by the base class.
-                text = "(" + this.pdf4net_symbol05(text) + ")";
+                text = "(" + this.ReplaceSpecialChars(text) + ")";
                 Encoding encoding = Encoding.GetEncoding(1252);
                 bytes = encoding.GetBytes(text);
                 string baseEncoding = "";
-                PDFDictionary encodingDictionary = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/Encoding", (PDFDictionary) null);
+                PDFDictionary encodingDictionary = base.FontDictionaryObject.Dictionary.GetDictionary("/Encoding", (PDFDictionary) null);
                 if (encodingDictionary != null)
                 {
-                    baseEncoding = encodingDictionary.pdf4net_symbol01("/BaseEncoding", "");
+                    baseEncoding = encodingDictionary.GetString("/BaseEncoding", "");
                 }
                 else
                 {
-                    baseEncoding = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/Encoding", "");
+                    baseEncoding = base.FontDictionaryObject.Dictionary.GetString("/Encoding", "");
                 }
                 // When the font declares MacRoman as its encoding, the 1252 bytes are converted so
                 // that the codes match that encoding.
                 if (baseEncoding == "/MacRomanEncoding")
                 {
-                    bytes = global::pdf4net_symbol01.pdf4net_symbol04.pdf4net_symbol00(bytes);
+                    bytes = TrueTypeFonts.TrueTypeFontParser.ToMacRoman(bytes);
                 }
             }
             else
@@ -205,7 +205,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                 StringBuilder hex = new StringBuilder("<");
                 for (int i = 0; i < text.Length; i++)
                 {
-                    int glyph = this.parser.pdf4net_symbol02(text[i]);
+                    int glyph = this.parser.GetGlyphIndex(text[i]);
                     // Characters with no glyph are left out of the output, so the string can be
                     // shorter than the text.
                     if (glyph >= 0)
@@ -219,12 +219,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             return bytes;
         }
 
-        internal override byte[] pdf4net_symbol04(string text, double width)
+        internal override byte[] PrintJustifiedCommands(string text, double width)
         {
             byte[] bytes = null;
             if (this.IsWordSpacingSupported)
             {
-                bytes = base.pdf4net_symbol04(text, width);
+                bytes = base.PrintJustifiedCommands(text, width);
             }
             else
             {
@@ -260,7 +260,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                     {
                         hex.Append(spacing);
                     }
-                    int glyph = this.parser.pdf4net_symbol02(text[j]);
+                    int glyph = this.parser.GetGlyphIndex(text[j]);
                     // Here an unmapped character is written as glyph 0 rather than dropped, so the
                     // string keeps one code per character; the plain encoder skips unmapped
                     // characters instead.
@@ -283,21 +283,21 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             double width = 0;
             if (this.parser != null)
             {
-                int glyph = this.parser.pdf4net_symbol02(charCode);
+                int glyph = this.parser.GetGlyphIndex(charCode);
                 // With no parser, widths come from the Widths array indexed from FirstChar; codes
                 // outside that range measure 0.
-                width = this.parser.pdf4net_symbol02(glyph);
+                width = this.parser.GetGlyphWidth(glyph);
             }
             else
             {
-                int firstChar = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/FirstChar", 0);
+                int firstChar = base.FontDictionaryObject.Dictionary.GetInteger("/FirstChar", 0);
                 PDFArray widths = base.FontDictionaryObject.Dictionary["/Widths"] as PDFArray;
                 if (widths != null)
                 {
                     int index = charCode - firstChar;
                     if ((index >= 0) && (index < widths.Length))
                     {
-                        width = widths.boe(index);
+                        width = widths.GetDouble(index);
                     }
                     else
                     {
@@ -308,26 +308,26 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             return width;
         }
 
-        internal override void pdf4net_symbol06(string text)
+        internal override void DefineGlyphs(string text)
         {
             // The characters are passed to the parser before widths are recorded; this happens on
             // both paths, including simple TrueType fonts.
-            this.parser.pdf4net_symbol04(text);
+            this.parser.MarkUsedGlyphs(text);
             if (!this.IsWordSpacingSupported)
             {
-                PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/DescendantFonts", (PDFArray) null);
-                PDFCosObject descendantFont = descendantFonts.bod(0);
-                PDFArray widths = descendantFont.Dictionary.pdf4net_symbol01("/W", (PDFArray) null);
+                PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.GetArray("/DescendantFonts", (PDFArray) null);
+                PDFCosObject descendantFont = descendantFonts.GetCosObject(0);
+                PDFArray widths = descendantFont.Dictionary.GetArray("/W", (PDFArray) null);
                 for (int i = 0; i < text.Length; i++)
                 {
                     bool found = false;
-                    int glyph = this.parser.pdf4net_symbol02(text[i]);
+                    int glyph = this.parser.GetGlyphIndex(text[i]);
                     if (glyph >= 0)
                     {
                         for (int j = 0; j < widths.Length; j++)
                         {
-                            double first = widths.boe(j);
-                            PDFNumber last = widths.pdf4net_symbol01(j + 1) as PDFNumber;
+                            double first = widths.GetDouble(j);
+                            PDFNumber last = widths.GetItem(j + 1) as PDFNumber;
                             if (last != null)
                             {
                                 double lastValue = last.Value;
@@ -345,7 +345,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                             }
                             else
                             {
-                                PDFArray rangeWidths = widths.boc(j + 1);
+                                PDFArray rangeWidths = widths.GetArray(j + 1);
                                 if (rangeWidths != null)
                                 {
                                     // An array element gives one width per glyph starting at the
@@ -367,7 +367,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                         // more.
                         if (!found)
                         {
-                            double glyphWidth = this.parser.pdf4net_symbol02(glyph);
+                            double glyphWidth = this.parser.GetGlyphWidth(glyph);
                             PDFArray glyphWidths = new PDFArray(new double[] { glyphWidth });
                             widths.Add(new PDFNumber((double) glyph));
                             widths.Add(glyphWidths);
@@ -378,7 +378,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
         }
 
         // Properties
-        internal global::pdf4net_symbol03.h Parser
+        internal TrueTypeFonts.TrueTypeFontParser Parser
         {
             get
             {
@@ -406,20 +406,20 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                 PDFDictionary fontDescriptor = null;
                 if (this.IsWordSpacingSupported)
                 {
-                    fontDescriptor = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+                    fontDescriptor = base.FontDictionaryObject.Dictionary.GetDictionary("/FontDescriptor", (PDFDictionary) null);
                 }
                 else
                 {
-                    PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/DescendantFonts", (PDFArray) null);
-                    PDFCosObject descendantFont = descendantFonts.bod(0);
-                    fontDescriptor = descendantFont.Dictionary.pdf4net_symbol01("/FontDescriptor", (PDFDictionary) null);
+                    PDFArray descendantFonts = base.FontDictionaryObject.Dictionary.GetArray("/DescendantFonts", (PDFArray) null);
+                    PDFCosObject descendantFont = descendantFonts.GetCosObject(0);
+                    fontDescriptor = descendantFont.Dictionary.GetDictionary("/FontDescriptor", (PDFDictionary) null);
                 }
                 // Cap height is preferred, with ascent as the next choice and 750 units as the
                 // last fallback; the result is scaled from thousandths of the font size.
-                height = fontDescriptor.pdf4net_symbol01("/CapHeight", double.NaN);
+                height = fontDescriptor.GetNumber("/CapHeight", double.NaN);
                 if (double.IsNaN(height))
                 {
-                    height = fontDescriptor.pdf4net_symbol01("/Ascent", double.NaN);
+                    height = fontDescriptor.GetNumber("/Ascent", double.NaN);
                     if (double.IsNaN(height))
                     {
                         height = 750;
@@ -453,7 +453,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                     this.parser.IsFontSubset = this.isFontSubset;
                     if (!this.isFontSubset)
                     {
-                        string baseFont = base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/BaseFont", "");
+                        string baseFont = base.FontDictionaryObject.Dictionary.GetString("/BaseFont", "");
                         // A subset font name carries a tag before the plus sign; removing it
                         // leaves the plain font name when the whole font is embedded.
                         int separator = baseFont.IndexOf("+");
@@ -461,7 +461,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                         {
                             baseFont = "/" + baseFont.Substring(separator + 1);
                         }
-                        base.FontDictionaryObject.Dictionary.boq("/BaseFont", baseFont);
+                        base.FontDictionaryObject.Dictionary.SetName("/BaseFont", baseFont);
                     }
                 }
             }
@@ -473,7 +473,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             {
                 // Only simple TrueType fonts use one-byte codes, where a word-spacing operator
                 // applies; composite fonts get explicit offsets instead.
-                return (base.FontDictionaryObject.Dictionary.pdf4net_symbol01("/Subtype", "") == "/TrueType");
+                return (base.FontDictionaryObject.Dictionary.GetString("/Subtype", "") == "/TrueType");
             }
         }
     }

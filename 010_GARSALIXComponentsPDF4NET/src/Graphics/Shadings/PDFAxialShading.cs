@@ -20,7 +20,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
         {
             // ShadingType 2 marks this dictionary as an axial shading; the other entries assume
             // that type.
-            ShadingObject.Dictionary.SetInt32Like("/ShadingType", 2);
+            ShadingObject.Dictionary.SetInteger("/ShadingType", 2);
 
             // The function must be set before the colours below, because the colour setters cast
             // Function to PDFType2Function and write C0 or C1 into it.
@@ -81,7 +81,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 double[] domain = null;
-                PDFArray domainArray = ShadingObject.Dictionary.GetArray("/Domain");
+                PDFArray domainArray = ShadingObject.Dictionary.GetArray("/Domain", null);
                 if (domainArray != null)
                 {
                     domain = domainArray.ToDoubleArray();
@@ -146,7 +146,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
                 // Relies on Function still being the PDFType2Function set in the constructor; any
                 // other function type makes this cast null.
                 PDFType2Function pdfFunction = Function as PDFType2Function;
-                pdfFunction.C0 = startColor.GetComponents();
+                pdfFunction.C0 = startColor.ToColorComponents();
             }
         }
 
@@ -166,7 +166,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
                 ColorSpace = endColor.ColorSpace;
 
                 PDFType2Function pdfFunction = Function as PDFType2Function;
-                pdfFunction.C1 = endColor.GetComponents();
+                pdfFunction.C1 = endColor.ToColorComponents();
             }
         }
 
@@ -175,7 +175,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 bool extendStart = false;
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if ((extendArray != null) && (extendArray.Length >= 2))
                 {
                     PDFBoolean pdfBoolean = extendArray[0] as PDFBoolean;
@@ -190,7 +190,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             // and 1 always exist before writing.
             set
             {
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if (extendArray == null)
                 {
                     extendArray = new PDFArray();
@@ -214,7 +214,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 bool extendEnd = false;
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 // Arrays with fewer than two entries, or non-boolean entries, read as false.
                 if ((extendArray != null) && (extendArray.Length >= 2))
                 {
@@ -228,7 +228,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             }
             set
             {
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if (extendArray == null)
                 {
                     extendArray = new PDFArray();

@@ -21,7 +21,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
         public PDFRadialShading()
         {
             // ShadingType 3 marks this dictionary as a radial shading.
-            ShadingObject.Dictionary.SetInt32Like("/ShadingType", 3);
+            ShadingObject.Dictionary.SetInteger("/ShadingType", 3);
 
             // Set before the colours, since the colour setters cast Function to PDFType2Function
             // and fill C0 and C1.
@@ -114,7 +114,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 double[] domain = null;
-                PDFArray domainArray = ShadingObject.Dictionary.GetArray("/Domain");
+                PDFArray domainArray = ShadingObject.Dictionary.GetArray("/Domain", null);
                 if (domainArray != null)
                 {
                     domain = domainArray.ToDoubleArray();
@@ -179,7 +179,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
                 // Works only while Function is still a PDFType2Function; another type makes this
                 // cast null.
                 PDFType2Function pdfFunction = Function as PDFType2Function;
-                pdfFunction.C0 = startColor.GetComponents();
+                pdfFunction.C0 = startColor.ToColorComponents();
             }
         }
 
@@ -199,7 +199,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
                 ColorSpace = endColor.ColorSpace;
 
                 PDFType2Function pdfFunction = Function as PDFType2Function;
-                pdfFunction.C1 = endColor.GetComponents();
+                pdfFunction.C1 = endColor.ToColorComponents();
             }
         }
 
@@ -208,7 +208,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 bool extendStart = false;
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if ((extendArray != null) && (extendArray.Length >= 2))
                 {
                     PDFBoolean pdfBoolean = extendArray[0] as PDFBoolean;
@@ -223,7 +223,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             // writing index 0.
             set
             {
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if (extendArray == null)
                 {
                     extendArray = new PDFArray();
@@ -247,7 +247,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             get
             {
                 bool extendEnd = false;
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 // Missing, short or non-boolean /Extend entries read as false.
                 if ((extendArray != null) && (extendArray.Length >= 2))
                 {
@@ -262,7 +262,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             set
             {
                 // Same repair as ExtendStart so that index 1 exists before it is written.
-                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend");
+                PDFArray extendArray = ShadingObject.Dictionary.GetArray("/Extend", null);
                 if (extendArray == null)
                 {
                     extendArray = new PDFArray();

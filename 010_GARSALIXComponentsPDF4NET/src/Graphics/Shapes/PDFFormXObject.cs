@@ -30,7 +30,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 			RawGraphicsContainer.Dictionary.SetName("/Name", "/Form_" + uidWO);
 			// A 1 x 1 box at the origin until Width and Height are set.
 			var bbox = new PDFArray(new double[] { 0, 0, 1, 1 });
-			RawGraphicsContainer.Dictionary.SetValue("/BBox", bbox);
+			RawGraphicsContainer.Dictionary.SetArray("/BBox", bbox);
 
 			PDFArray procset = new PDFArray();
 			procset.Add(new PDFName("/PDF"));
@@ -78,7 +78,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 		internal string CacheKey
 		{
 			get { return RawGraphicsContainer.Dictionary.GetString("/Src", ""); }
-			set { RawGraphicsContainer.Dictionary.SetValue("/Src", value); }
+			set { RawGraphicsContainer.Dictionary.SetString("/Src", value); }
 		}
 
 		internal string Name { get { return RawGraphicsContainer.Dictionary.GetString("/Name", ""); } }
@@ -87,7 +87,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 		{
 			get
 			{
-				var bbox = RawGraphicsContainer.Dictionary.Get("/BBox") as PDFArray;
+				var bbox = RawGraphicsContainer.Dictionary.GetObject("/BBox") as PDFArray;
 				var x0 = bbox.GetDouble(0);
 				var x1 = bbox.GetDouble(2);
 
@@ -100,7 +100,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 				if (value <= 0)
 					throw new ArgumentOutOfRangeException("Width", "Width cannt be less than zero.");
 
-				var bbox = RawGraphicsContainer.Dictionary.Get("/BBox") as PDFArray;
+				var bbox = RawGraphicsContainer.Dictionary.GetObject("/BBox") as PDFArray;
 				var x0 = bbox.GetDouble(0);
 				// Only the upper corner moves. The lower corner stays where it is, and the canvas
 				// bounds are kept in step with the box.
@@ -113,7 +113,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 		{
 			get
 			{
-				var bbox = RawGraphicsContainer.Dictionary.Get("/BBox") as PDFArray;
+				var bbox = RawGraphicsContainer.Dictionary.GetObject("/BBox") as PDFArray;
 				var y0 = bbox.GetDouble(1);
 				var y1 = bbox.GetDouble(3);
 
@@ -124,7 +124,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 				if (value <= 0)
 					throw new ArgumentOutOfRangeException("Height", "Height cannt be less than zero.");
 
-				var bbox = RawGraphicsContainer.Dictionary.Get("/BBox") as PDFArray;
+				var bbox = RawGraphicsContainer.Dictionary.GetObject("/BBox") as PDFArray;
 				var y0 = bbox.GetDouble(1);
 				bbox[3] = new PDFNumber(y0 + value);
 				this.m_canvas.BoundingRectangle = bbox.ToDoubleArray();

@@ -18,7 +18,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         internal PDFImage()
         {
             imageObject = new PDFCosObject();
-            imageObject.Dictionary.SetNamedLikeAt("/Subtype", "/Image");
+            imageObject.Dictionary.SetName("/Subtype", "/Image");
         }
 
         public PDFImage(string fileName)
@@ -38,12 +38,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         public PDFImage(string fileName, int activeFrame, PDFImageCompression imageCompression)
         {
             Bitmap image = new Bitmap(fileName);
-            imageObject = ImageCreator.Create(image, activeFrame, imageCompression);
+            imageObject = PdfImaging.ImageBuilder.CreateImage(image, activeFrame, imageCompression);
             image.Dispose();
             // A GUID in "N" format is 32 hex digits without dashes, so every image gets its own
             // resource name.
             string uniqueName = Guid.NewGuid().ToString("N").ToUpper();
-            imageObject.Dictionary.SetNamedLikeAt("/Name", "/Image_" + uniqueName);
+            imageObject.Dictionary.SetName("/Name", "/Image_" + uniqueName);
             // The prefix keeps file, stream and bitmap keys apart; the same file and frame give
             // the same key.
             CacheKey = "F:" + fileName + "_" + activeFrame;
@@ -62,10 +62,10 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         public PDFImage(Stream stream, int activeFrame, PDFImageCompression imageCompression)
         {
             Bitmap image = new Bitmap(stream);
-            imageObject = ImageCreator.Create(image, activeFrame, imageCompression);
+            imageObject = PdfImaging.ImageBuilder.CreateImage(image, activeFrame, imageCompression);
             image.Dispose();
             string uniqueName = Guid.NewGuid().ToString("N").ToUpper();
-            imageObject.Dictionary.SetNamedLikeAt("/Name", "/Image_" + uniqueName);
+            imageObject.Dictionary.SetName("/Name", "/Image_" + uniqueName);
             // The key uses the stream's hash code and length, so it depends on the stream object,
             // not on its bytes.
             CacheKey = "S:" + stream.GetHashCode() + "_" + stream.Length + "_" + activeFrame;
@@ -86,9 +86,9 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         /// </summary>
         public PDFImage(Bitmap image, int activeFrame, PDFImageCompression imageCompression)
         {
-            imageObject = ImageCreator.Create(image, activeFrame, imageCompression);
+            imageObject = PdfImaging.ImageBuilder.CreateImage(image, activeFrame, imageCompression);
             string uniqueName = Guid.NewGuid().ToString("N").ToUpper();
-            imageObject.Dictionary.SetNamedLikeAt("/Name", "/Image_" + uniqueName);
+            imageObject.Dictionary.SetName("/Name", "/Image_" + uniqueName);
             CacheKey = "B:" + image.GetHashCode() + "_" + image.Width + "_" + image.Height + "_" + activeFrame;
         }
 
@@ -143,7 +143,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         {
             get
             {
-                return this.imageObject.Dictionary.GetInt32("/Width", 0);
+                return this.imageObject.Dictionary.GetInteger("/Width", 0);
             }
             set
             {
@@ -154,7 +154,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         {
             get
             {
-                return this.imageObject.Dictionary.GetInt32("/Height", 0);
+                return this.imageObject.Dictionary.GetInteger("/Height", 0);
             }
             set
             {
@@ -169,7 +169,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
             }
             set
             {
-                this.imageObject.Dictionary.SetBooleanAt("/Interpolate", value);
+                this.imageObject.Dictionary.SetBoolean("/Interpolate", value);
             }
         }
 
@@ -202,7 +202,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
                             {
                                 // The shared mask object is changed in place and turned into a
                                 // stencil mask, which must carry no /ColorSpace.
-                                maskObject.Dictionary.SetBooleanAt("/ImageMask", true);
+                                maskObject.Dictionary.SetBoolean("/ImageMask", true);
                                 maskObject.Dictionary.Remove("/ColorSpace");
                             }
                             imageObject.Dictionary["/Mask"] = pdfObject;

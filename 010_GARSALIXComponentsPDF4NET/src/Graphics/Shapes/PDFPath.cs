@@ -2,7 +2,6 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 {
     using System;
     using System.IO;
-    using GARSALIX.Components.PDF4NET.Graphics.Internal;
 
     /// <summary>
     /// Collects path operators into a memory stream; the path is drawn later by whatever reads
@@ -37,12 +36,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 
         public void MoveTo(double x, double y)
         {
-            Writer.MoveTo(stream, x, y);
+            PdfContent.ContentStreamWriter.MoveTo(stream, x, y);
         }
 
         public void LineTo(double x, double y)
         {
-            Writer.LineTo(stream, x, y);
+            PdfContent.ContentStreamWriter.LineTo(stream, x, y);
         }
 
         public void PolyLineTo(PDFPoint[] points)
@@ -54,7 +53,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 
             for (int index = 0; index < points.Length; index++)
             {
-                Writer.LineTo(stream, points[index].X, points[index].Y);
+                PdfContent.ContentStreamWriter.LineTo(stream, points[index].X, points[index].Y);
             }
         }
 
@@ -69,27 +68,27 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
             
             // The first point starts a new subpath; the path is closed back to it after the last
             // point.
-            Writer.MoveTo(stream, points[0].X, points[0].Y);
+            PdfContent.ContentStreamWriter.MoveTo(stream, points[0].X, points[0].Y);
             for (int index = 1; index < points.Length; index++)
             {
-                Writer.LineTo(stream, points[index].X, points[index].Y);
+                PdfContent.ContentStreamWriter.LineTo(stream, points[index].X, points[index].Y);
             }
-            Writer.ClosePath(stream);
+            PdfContent.ContentStreamWriter.ClosePath(stream);
         }
 
         public void Rectangle(double left, double top, double width, double height)
         {
-            Writer.Rectangle(stream, left, top, width, height, 0.0);
+            PdfContent.ContentStreamWriter.WriteRectangle(stream, left, top, width, height, 0.0);
         }
 
         public void RoundRectangle(double left, double top, double width, double height, double ellipseWidth, double ellipseHeight)
         {
-            Writer.RoundRectangle(stream, left, top, width, height, ellipseWidth, ellipseHeight, 0.0);
+            PdfContent.ContentStreamWriter.WriteRoundRectangle(stream, left, top, width, height, ellipseWidth, ellipseHeight, 0.0);
         }
 
         public void BezierTo(double x1, double y1, double x2, double y2, double x3, double y3)
         {
-            Writer.BezierTo(stream, x1, y1, x2, y2, x3, y3);
+            PdfContent.ContentStreamWriter.CurveTo(stream, x1, y1, x2, y2, x3, y3);
         }
 
         /// <summary>
@@ -112,12 +111,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
 
         public void Ellipse(double left, double top, double width, double height)
         {
-            Writer.Ellipse(stream, left, top, width, height, 0.0);
+            PdfContent.ContentStreamWriter.WriteEllipse(stream, left, top, width, height, 0.0);
         }
 
         public void CloseSubpath()
         {
-            Writer.ClosePath(stream);
+            PdfContent.ContentStreamWriter.ClosePath(stream);
         }
     }
 }

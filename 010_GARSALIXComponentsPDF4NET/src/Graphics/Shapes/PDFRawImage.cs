@@ -3,6 +3,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
     using System;
     using GARSALIX.Components.PDF4NET.Graphics.ColorSpaces;
     using GARSALIX.Components.PDF4NET.IO;
+    using GARSALIX.Components.PDF4NET.Graphics.Shading;
 
     /// <summary>
     /// An image built from raw bytes that are declared as Flate-compressed; Width, Height,
@@ -16,16 +17,16 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         {
             ImageObject.Stream = PDFStream.Create(imageData);
             // The bytes are written as given, so they must already be Flate-compressed.
-            ImageObject.Dictionary.SetNamedLikeAt("/Filter", "/FlateDecode");
+            ImageObject.Dictionary.SetName("/Filter", "/FlateDecode");
             string uniqueName = Guid.NewGuid().ToString("N").ToUpper();
-            ImageObject.Dictionary.SetNamedLikeAt("/Name", "/Image_" + uniqueName);
+            ImageObject.Dictionary.SetName("/Name", "/Image_" + uniqueName);
         }
 
         public override int Width
         {
             get
             {
-                return this.ImageObject.Dictionary.GetInt32("/Width", 0);
+                return this.ImageObject.Dictionary.GetInteger("/Width", 0);
             }
             set
             {
@@ -35,7 +36,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
                     throw new ArgumentOutOfRangeException("Width", "Width cannot be less than zero.");
                 }
 
-                this.ImageObject.Dictionary.SetInt32Like("/Width", value);
+                this.ImageObject.Dictionary.SetInteger("/Width", value);
             }
         }
 
@@ -43,7 +44,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         {
             get
             {
-                return this.ImageObject.Dictionary.GetInt32("/Height", 0);
+                return this.ImageObject.Dictionary.GetInteger("/Height", 0);
             }
             set
             {
@@ -52,7 +53,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
                     throw new ArgumentOutOfRangeException("Height", "Height cannot be less than zero.");
                 }
 
-                this.ImageObject.Dictionary.SetInt32Like("/Height", value);
+                this.ImageObject.Dictionary.SetInteger("/Height", value);
             }
         }
 
@@ -60,7 +61,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         {
             get
             {
-                return this.ImageObject.Dictionary.GetInt32("/BitsPerComponent", 0);
+                return this.ImageObject.Dictionary.GetInteger("/BitsPerComponent", 0);
             }
             set
             {
@@ -69,7 +70,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
                 {
                     throw new ArgumentOutOfRangeException("BitsPerComponent", "BitsPerComponent must be 1, 2, 4, 8 or 16.");
                 }
-                this.ImageObject.Dictionary.SetInt32Like("/BitsPerComponent", value);
+                this.ImageObject.Dictionary.SetInteger("/BitsPerComponent", value);
             }
         }
 

@@ -40,7 +40,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes.Transparency
             PDFArray maskArray = null;
             if ((this.startColor != null) && (this.endColor != null))
             {
-                double[] startComponent = startColor.GetComponents();
+                double[] startComponent = startColor.ToColorComponents();
                 // Three components are scaled from 0..1 to 0..255 and rounded, so 0.5 becomes 128.
                 // Other component counts are written unscaled.
                 if (startComponent.Length == 3)
@@ -49,7 +49,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes.Transparency
                 }
 
                 maskArray = new PDFArray(startComponent);
-                double[] endComponent = endColor.GetComponents();
+                double[] endComponent = endColor.ToColorComponents();
                 if (endComponent.Length == 3)
                 {
                     endComponent = new double[3] { (int)((endComponent[0] * 255.0) + 0.5), (int)((endComponent[1] * 255.0) + 0.5), (int)((endComponent[2] * 255.0) + 0.5) };

@@ -15,21 +15,21 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes.Transparency
         {
             Bitmap image = new Bitmap(fileName);
             // Only frame 0 is used; the bitmap is disposed once the object is built.
-            maskObject = ImageCreator.Create(image, 0, PDFImageCompression.Default);
+            maskObject = PdfImaging.ImageBuilder.CreateImage(image, 0, PDFImageCompression.Default);
             image.Dispose();
         }
 
         public PDFImageMask(Stream stream)
         {
             Bitmap image = new Bitmap(stream);
-            maskObject = ImageCreator.Create(image, 0, PDFImageCompression.Default);
+            maskObject = PdfImaging.ImageBuilder.CreateImage(image, 0, PDFImageCompression.Default);
             image.Dispose();
         }
 
         public PDFImageMask(Bitmap image)
         {
             // The caller's bitmap is not disposed here.
-            maskObject = ImageCreator.Create(image, 0, PDFImageCompression.Default);
+            maskObject = PdfImaging.ImageBuilder.CreateImage(image, 0, PDFImageCompression.Default);
         }
 
         internal override PDFObject ToPDFObject()
