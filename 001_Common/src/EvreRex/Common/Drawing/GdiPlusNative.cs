@@ -1,5 +1,6 @@
 using System;
 using System.Runtime.InteropServices;
+using EvreRex.Common.Drawing.Native;
 
 namespace EvreRex.Common.Drawing
 {
@@ -36,8 +37,71 @@ namespace EvreRex.Common.Drawing
 		[DllImport(Lib)] internal static extern GpStatus GdipCreatePathGradientFromPath(IntPtr path, out IntPtr brush);
 		[DllImport(Lib)] internal static extern GpStatus GdipSetPathGradientCenterColor(IntPtr brush, int argb);
 		[DllImport(Lib)] internal static extern GpStatus GdipSetPathGradientSurroundColorsWithCount(IntPtr brush, int[] argb, ref int count);
-		/// <summary>mode: 0 horizontal, 1 vertical; wrapMode 0 tiles.</summary>
+		/// <summary>mode: 0 horizontal, 1 vertical; wrapMode 0 tiles, 3 mirrors.</summary>
 		[DllImport(Lib)] internal static extern GpStatus GdipCreateLineBrushFromRect(ref System.Drawing.RectangleF rect, int argb1, int argb2, int mode, int wrapMode, out IntPtr brush);
 		[DllImport(Lib)] internal static extern GpStatus GdipSetLinePresetBlend(IntPtr brush, int[] argb, float[] positions, int count);
+
+		[DllImport(Lib)] internal static extern GpStatus GdipGetImageBounds(GpImage image, out GpRectF rect, out Unit unit);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateHatchBrush(HatchStyleKind hatchStyle, int foreColor, int backColor, out GpHatch brush);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetHatchForegroundColor(GpHatch brush, out int color);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetHatchBackgroundColor(GpHatch brush, out int color);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetHatchStyle(GpHatch brush, out HatchStyleKind hatchStyle);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateTextureIA(GpImage image, GpImageAttributes attributes, float x, float y, float width, float height, out GpTexture texture);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateTextureIAI(GpImage image, GpImageAttributes attributes, int x, int y, int width, int height, out GpTexture texture);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateTexture2(GpImage image, Matrix2 wrapMode, float x, float y, float width, float height, out GpTexture texture);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateTexture2I(GpImage image, Matrix2 wrapMode, int x, int y, int width, int height, out GpTexture texture);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetTextureImage(GpTexture texture, out GpImage image);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetTextureWrapMode(GpTexture texture, out Matrix2 wrapMode);
+		[DllImport(Lib)] internal static extern GpStatus GdipSetTextureWrapMode(GpTexture texture, Matrix2 wrapMode);
+		[DllImport(Lib, EntryPoint = "GdipCreateCustomLineCap")] private static extern GpStatus CreateCustomLineCap(IntPtr fillPath, IntPtr strokePath, LineCap baseCap, float baseInset, out GpCustomLineCap customCap);
+		[DllImport(Lib)] internal static extern GpStatus GdipDeleteCustomLineCap(GpCustomLineCap customCap);
+		[DllImport(Lib)] internal static extern GpStatus GdipSetCustomLineCapStrokeCaps(GpCustomLineCap customCap, GpLineCap startCap, GpLineCap endCap);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateRegion(out GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateRegionRectI(ref GpRect rect, out GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateRegionRect(ref GpRectF rect, out GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateRegionRgnData(byte[] regionData, int size, out GpRegion region);
+		[DllImport(Lib, EntryPoint = "GdipCreateRegionPath")] private static extern GpStatus CreateRegionPath(IntPtr path, out GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCreateRegionHrgn(HRGN hRgn, out GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCloneRegion(GpRegion region, out GpRegion cloneRegion);
+		[DllImport(Lib)] internal static extern GpStatus GdipDeleteRegion(GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipSetInfinite(GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipSetEmpty(GpRegion region);
+		[DllImport(Lib)] internal static extern GpStatus GdipCombineRegionRectI(GpRegion region, ref GpRect rect, RegionCombineMode combineMode);
+		[DllImport(Lib)] internal static extern GpStatus GdipCombineRegionRect(GpRegion region, ref GpRectF rect, RegionCombineMode combineMode);
+		[DllImport(Lib, EntryPoint = "GdipCombineRegionPath")] private static extern GpStatus CombineRegionPath(GpRegion region, IntPtr path, RegionCombineMode combineMode);
+		[DllImport(Lib)] internal static extern GpStatus GdipCombineRegionRegion(GpRegion region, GpRegion region2, RegionCombineMode combineMode);
+		[DllImport(Lib)] internal static extern GpStatus GdipTranslateRegion(GpRegion region, float dx, float dy);
+		[DllImport(Lib)] internal static extern GpStatus GdipTranslateRegionI(GpRegion region, int dx, int dy);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionBounds(GpRegion region, GpGraphics graphics, out GpRectF rect);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionBoundsI(GpRegion region, GpGraphics graphics, out GpRect rect);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionHRgn(GpRegion region, GpGraphics graphics, out HRGN hRgn);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsEmptyRegion(GpRegion region, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsInfiniteRegion(GpRegion region, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsEqualRegion(GpRegion region, GpRegion region2, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionDataSize(GpRegion region, out uint bufferSize);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionData(GpRegion region, byte[] buffer, uint bufferSize, out uint sizeFilled);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsVisibleRegionPoint(GpRegion region, float x, float y, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsVisibleRegionPointI(GpRegion region, int x, int y, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsVisibleRegionRect(GpRegion region, float x, float y, float width, float height, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipIsVisibleRegionRectI(GpRegion region, int x, int y, int width, int height, GpGraphics graphics, out bool result);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionScansCount(GpRegion region, out uint count, GpMatrix matrix);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionScans(GpRegion region, [Out] GpRectF[] rects, ref int count, GpMatrix matrix);
+		[DllImport(Lib)] internal static extern GpStatus GdipGetRegionScansI(GpRegion region, [Out] GpRect[] rects, ref int count, GpMatrix matrix);
+
+		// A path is a class whose null means "no path"; the native call gets its handle or zero.
+		internal static GpStatus GdipCreateCustomLineCap(GpPath fillPath, GpPath strokePath, LineCap baseCap, float baseInset, out GpCustomLineCap customCap)
+		{
+			return CreateCustomLineCap(fillPath == null ? IntPtr.Zero : fillPath.Handle, strokePath == null ? IntPtr.Zero : strokePath.Handle, baseCap, baseInset, out customCap);
+		}
+
+		internal static GpStatus GdipCreateRegionPath(GpPath path, out GpRegion region)
+		{
+			return CreateRegionPath(path.Handle, out region);
+		}
+
+		internal static GpStatus GdipCombineRegionPath(GpRegion region, GpPath path, RegionCombineMode combineMode)
+		{
+			return CombineRegionPath(region, path.Handle, combineMode);
+		}
 	}
 }

@@ -94,4 +94,16 @@ namespace EvreRex.Common.Drawing
 			this.Y = y;
 		}
 	}
+
+	/// <summary>
+	/// Float rectangle of the GDI+ flat API.
+	/// </summary>
+	[StructLayout(LayoutKind.Sequential)]
+	public struct GpRectF
+	{
+		public float X;
+		public float Y;
+		public float Width;
+		public float Height;
+	}
 }

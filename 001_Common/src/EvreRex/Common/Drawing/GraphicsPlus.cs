@@ -1,5 +1,6 @@
 using System;
 using System.Drawing;
+using EvreRex.Common.Drawing.Native;
 
 namespace EvreRex.Common.Drawing
 {
@@ -9,6 +10,14 @@ namespace EvreRex.Common.Drawing
 	public class GraphicsPlus : IDisposable
 	{
 		private IntPtr nativeGraphics;
+
+		/// <summary>
+		/// The native graphics handle.
+		/// </summary>
+		public GpGraphics NativeGraphics
+		{
+			get { return new GpGraphics(this.nativeGraphics); }
+		}
 
 		/// <summary>
 		/// Creates a graphics object that draws on the device context.
@@ -38,12 +47,12 @@ namespace EvreRex.Common.Drawing
 
 		public void FillPolygon(SolidBrushPlus brush, GpPointF[] points)
 		{
-			Check(GdiPlusNative.GdipFillPolygon(this.nativeGraphics, brush.NativeBrush, points, points.Length, FillMode.FillModeAlternate));
+			Check(GdiPlusNative.GdipFillPolygon(this.nativeGraphics, brush.nativeBrush.Handle, points, points.Length, FillMode.FillModeAlternate));
 		}
 
 		public void FillRectangle(PathGradientBrushPlus brush, GpRect rect)
 		{
-			Check(GdiPlusNative.GdipFillRectangleI(this.nativeGraphics, brush.NativeBrush, rect.X, rect.Y, rect.Width, rect.Height));
+			Check(GdiPlusNative.GdipFillRectangleI(this.nativeGraphics, brush.nativeBrush.Handle, rect.X, rect.Y, rect.Width, rect.Height));
 		}
 
 		public void DrawLine(PenPlus pen, GpPoint point1, GpPoint point2)
@@ -63,7 +72,7 @@ namespace EvreRex.Common.Drawing
 
 		public void FillEllipse(SolidBrushPlus brush, int x, int y, int width, int height)
 		{
-			Check(GdiPlusNative.GdipFillEllipseI(this.nativeGraphics, brush.NativeBrush, x, y, width, height));
+			Check(GdiPlusNative.GdipFillEllipseI(this.nativeGraphics, brush.nativeBrush.Handle, x, y, width, height));
 		}
 
 		/// <summary>
@@ -231,18 +240,36 @@ namespace EvreRex.Common.Drawing
 	}
 
 	/// <summary>
-	/// Base of the GDI+ brushes: owns the native brush handle.
+	/// Base of the GDI+ brushes: owns the native brush handle and keeps the last failed status.
 	/// </summary>
 	public abstract class BrushPlus : IDisposable
 	{
-		internal IntPtr NativeBrush;
+		internal GpBrush nativeBrush;
+		internal GpStatus lastResult;
+
+		internal void SetNativeBrush(GpBrush brush)
+		{
+			this.nativeBrush = brush;
+		}
+
+		/// <summary>
+		/// Returns the status, remembering it when it is a failure.
+		/// </summary>
+		internal GpStatus SetStatus(GpStatus status)
+		{
+			if (status != GpStatus.Ok)
+			{
+				this.lastResult = status;
+			}
+			return status;
+		}
 
 		public void Dispose()
 		{
-			if (this.NativeBrush != IntPtr.Zero)
+			if (this.nativeBrush.Handle != IntPtr.Zero)
 			{
-				GdiPlusNative.GdipDeleteBrush(this.NativeBrush);
-				this.NativeBrush = IntPtr.Zero;
+				GdiPlusNative.GdipDeleteBrush(this.nativeBrush.Handle);
+				this.nativeBrush = default(GpBrush);
 			}
 		}
 	}
@@ -254,7 +281,9 @@ namespace EvreRex.Common.Drawing
 	{
 		public SolidBrushPlus(Color color)
 		{
-			GraphicsPlus.Check(GdiPlusNative.GdipCreateSolidFill(color.ToArgb(), out this.NativeBrush));
+			IntPtr brush;
+			GraphicsPlus.Check(GdiPlusNative.GdipCreateSolidFill(color.ToArgb(), out brush));
+			this.SetNativeBrush(new GpBrush(brush));
 		}
 	}
 
@@ -265,12 +294,14 @@ namespace EvreRex.Common.Drawing
 	{
 		public PathGradientBrushPlus(GraphicsPath path)
 		{
-			GraphicsPlus.Check(GdiPlusNative.GdipCreatePathGradientFromPath(path.NativeHandle, out this.NativeBrush));
+			IntPtr brush;
+			GraphicsPlus.Check(GdiPlusNative.GdipCreatePathGradientFromPath(path.nativePath.Handle, out brush));
+			this.SetNativeBrush(new GpBrush(brush));
 		}
 
 		public void SetCenterColor(Color color)
 		{
-			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientCenterColor(this.NativeBrush, color.ToArgb()));
+			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientCenterColor(this.nativeBrush.Handle, color.ToArgb()));
 		}
 
 		/// <summary>
@@ -284,7 +315,7 @@ namespace EvreRex.Common.Drawing
 			{
 				argb[i] = colors[i].ToArgb();
 			}
-			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientSurroundColorsWithCount(this.NativeBrush, argb, ref count));
+			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientSurroundColorsWithCount(this.nativeBrush.Handle, argb, ref count));
 		}
 	}
 
@@ -293,25 +324,80 @@ namespace EvreRex.Common.Drawing
 	/// </summary>
 	public class GraphicsPath : IDisposable
 	{
-		internal IntPtr NativeHandle;
+		internal GpPath nativePath = new GpPath();
 
 		public GraphicsPath(FillMode fillMode)
 		{
-			GraphicsPlus.Check(GdiPlusNative.GdipCreatePath(fillMode, out this.NativeHandle));
+			GraphicsPlus.Check(GdiPlusNative.GdipCreatePath(fillMode, out this.nativePath.Handle));
+		}
+
+		/// <summary>
+		/// The native path handle.
+		/// </summary>
+		public GpPath NativePath
+		{
+			get { return this.nativePath; }
 		}
 
 		public void AddEllipse(GpRect rect)
 		{
-			GraphicsPlus.Check(GdiPlusNative.GdipAddPathEllipseI(this.NativeHandle, rect.X, rect.Y, rect.Width, rect.Height));
+			GraphicsPlus.Check(GdiPlusNative.GdipAddPathEllipseI(this.nativePath.Handle, rect.X, rect.Y, rect.Width, rect.Height));
 		}
 
 		public void Dispose()
 		{
-			if (this.NativeHandle != IntPtr.Zero)
+			if (this.nativePath.Handle != IntPtr.Zero)
 			{
-				GdiPlusNative.GdipDeletePath(this.NativeHandle);
-				this.NativeHandle = IntPtr.Zero;
+				GdiPlusNative.GdipDeletePath(this.nativePath.Handle);
+				this.nativePath.Handle = IntPtr.Zero;
 			}
+		}
+	}
+
+	/// <summary>
+	/// A GDI+ image.
+	/// </summary>
+	public class ImagePlus
+	{
+		internal GpImage nativeImage;
+		internal GpStatus lastResult;
+
+		public ImagePlus(GpImage nativeImage, GpStatus status)
+		{
+			this.nativeImage = nativeImage;
+			this.lastResult = status;
+		}
+
+		/// <summary>
+		/// Gets the image's bounds and the unit they are given in.
+		/// </summary>
+		public GpStatus GetBounds(out GpRectF rect, out Unit unit)
+		{
+			return GdiPlusNative.GdipGetImageBounds(this.nativeImage, out rect, out unit);
+		}
+	}
+
+	/// <summary>
+	/// GDI+ image attributes.
+	/// </summary>
+	public class ImageAttributesPlus
+	{
+		internal GpImageAttributes nativeImageAttributes;
+	}
+
+	/// <summary>
+	/// A GDI+ matrix.
+	/// </summary>
+	public class Matrix
+	{
+		internal GpMatrix nativeMatrix;
+
+		/// <summary>
+		/// The native matrix handle.
+		/// </summary>
+		public GpMatrix NativeMatrix
+		{
+			get { return this.nativeMatrix; }
 		}
 	}
 }
