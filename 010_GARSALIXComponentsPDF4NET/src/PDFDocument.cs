@@ -358,8 +358,11 @@ namespace GARSALIX.Components.PDF4NET
 			{
 				Pages[i].PrepareCanvasForSaving();
 				// Without a valid serial number every page carries the evaluation notice.
-				if (!IsValidSerialNumber)
+				if (!IsValidSerialNumber && !Pages[i].IsWatermarked)
+				{
 					Pages[i].AddWatermarking();
+					Pages[i].IsWatermarked = true;
+				}
 			}
 		}
 		private void FinalizePageContents()

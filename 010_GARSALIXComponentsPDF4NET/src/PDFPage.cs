@@ -141,6 +141,12 @@ namespace GARSALIX.Components.PDF4NET
 		/// <summary>
 		/// Only stored here; the save code reads and sets it.
 		/// </summary>
+		/// <summary>
+		/// Gets or sets whether the evaluation notice is already on the page, so that a second
+		/// save does not add it again.
+		/// </summary>
+		internal bool IsWatermarked { get; set; }
+
 		internal bool IsPartialSaved
 		{
 			get { return m_isPartialSaved; }

@@ -103,7 +103,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 				{
 					MemoryStream stream = new MemoryStream();
 					WritePrologue(stream);
-					ContentStreamWriter.WritePageRotation(stream, value[0], value[1], value[2], value[3], 0);
+					ContentStreamWriter.WritePageRotation(stream, value[0], value[1], value[2], value[3], Rotation);
 					rawStream.InternalStream = stream;
 				}
 			}
@@ -111,6 +111,14 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 
 		internal virtual void WritePrologue(MemoryStream stream)
 		{
+		}
+
+		/// <summary>
+		/// Gets the rotation the drawing is turned by so that it stays upright on the viewed page.
+		/// </summary>
+		internal virtual int Rotation
+		{
+			get { return 0; }
 		}
 
 		/// <summary>Gets the width of the drawing area.</summary>
@@ -275,15 +283,23 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 	{
 		private PDFCanvasLayerCollection layers = new PDFCanvasLayerCollection();
 
+		private PDFPage page;
+
 		internal PDFCanvas(PDFPage page)
 			: base(page)
 		{
+			this.page = page;
 			RawStream.Dictionary.SetName("/PDF4NET:Type", "/Canvas");
 		}
 
 		internal override void WritePrologue(MemoryStream stream)
 		{
 			ContentStreamWriter.SaveState(stream);
+		}
+
+		internal override int Rotation
+		{
+			get { return (int)page.Rotation; }
 		}
 
 		internal PDFCanvasLayerCollection Layers

@@ -124,7 +124,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 					documentInformation.Save(writer, security, documentInformation.ObjectID);
 				}
 			}			
-			size = documentCatalog.AssignCatalogObjectIDs(writer, size);
+			size = documentCatalog.AssignObjectID(writer, size);
 			documentCatalog.Save(writer, security, size);
 			return size;
 		}
