@@ -60,8 +60,9 @@ internal sealed class GdiplusLoader
     internal static void ShutdownGdiplus(IntPtr token)
     {
         // Shutdown is skipped when the library is known to be absent, since calling it would throw
-        // again.
-        if (GetFeatureCheck() == FeatureCheck.NotPresent)
+        // again. Off CE, gdiplus is libgdiplus, which System.Drawing shares and which does not count
+        // its startups: shutting it down ends all drawing (and aborts the process on exit).
+        if (GetFeatureCheck() == FeatureCheck.NotPresent || Environment.OSVersion.Platform != PlatformID.WinCE)
         {
             return;
         }
