@@ -71,5 +71,30 @@ namespace EvreRex.Common.Tests
 				Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(50, 30).ToArgb());
 			}
 		}
+	
+		[Fact]
+		public void WithoutGdiPlusTheManagedShapesDrawTheSame()
+		{
+			EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = true;
+			try
+			{
+				using (var bmp = Fill(GradientFillDirection.TopToBottom, new InkColor(Color.Black, Color.Empty, Color.Empty, Color.Blue), Color.Transparent))
+				{
+					Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(1, 1).ToArgb());
+					Color top = bmp.GetPixel(50, 2), middle = bmp.GetPixel(50, 30), bottom = bmp.GetPixel(50, 57);
+					Assert.True(top.B < middle.B && middle.B < bottom.B, top + " " + middle + " " + bottom);
+					Assert.Equal(bmp.GetPixel(30, 30).ToArgb(), bmp.GetPixel(70, 30).ToArgb());
+				}
+				using (var bmp = Fill(GradientFillDirection.LeftToRight, new InkColor(Color.Red, Color.Red, Color.Blue, Color.Blue), Color.Transparent))
+				{
+					Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(30, 30).ToArgb());
+					Assert.Equal(Color.Blue.ToArgb(), bmp.GetPixel(70, 30).ToArgb());
+				}
+			}
+			finally
+			{
+				EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = false;
+			}
+		}
 	}
 }

@@ -52,5 +52,25 @@ namespace EvreRex.Common.Tests
 				Assert.Throws<Exception>(() => image.Draw(Graphics.FromImage(new Bitmap(2, 2)), new Rectangle(0, 0, 2, 2)));
 			}
 		}
+	
+		[Fact]
+		public void CollectionForwardsChangesAndDisposesRemovedImages()
+		{
+			using (var images = new PngImageCollection())
+			{
+				var changes = new System.Collections.Generic.List<string>();
+				images.PropertyChanged += (s, e) => changes.Add(e.PropertyName);
+				var image = new PngImage();
+				images.Add(image);
+				image.ImageFromFile = WritePng("pngimage-collection.png");
+				Assert.Equal("PngImageCollection_OnInserted", changes[0]);
+				Assert.Equal("PngImageCollection_ImageFromFile", changes[changes.Count - 1]);
+
+				images.RemoveAt(0);
+				Assert.Null(image.ImageInDesignerOnly);
+				image.ImageFromFile = "pngimage-collection.png";
+				Assert.Equal("PngImageCollection_OnRemoved", changes[changes.Count - 1]);
+			}
+		}
 	}
 }
