@@ -14,9 +14,14 @@ namespace EvreRex.LineChart.Tests
     /// </summary>
     internal class PointerChart : LineChart
     {
+        public void Press(Point at)
+        {
+            OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0));
+        }
+
         public void Drag(Point from, Point to)
         {
-            OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, from.X, from.Y, 0));
+            Press(from);
             OnMouseMove(new MouseEventArgs(MouseButtons.Left, 1, to.X, to.Y, 0));
             OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, to.X, to.Y, 0));
         }

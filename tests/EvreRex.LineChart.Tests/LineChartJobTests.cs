@@ -1,5 +1,6 @@
 using System;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 using EvreRex.LineChart;
 using Xunit;
@@ -170,6 +171,27 @@ namespace EvreRex.LineChart.Tests
             Assert.Equal(0L, x.MinValue);
             Assert.Equal(100L, x.MaxValue);
             Assert.Equal(10f, y.MaxValue);
+        }
+
+        [Fact]
+        public void HighlightMode_MarksTheNearestPointOnTheAxes()
+        {
+            LinearXAxisLong x; LinearYAxisFloat y;
+            PointerChart chart = NewChart<PointerChart>(out x, out y);
+            chart.BackColor = Color.LightGray;
+            chart.MouseMode = MouseMode.HighlightNearest;
+            AddSeries(chart, Color.Blue, 20L, 2f, 60L, 8f);
+            Draw(chart);
+            Rectangle plot = chart.PlotArea;
+
+            chart.Press(new Point(Column(plot, 57, 0, 100), Row(plot, 7, 0, 10)));
+            Bitmap picture = Draw(chart);
+            // The values of the point (60, 8) are written on white boxes beside the axes, not
+            // those under the pointer.
+            Func<int, int, bool> whiteAround = (col, row) => Enumerable.Range(-2, 5).Any(d => picture.GetPixel(col + d, row).ToArgb() == Color.White.ToArgb());
+            Assert.True(whiteAround(Column(plot, 60, 0, 100), plot.Bottom + 12));
+            Assert.True(whiteAround(plot.Left - 12, Row(plot, 8, 0, 10)));
+            Assert.False(whiteAround(plot.Left - 12, Row(plot, 7, 0, 10)));
         }
     }
 }
