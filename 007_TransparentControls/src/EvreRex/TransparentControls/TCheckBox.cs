@@ -40,6 +40,9 @@ namespace EvreRex.TransparentControls
         }
 
         bool isChecked;
+        /// <summary>
+        /// Whether the box is checked; a change raises CheckStateChanged.
+        /// </summary>
         public virtual bool Checked
         {
             get { return isChecked; }

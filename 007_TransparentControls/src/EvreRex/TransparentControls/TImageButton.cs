@@ -87,6 +87,9 @@ namespace EvreRex.TransparentControls
         }
 
         Alignment imageAlignment = Alignment.MiddleCenter;
+        /// <summary>
+        /// Where an unstretched image sits in the button.
+        /// </summary>
         public Alignment ImageAlignment
         {
             get { return imageAlignment; }
@@ -106,6 +109,9 @@ namespace EvreRex.TransparentControls
         }
 
         Alignment textAlignment = Alignment.MiddleCenter;
+        /// <summary>
+        /// Where the text sits in the button.
+        /// </summary>
         public Alignment TextAlignment
         {
             get { return textAlignment; }

@@ -62,6 +62,9 @@ namespace EvreRex.TransparentControls
         }
 
         Color borderColor = Color.Black;
+        /// <summary>
+        /// Border colour of the button at rest.
+        /// </summary>
         public Color BorderColor
         {
             get { return borderColor; }
@@ -69,6 +72,9 @@ namespace EvreRex.TransparentControls
         }
 
         Color borderColorPressed = Color.Black;
+        /// <summary>
+        /// Border colour while the button is pressed.
+        /// </summary>
         public Color BorderColorPressed
         {
             get { return borderColorPressed; }
@@ -76,6 +82,9 @@ namespace EvreRex.TransparentControls
         }
 
         Color borderColorFocused = Color.Black;
+        /// <summary>
+        /// Border colour while the button has the focus and is not pressed.
+        /// </summary>
         public Color BorderColorFocused
         {
             get { return borderColorFocused; }
@@ -83,6 +92,9 @@ namespace EvreRex.TransparentControls
         }
 
         Color borderColorDisabled = Color.Gray;
+        /// <summary>
+        /// Border colour while the button is disabled.
+        /// </summary>
         public Color BorderColorDisabled
         {
             get { return borderColorDisabled; }
