@@ -58,12 +58,13 @@ namespace EvreRex.LineChart
         }
 
         /// <summary>
-        /// Gets or sets the shape drawn at each point when the chart shows bullets.
+        /// Gets the shape drawn at each point when the chart shows bullets; the chart's
+        /// <see cref="DataSeriesCollection"/> gives it when the series is added.
         /// </summary>
         public ChartBullet BulletShapeType
         {
             get { return m_BulletShapeType; }
-            set { if (m_BulletShapeType != value) { m_BulletShapeType = value; OnPropertyChanged("BulletShapeType"); } }
+            internal set { if (m_BulletShapeType != value) { m_BulletShapeType = value; OnPropertyChanged("BulletShapeType"); } }
         }
 
         /// <summary>

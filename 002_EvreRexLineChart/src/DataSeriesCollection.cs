@@ -183,6 +183,8 @@ namespace EvreRex.LineChart
             {
                 System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
             }
+            // Each new series takes the bullet shape the series already present use least.
+            (value as DataSeries).BulletShapeType = this.GetFirstNotUsedBullet();
             base.OnInsert(index, value);
         }
 

@@ -184,5 +184,17 @@ namespace EvreRex.LineChart.Tests
             Rectangle plot = chart.PlotArea;
             Assert.True(Near(picture, Column(plot, 50, 0, 100), Row(plot, 5, 0, 20), Color.Green));
         }
+
+        [Fact]
+        public void NewSeries_TakeTheLeastUsedBulletShape()
+        {
+            LineChart chart = new LineChart();
+            for (int i = 0; i < 8; i++)
+                chart.ChartData.Add(new DataSeries());
+            Assert.Equal(new[] { ChartBullet.Circle, ChartBullet.Diamond, ChartBullet.Plus, ChartBullet.Square, ChartBullet.Star,
+                ChartBullet.Triangle, ChartBullet.X, ChartBullet.Circle }, chart.ChartData.Cast<DataSeries>().Select(s => s.BulletShapeType).ToArray());
+            // Triangle and X have no bullet shape; the legend then draws a square.
+            Assert.Null(chart.ChartData[5].Bullet);
+        }
     }
 }

@@ -100,14 +100,14 @@ namespace EvreRex.LineChart.Tests
         {
             LinearXAxisLong x; LinearYAxisFloat y;
             LineChart chart = NewChart<LineChart>(out x, out y);
-            AddSeries(chart, Color.Blue, 20L, 2f, 60L, 8f).BulletShapeType = ChartBullet.Square;
+            AddSeries(chart, Color.Blue, 20L, 2f, 60L, 8f);
             Rectangle plot;
             Point corner;
 
             Bitmap without = Draw(chart);
             plot = chart.PlotArea;
-            // Below left of the first point: inside its 8 by 8 square, away from the rising line.
-            corner = new Point(Column(plot, 20, 0, 100) - 3, Row(plot, 2, 0, 10) + 3);
+            // Below left of the first point: inside its bullet, away from the rising line.
+            corner = new Point(Column(plot, 20, 0, 100) - 2, Row(plot, 2, 0, 10) + 2);
             Assert.NotEqual(Color.Blue.ToArgb(), without.GetPixel(corner.X, corner.Y).ToArgb());
 
             chart.BulletsVisible = true;
