@@ -10,6 +10,10 @@ namespace EvreRex.RoundTextBox
         PositiveWholeNumbers,
         WholeNumbers,
         DecimalOnly,
-        Custom
+        Custom,
+        /// <summary>
+        /// Digits 0 to 9 only.
+        /// </summary>
+        NumericOnly
     }
 }

@@ -7,6 +7,10 @@ namespace EvreRex.RoundTextBox
     {
         Left,
         Center,
-        Right
+        Right,
+        /// <summary>
+        /// Another name for Center: the text is always centred vertically.
+        /// </summary>
+        MiddleCenter = Center
     }
 }
