@@ -66,7 +66,7 @@ namespace EvreRex.LineChart
                 return;
 
             // Screen Y grows downward while values grow upward, so the visible band runs from top
-            // down to top minus TotalDrawingSize.
+            // down to top minus GetLength().
             int top = GetLocation().Y;
             int bottom = top - GetLength();
 

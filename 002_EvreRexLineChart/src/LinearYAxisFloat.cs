@@ -410,7 +410,7 @@ namespace EvreRex.LineChart
             if (float.IsInfinity(valueFloat))
                 return int.MaxValue;
 
-            // Inverse of ToValue, rounded to the nearest pixel. With the same numbers, value 5
+            // Inverse of PositionToValue, rounded to the nearest pixel. With the same numbers, value 5
             // maps to 300 - 100 = 200.
             return GetLocation().Y - (int) Math.Round(
                 ((valueFloat - GetMinValue()) / (GetMaxValue() - GetMinValue()))*GetLength());
@@ -425,7 +425,7 @@ namespace EvreRex.LineChart
             double sign = majorTickIntervalCopy <= 0 ? (GetMaxValue() - GetMinValue()) : majorTickIntervalCopy;
 
             // Start and end are snapped outward to multiples of the interval. With min 1.5, max 9
-            // and interval 2, ticks run 0, 2, 4, 6, 8, 10, and DoAutoLayout later drops the ones
+            // and interval 2, ticks run 0, 2, 4, 6, 8, 10, and RecalculateTicks later drops the ones
             // off screen.
             double start = Math.Floor(GetMinValue()/sign)*sign;
             double end = Math.Ceiling(GetMaxValue()/sign)*sign;
@@ -448,7 +448,7 @@ namespace EvreRex.LineChart
 
                 float v1 = (float) GetMaxValue() - (float) GetMinValue();
                 // The value under pixel top plus delta becomes the new minimum. A shift of delta
-                // pixels is therefore a value shift of delta * span / TotalDrawingSize.
+                // pixels is therefore a value shift of delta * span / GetLength().
                 float v1New = Convert.ToSingle(PositionToValue(y + pixelDelta));
                 if (v1New < (float)ViewPortStart)
                 {

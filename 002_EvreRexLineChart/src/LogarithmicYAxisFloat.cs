@@ -414,7 +414,7 @@ namespace EvreRex.LineChart
                 return false;
 
             // The width and centre are taken in linear values, then passed as values, which
-            // SetDisplayRange converts to exponents.
+            // SetRange converts to exponents.
             float range = (float)MaxValue - (float)MinValue;
             float regionCentre = ((float)region.StartValue + (float)region.EndValue) / 2;
             SetRange(regionCentre - range / 2, regionCentre + range / 2);

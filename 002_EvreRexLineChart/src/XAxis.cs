@@ -5,7 +5,7 @@ namespace EvreRex.LineChart
 {
     /// <summary>
     /// Horizontal axis drawn below the plot area; each subclass decides which data items are
-    /// visible through getVisibleRange.
+    /// visible through GetDataItemBounds.
     /// </summary>
     public abstract class XAxis : Axis
     {

@@ -74,7 +74,7 @@ namespace EvreRex.LineChart
         }
 
         /// <summary>
-        /// In this class LengthOfXAxis is the vertical extent and HeightOfYAxis the horizontal one,
+        /// In this class GetLength() is the vertical extent and GetSize() the horizontal one,
         /// so the right axis sits at origin X plus the height.
         /// </summary>
         internal override void DrawAxisCore(Graphics g)
