@@ -35,41 +35,65 @@ namespace EvreRex.Common.Drawing
 			return new GraphicsPlus(hdc);
 		}
 
+		/// <summary>
+		/// Sets how lines and edges are smoothed.
+		/// </summary>
 		public void SetSmoothingMode(SmoothingMode smoothingMode)
 		{
 			GdiPlusNative.GdipSetSmoothingMode(this.nativeGraphics, smoothingMode);
 		}
 
+		/// <summary>
+		/// Draws the closed outline through the points.
+		/// </summary>
 		public void DrawPolygon(PenPlus pen, GpPointF[] points)
 		{
 			Check(GdiPlusNative.GdipDrawPolygon(this.nativeGraphics, pen.NativePen, points, points.Length));
 		}
 
+		/// <summary>
+		/// Fills the polygon through the points.
+		/// </summary>
 		public void FillPolygon(SolidBrushPlus brush, GpPointF[] points)
 		{
 			Check(GdiPlusNative.GdipFillPolygon(this.nativeGraphics, brush.nativeBrush.Handle, points, points.Length, FillMode.FillModeAlternate));
 		}
 
+		/// <summary>
+		/// Fills the rectangle with the brush.
+		/// </summary>
 		public void FillRectangle(PathGradientBrushPlus brush, GpRect rect)
 		{
 			Check(GdiPlusNative.GdipFillRectangleI(this.nativeGraphics, brush.nativeBrush.Handle, rect.X, rect.Y, rect.Width, rect.Height));
 		}
 
+		/// <summary>
+		/// Draws a line between two points.
+		/// </summary>
 		public void DrawLine(PenPlus pen, GpPoint point1, GpPoint point2)
 		{
 			Check(GdiPlusNative.GdipDrawLineI(this.nativeGraphics, pen.NativePen, point1.X, point1.Y, point2.X, point2.Y));
 		}
 
+		/// <summary>
+		/// Draws connected lines through the points.
+		/// </summary>
 		public void DrawLines(PenPlus pen, GpPointF[] points)
 		{
 			Check(GdiPlusNative.GdipDrawLines(this.nativeGraphics, pen.NativePen, points, points.Length));
 		}
 
+		/// <summary>
+		/// Draws the outline of the ellipse in the rectangle.
+		/// </summary>
 		public void DrawEllipse(PenPlus pen, int x, int y, int width, int height)
 		{
 			Check(GdiPlusNative.GdipDrawEllipseI(this.nativeGraphics, pen.NativePen, x, y, width, height));
 		}
 
+		/// <summary>
+		/// Fills the ellipse in the rectangle.
+		/// </summary>
 		public void FillEllipse(SolidBrushPlus brush, int x, int y, int width, int height)
 		{
 			Check(GdiPlusNative.GdipFillEllipseI(this.nativeGraphics, brush.nativeBrush.Handle, x, y, width, height));
@@ -224,6 +248,9 @@ namespace EvreRex.Common.Drawing
 	{
 		internal IntPtr NativePen;
 
+		/// <summary>
+		/// Creates a pen of the colour and width.
+		/// </summary>
 		public PenPlus(Color color, float width)
 		{
 			GraphicsPlus.Check(GdiPlusNative.GdipCreatePen1(color.ToArgb(), width, Unit.UnitWorld, out this.NativePen));
@@ -279,6 +306,9 @@ namespace EvreRex.Common.Drawing
 	/// </summary>
 	public class SolidBrushPlus : BrushPlus
 	{
+		/// <summary>
+		/// Creates a brush of the colour.
+		/// </summary>
 		public SolidBrushPlus(Color color)
 		{
 			IntPtr brush;
@@ -292,6 +322,9 @@ namespace EvreRex.Common.Drawing
 	/// </summary>
 	public class PathGradientBrushPlus : BrushPlus
 	{
+		/// <summary>
+		/// Creates a brush that blends inside the path.
+		/// </summary>
 		public PathGradientBrushPlus(GraphicsPath path)
 		{
 			IntPtr brush;
@@ -299,6 +332,9 @@ namespace EvreRex.Common.Drawing
 			this.SetNativeBrush(new GpBrush(brush));
 		}
 
+		/// <summary>
+		/// Sets the colour at the centre of the path.
+		/// </summary>
 		public void SetCenterColor(Color color)
 		{
 			GraphicsPlus.Check(GdiPlusNative.GdipSetPathGradientCenterColor(this.nativeBrush.Handle, color.ToArgb()));
@@ -326,6 +362,9 @@ namespace EvreRex.Common.Drawing
 	{
 		internal GpPath nativePath = new GpPath();
 
+		/// <summary>
+		/// Creates an empty path.
+		/// </summary>
 		public GraphicsPath(FillMode fillMode)
 		{
 			GraphicsPlus.Check(GdiPlusNative.GdipCreatePath(fillMode, out this.nativePath.Handle));
@@ -339,6 +378,9 @@ namespace EvreRex.Common.Drawing
 			get { return this.nativePath; }
 		}
 
+		/// <summary>
+		/// Adds an ellipse in the rectangle as a figure.
+		/// </summary>
 		public void AddEllipse(GpRect rect)
 		{
 			GraphicsPlus.Check(GdiPlusNative.GdipAddPathEllipseI(this.nativePath.Handle, rect.X, rect.Y, rect.Width, rect.Height));
@@ -362,6 +404,9 @@ namespace EvreRex.Common.Drawing
 		internal GpImage nativeImage;
 		internal GpStatus lastResult;
 
+		/// <summary>
+		/// Wraps a native image with the status of the call that made it.
+		/// </summary>
 		public ImagePlus(GpImage nativeImage, GpStatus status)
 		{
 			this.nativeImage = nativeImage;
