@@ -1,7 +1,5 @@
 using System;
 using System.Drawing;
-using System.Windows.Forms;
-using EvreRex.Common;
 using EvreRex.Common.Drawing;
 using EvreRex.Common.Layout;
 using EvreRex.Common.TextRenderer;
@@ -12,21 +10,16 @@ namespace EvreRex.TransparentControls
     /// Check box drawn over its parent's background: a drawn box icon and the text. A press that
     /// ends inside the control toggles Checked.
     /// </summary>
-    public class TCheckBox : DoubleBufferingControl
+    public class TCheckBox : TControlBase
     {
         /// <summary>
         /// Largest side of the drawn icon in pixels; smaller controls get a smaller icon.
         /// </summary>
         protected const int IconSize = 20;
 
-        public TCheckBox()
+        public TCheckBox() : base(Alignment.MiddleLeft)
         {
-            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
-            // The press is handled in OnMouseUp, so the framework's own click would double it.
-            SetStyle(ControlStyles.StandardClick, false);
         }
-
-        bool pressed;
 
         /// <summary>
         /// Occurs when Checked changes, from a press or from code.
@@ -64,41 +57,12 @@ namespace EvreRex.TransparentControls
         public Alignment ImageAlignment
         {
             get { return imageAlignment; }
-            set
-            {
-                if (imageAlignment != value)
-                {
-                    imageAlignment = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref imageAlignment, value); }
         }
 
         protected virtual bool ShouldSerializeImageAlignment()
         {
             return this.ImageAlignment != Alignment.MiddleLeft;
-        }
-
-        Alignment textAlignment = Alignment.MiddleLeft;
-        /// <summary>
-        /// Where the text sits; it is laid out over the whole control, icon included.
-        /// </summary>
-        public Alignment TextAlignment
-        {
-            get { return textAlignment; }
-            set
-            {
-                if (textAlignment != value)
-                {
-                    textAlignment = value;
-                    RedrawForeground();
-                }
-            }
-        }
-
-        protected virtual bool ShouldSerializeTextAlignment()
-        {
-            return this.TextAlignment != Alignment.MiddleLeft;
         }
 
         Point iconPosition = Point.Empty;
@@ -109,14 +73,7 @@ namespace EvreRex.TransparentControls
         public Point IconPosition
         {
             get { return iconPosition; }
-            set
-            {
-                if (iconPosition != value)
-                {
-                    iconPosition = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref iconPosition, value); }
         }
 
         protected virtual bool ShouldSerializeIconPosition()
@@ -135,12 +92,12 @@ namespace EvreRex.TransparentControls
                 Size size = new Size(side, side);
                 if (!IconPosition.IsEmpty)
                     return new Rectangle(IconPosition, size);
-                return ControlLayout.Align(new Rectangle(0, 0, Width - 1, Height - 1), size, ImageAlignment);
+                return Align(new Rectangle(0, 0, Width - 1, Height - 1), size, ImageAlignment);
             }
         }
 
         /// <summary>
-        /// Draws the icon: a white box, with a tick in ForeColor when checked.
+        /// Draws the icon: a white box, with a tick in the text colour when checked.
         /// </summary>
         protected virtual void DrawIcon(Graphics g, DrawingHelper dh, Rectangle icon, Color color)
         {
@@ -154,84 +111,21 @@ namespace EvreRex.TransparentControls
             }
         }
 
-        protected override void DrawBackGround(Graphics gxBack)
-        {
-            if (BackColor.A == 0)
-                return;
-            using (SolidBrush brush = new SolidBrush(BackColor))
-            {
-                gxBack.FillRectangle(brush, 0, 0, Width, Height);
-            }
-        }
-
         protected override void Draw(Graphics gxOff)
         {
-            Color color = Enabled ? ForeColor : SystemColors.GrayText;
             using (DrawingHelper dh = new DrawingHelper())
             {
-                DrawIcon(gxOff, dh, IconBounds, color);
+                DrawIcon(gxOff, dh, IconBounds, TextColor);
             }
-            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font, color, TextAlignment);
+            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font, TextColor, TextAlignment);
         }
 
         /// <summary>
-        /// What a completed press does: a check box toggles.
+        /// A completed press toggles the box.
         /// </summary>
-        protected virtual void OnPressed()
+        protected override void OnPressed()
         {
             Checked = !Checked;
-        }
-
-        protected override void OnMouseDown(MouseEventArgs e)
-        {
-            if (e.Button == MouseButtons.Left && Enabled)
-                pressed = true;
-            base.OnMouseDown(e);
-        }
-
-        /// <summary>
-        /// A press counts only when it ends inside the control; then Click follows.
-        /// </summary>
-        protected override void OnMouseUp(MouseEventArgs e)
-        {
-            bool click = pressed && ClientRectangle.Contains(e.X, e.Y);
-            pressed = false;
-            base.OnMouseUp(e);
-            if (click)
-            {
-                OnPressed();
-                OnClick(EventArgs.Empty);
-            }
-        }
-
-        protected override void OnTextChanged(EventArgs e)
-        {
-            base.OnTextChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnFontChanged(EventArgs e)
-        {
-            base.OnFontChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnForeColorChanged(EventArgs e)
-        {
-            base.OnForeColorChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnEnabledChanged(EventArgs e)
-        {
-            base.OnEnabledChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnBackColorChanged(EventArgs e)
-        {
-            base.OnBackColorChanged(e);
-            RedrawBackground();
         }
     }
 }

@@ -1,6 +1,4 @@
-using System;
 using System.Drawing;
-using System.Windows.Forms;
 using EvreRex.Common;
 using EvreRex.Common.Layout;
 using EvreRex.Common.TextRenderer;
@@ -12,19 +10,12 @@ namespace EvreRex.TransparentControls
     /// is pressed it shows ImageFilePressed (or the normal image when none is set), and it raises
     /// Click when a press ends inside the button.
     /// </summary>
-    public class TImageButton : DoubleBufferingControl
+    public class TImageButton : TControlBase
     {
-        public TImageButton()
+        public TImageButton() : base(Alignment.MiddleCenter)
         {
-            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
-            // Click is raised from OnMouseUp, so the framework's own click would double it.
-            SetStyle(ControlStyles.StandardClick, false);
         }
 
-        /// <summary>
-        /// True from a left-button press on the button until the button is released.
-        /// </summary>
-        bool pressed;
         PngImage imageNormal;
         PngImage imagePressed;
 
@@ -76,14 +67,7 @@ namespace EvreRex.TransparentControls
         public bool StretchImage
         {
             get { return stretchImage; }
-            set
-            {
-                if (stretchImage != value)
-                {
-                    stretchImage = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref stretchImage, value); }
         }
 
         Alignment imageAlignment = Alignment.MiddleCenter;
@@ -93,14 +77,7 @@ namespace EvreRex.TransparentControls
         public Alignment ImageAlignment
         {
             get { return imageAlignment; }
-            set
-            {
-                if (imageAlignment != value)
-                {
-                    imageAlignment = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref imageAlignment, value); }
         }
 
         protected virtual bool ShouldSerializeImageAlignment()
@@ -108,98 +85,15 @@ namespace EvreRex.TransparentControls
             return this.ImageAlignment != Alignment.MiddleCenter;
         }
 
-        Alignment textAlignment = Alignment.MiddleCenter;
-        /// <summary>
-        /// Where the text sits in the button.
-        /// </summary>
-        public Alignment TextAlignment
-        {
-            get { return textAlignment; }
-            set
-            {
-                if (textAlignment != value)
-                {
-                    textAlignment = value;
-                    RedrawForeground();
-                }
-            }
-        }
-
-        protected virtual bool ShouldSerializeTextAlignment()
-        {
-            return this.TextAlignment != Alignment.MiddleCenter;
-        }
-
-        protected override void DrawBackGround(Graphics gxBack)
-        {
-            if (BackColor.A == 0)
-                return;
-            using (SolidBrush brush = new SolidBrush(BackColor))
-            {
-                gxBack.FillRectangle(brush, 0, 0, Width, Height);
-            }
-        }
-
         protected override void Draw(Graphics gxOff)
         {
-            PngImage image = pressed && imagePressed != null ? imagePressed : imageNormal;
+            PngImage image = Pressed && imagePressed != null ? imagePressed : imageNormal;
+            Rectangle client = new Rectangle(0, 0, Width, Height);
             if (image != null)
             {
-                Rectangle client = new Rectangle(0, 0, Width, Height);
-                image.Draw(gxOff, StretchImage ? client : ControlLayout.Align(client, image.Size, ImageAlignment));
+                image.Draw(gxOff, StretchImage ? client : Align(client, image.Size, ImageAlignment));
             }
-            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font,
-                Enabled ? ForeColor : SystemColors.GrayText, TextAlignment);
-        }
-
-        protected override void OnMouseDown(MouseEventArgs e)
-        {
-            if (e.Button == MouseButtons.Left && Enabled)
-            {
-                pressed = true;
-                RedrawForeground();
-            }
-            base.OnMouseDown(e);
-        }
-
-        /// <summary>
-        /// Click follows only a press that ends inside the button.
-        /// </summary>
-        protected override void OnMouseUp(MouseEventArgs e)
-        {
-            bool click = pressed && ClientRectangle.Contains(e.X, e.Y);
-            if (pressed)
-            {
-                pressed = false;
-                RedrawForeground();
-            }
-            base.OnMouseUp(e);
-            if (click)
-                OnClick(EventArgs.Empty);
-        }
-
-        protected override void OnTextChanged(EventArgs e)
-        {
-            base.OnTextChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnFontChanged(EventArgs e)
-        {
-            base.OnFontChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnEnabledChanged(EventArgs e)
-        {
-            base.OnEnabledChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnBackColorChanged(EventArgs e)
-        {
-            base.OnBackColorChanged(e);
-            RedrawBackground();
+            TextWrapper.DrawText(gxOff, client, Text, Font, TextColor, TextAlignment);
         }
 
         protected override void Dispose(bool disposing)

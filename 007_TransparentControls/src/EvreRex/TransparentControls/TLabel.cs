@@ -1,7 +1,4 @@
-using System;
 using System.Drawing;
-using System.Windows.Forms;
-using EvreRex.Common;
 using EvreRex.Common.Drawing;
 using EvreRex.Common.Layout;
 using EvreRex.Common.TextRenderer;
@@ -12,33 +9,10 @@ namespace EvreRex.TransparentControls
     /// Label drawn over its parent's background: an optional rounded BackColor box, and the text
     /// aligned and wrapped inside the margins.
     /// </summary>
-    public class TLabel : DoubleBufferingControl
+    public class TLabel : TControlBase
     {
-        public TLabel()
+        public TLabel() : base(Alignment.TopLeft)
         {
-            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
-        }
-
-        Alignment textAlignment = Alignment.TopLeft;
-        /// <summary>
-        /// Where the text block sits inside the margins.
-        /// </summary>
-        public Alignment TextAlignment
-        {
-            get { return textAlignment; }
-            set
-            {
-                if (textAlignment != value)
-                {
-                    textAlignment = value;
-                    RedrawForeground();
-                }
-            }
-        }
-
-        protected virtual bool ShouldSerializeTextAlignment()
-        {
-            return this.TextAlignment != Alignment.TopLeft;
         }
 
         TextWrappingModes wrapperMode = TextWrappingModes.Auto;
@@ -48,14 +22,7 @@ namespace EvreRex.TransparentControls
         public TextWrappingModes WrapperMode
         {
             get { return wrapperMode; }
-            set
-            {
-                if (wrapperMode != value)
-                {
-                    wrapperMode = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref wrapperMode, value); }
         }
 
         protected virtual bool ShouldSerializeWrapperMode()
@@ -70,14 +37,7 @@ namespace EvreRex.TransparentControls
         public int MarginTopBottom
         {
             get { return marginTopBottom; }
-            set
-            {
-                if (marginTopBottom != value)
-                {
-                    marginTopBottom = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref marginTopBottom, value); }
         }
 
         protected virtual bool ShouldSerializeMarginTopBottom()
@@ -92,14 +52,7 @@ namespace EvreRex.TransparentControls
         public int MarginLeftRight
         {
             get { return marginLeftRight; }
-            set
-            {
-                if (marginLeftRight != value)
-                {
-                    marginLeftRight = value;
-                    RedrawForeground();
-                }
-            }
+            set { SetAndRedraw(ref marginLeftRight, value); }
         }
 
         protected virtual bool ShouldSerializeMarginLeftRight()
@@ -114,29 +67,14 @@ namespace EvreRex.TransparentControls
         public int BackgroundRadius
         {
             get { return backgroundRadius; }
-            set
-            {
-                if (backgroundRadius != value)
-                {
-                    backgroundRadius = value;
-                    RedrawBackground();
-                }
-            }
+            set { SetAndRedraw(ref backgroundRadius, value); }
         }
 
-        /// <summary>
-        /// A transparent BackColor (the usual value) leaves the parent's background alone.
-        /// </summary>
         protected override void DrawBackGround(Graphics gxBack)
         {
-            if (BackColor.A == 0)
-                return;
-            if (BackgroundRadius <= 0)
+            if (BackColor.A == 0 || BackgroundRadius <= 0)
             {
-                using (SolidBrush brush = new SolidBrush(BackColor))
-                {
-                    gxBack.FillRectangle(brush, 0, 0, Width, Height);
-                }
+                base.DrawBackGround(gxBack);
                 return;
             }
             using (DrawingHelper dh = new DrawingHelper())
@@ -148,39 +86,8 @@ namespace EvreRex.TransparentControls
 
         protected override void Draw(Graphics gxOff)
         {
-            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font,
-                Enabled ? ForeColor : SystemColors.GrayText, TextAlignment, WrapperMode,
+            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font, TextColor, TextAlignment, WrapperMode,
                 new Margins(MarginLeftRight, MarginTopBottom, MarginLeftRight, MarginTopBottom));
-        }
-
-        protected override void OnTextChanged(EventArgs e)
-        {
-            base.OnTextChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnFontChanged(EventArgs e)
-        {
-            base.OnFontChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnForeColorChanged(EventArgs e)
-        {
-            base.OnForeColorChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnEnabledChanged(EventArgs e)
-        {
-            base.OnEnabledChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnBackColorChanged(EventArgs e)
-        {
-            base.OnBackColorChanged(e);
-            RedrawBackground();
         }
     }
 }

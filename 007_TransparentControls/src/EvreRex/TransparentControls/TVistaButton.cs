@@ -1,8 +1,5 @@
-using System;
 using System.ComponentModel;
 using System.Drawing;
-using System.Windows.Forms;
-using EvreRex.Common;
 using EvreRex.Common.Drawing;
 using EvreRex.Common.Layout;
 using EvreRex.Common.TextRenderer;
@@ -14,13 +11,10 @@ namespace EvreRex.TransparentControls
     /// It has one look each for normal, pressed, focused and disabled, and raises Click when a
     /// press ends inside the button.
     /// </summary>
-    public class TVistaButton : DoubleBufferingControl
+    public class TVistaButton : TControlBase
     {
-        public TVistaButton()
+        public TVistaButton() : base(Alignment.MiddleCenter)
         {
-            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
-            // Click is raised from OnMouseUp, so the framework's own click would double it.
-            SetStyle(ControlStyles.StandardClick, false);
             gradientBackground.SetDefaultValues(Color.FromArgb(97, 97, 97), Color.Empty, Color.Empty, Color.FromArgb(32, 32, 32));
             gradientBackgroundPressed.SetDefaultValues(Color.LightSteelBlue, Color.Empty, Color.Empty, Color.SteelBlue);
             gradientBackgroundFocused.SetDefaultValues(Color.FromArgb(97, 97, 97), Color.Empty, Color.Empty, Color.FromArgb(32, 32, 32));
@@ -28,11 +22,6 @@ namespace EvreRex.TransparentControls
             gradientBackgroundPressed.PropertyChanged += gradient_PropertyChanged;
             gradientBackgroundFocused.PropertyChanged += gradient_PropertyChanged;
         }
-
-        /// <summary>
-        /// True from a left-button press on the button until the button is released.
-        /// </summary>
-        bool pressed;
 
         InkColor gradientBackground = new InkColor();
         /// <summary>
@@ -68,7 +57,7 @@ namespace EvreRex.TransparentControls
         public Color BorderColor
         {
             get { return borderColor; }
-            set { borderColor = value; RedrawBackground(); }
+            set { SetAndRedraw(ref borderColor, value); }
         }
 
         Color borderColorPressed = Color.Black;
@@ -78,7 +67,7 @@ namespace EvreRex.TransparentControls
         public Color BorderColorPressed
         {
             get { return borderColorPressed; }
-            set { borderColorPressed = value; RedrawBackground(); }
+            set { SetAndRedraw(ref borderColorPressed, value); }
         }
 
         Color borderColorFocused = Color.Black;
@@ -88,7 +77,7 @@ namespace EvreRex.TransparentControls
         public Color BorderColorFocused
         {
             get { return borderColorFocused; }
-            set { borderColorFocused = value; RedrawBackground(); }
+            set { SetAndRedraw(ref borderColorFocused, value); }
         }
 
         Color borderColorDisabled = Color.Gray;
@@ -98,7 +87,7 @@ namespace EvreRex.TransparentControls
         public Color BorderColorDisabled
         {
             get { return borderColorDisabled; }
-            set { borderColorDisabled = value; RedrawBackground(); }
+            set { SetAndRedraw(ref borderColorDisabled, value); }
         }
 
         int radius = 5;
@@ -108,14 +97,7 @@ namespace EvreRex.TransparentControls
         public int Radius
         {
             get { return radius; }
-            set
-            {
-                if (radius != value)
-                {
-                    radius = value;
-                    RedrawBackground();
-                }
-            }
+            set { SetAndRedraw(ref radius, value); }
         }
 
         protected virtual bool ShouldSerializeRadius()
@@ -131,7 +113,7 @@ namespace EvreRex.TransparentControls
             {
                 border = BorderColorDisabled;
             }
-            else if (pressed)
+            else if (Pressed)
             {
                 gradient = GradientBackgroundPressed;
                 border = BorderColorPressed;
@@ -151,70 +133,7 @@ namespace EvreRex.TransparentControls
 
         protected override void Draw(Graphics gxOff)
         {
-            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font,
-                Enabled ? ForeColor : SystemColors.GrayText, Alignment.MiddleCenter);
-        }
-
-        protected override void OnMouseDown(MouseEventArgs e)
-        {
-            if (e.Button == MouseButtons.Left && Enabled)
-            {
-                pressed = true;
-                RedrawBackground();
-            }
-            base.OnMouseDown(e);
-        }
-
-        /// <summary>
-        /// Click follows only a press that ends inside the button.
-        /// </summary>
-        protected override void OnMouseUp(MouseEventArgs e)
-        {
-            bool click = pressed && ClientRectangle.Contains(e.X, e.Y);
-            if (pressed)
-            {
-                pressed = false;
-                RedrawBackground();
-            }
-            base.OnMouseUp(e);
-            if (click)
-                OnClick(EventArgs.Empty);
-        }
-
-        protected override void OnGotFocus(EventArgs e)
-        {
-            base.OnGotFocus(e);
-            RedrawBackground();
-        }
-
-        protected override void OnLostFocus(EventArgs e)
-        {
-            base.OnLostFocus(e);
-            RedrawBackground();
-        }
-
-        protected override void OnEnabledChanged(EventArgs e)
-        {
-            base.OnEnabledChanged(e);
-            RedrawBackground();
-        }
-
-        protected override void OnTextChanged(EventArgs e)
-        {
-            base.OnTextChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnFontChanged(EventArgs e)
-        {
-            base.OnFontChanged(e);
-            RedrawForeground();
-        }
-
-        protected override void OnForeColorChanged(EventArgs e)
-        {
-            base.OnForeColorChanged(e);
-            RedrawForeground();
+            TextWrapper.DrawText(gxOff, new Rectangle(0, 0, Width, Height), Text, Font, TextColor, TextAlignment);
         }
 
         void gradient_PropertyChanged(object sender, PropertyChangedEventArgs e)
