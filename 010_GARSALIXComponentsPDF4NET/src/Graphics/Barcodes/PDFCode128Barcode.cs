@@ -1,5 +1,5 @@
 using System.Text;
-using BarcodeSymbol = global::pdf4net_symbol01.pdf4net_symbol06;
+using BarcodeSymbol = GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common.BarcodeSymbol;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {

@@ -403,7 +403,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
             // A null backColor leaves the background unpainted.
             if (backColor != null)
             {
-                graphics.FillRectangle(startX, startY, Width, Height, backColor);
+                graphics.FillRect(startX, startY, Width, Height, backColor);
             }
 
             // Skips one module, which matches the default quiet zone of 1.0 module set in the
@@ -420,20 +420,20 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
                 {
                     // The solid left edge and bottom edge form the L-shaped finder. The
                     // alternating top and right modules are drawn below.
-                    graphics.FillRectangle(startX + (h * regionWidth), startY + (v * regionHeight), x, regionHeight, barColor);
-                    graphics.FillRectangle(startX + (h * regionWidth), startY + (v * regionHeight) + regionHeight - y, regionWidth, y, barColor);
+                    graphics.FillRect(startX + (h * regionWidth), startY + (v * regionHeight), x, regionHeight, barColor);
+                    graphics.FillRect(startX + (h * regionWidth), startY + (v * regionHeight) + regionHeight - y, regionWidth, y, barColor);
                     for (int col = 0; col < size.DataRegionColumns; col++)
                     {
                         if (col % 2 == 1)
                         {
-                            graphics.FillRectangle(startX + (h * regionWidth) + x + (col * x), startY + (v * regionHeight), x, y, barColor);
+                            graphics.FillRect(startX + (h * regionWidth) + x + (col * x), startY + (v * regionHeight), x, y, barColor);
                         }
                     }
                     for (int row = 0; row < size.DataRegionRows; row++)
                     {
                         if (row % 2 == 1)
                         {
-                            graphics.FillRectangle(startX + (h * regionWidth) + regionWidth - x, startY + (v * regionHeight) + (row * y), x, y, barColor);
+                            graphics.FillRect(startX + (h * regionWidth) + regionWidth - x, startY + (v * regionHeight) + (row * y), x, y, barColor);
                         }
                     }
                 }
@@ -462,7 +462,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
                         if (val == 1)
                         {
-                            graphics.FillRectangle(sx, sy, x, y, barColor);
+                            graphics.FillRect(sx, sy, x, y, barColor);
                         }
                         else
                         {
@@ -474,7 +474,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
                             numByte = (byte)(numByte >> (8 - bit));
                             if (((numByte) & 1) == 1)
                             {
-                                graphics.FillRectangle(sx, sy, x, y, barColor);
+                                graphics.FillRect(sx, sy, x, y, barColor);
                             }
                         }
 

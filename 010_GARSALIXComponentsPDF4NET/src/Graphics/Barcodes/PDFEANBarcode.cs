@@ -3,7 +3,7 @@ using System.Drawing;
 using System.Text;
 using GARSALIX.Components.PDF4NET;
 using GARSALIX.Components.PDF4NET.Graphics;
-using BarSymbol = pdf4net_symbol01.pdf4net_symbol06;
+using BarSymbol = GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common.BarcodeSymbol;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {
@@ -461,7 +461,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
 			double top = this.top + this.topQuietZone * x;
 			if (this.backColor != null)
-				ii.pdf4net_symbol01(this.left, this.top, width, actualHeight, this.backColor);
+				graphics.FillRect(this.left, this.top, width, actualHeight, this.backColor);
 
 			// From here on actualHeight excludes the quiet zones, and it is passed in that form to
 			// RenderSupplement.
@@ -489,7 +489,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 					textSpace = fontSize / 2;
 				if (this.dataDisplayLocation == BarcodeTextLocation.AboveEmbedded)
 					barOffset = textSpace + fontSize / 2;
-				double w = pdf4net_symbol00(symbols[i], currentLeft, top + barOffset, barHeight - textSpace, x);
+				double w = DrawSymbol(symbols[i], currentLeft, top + barOffset, barHeight - textSpace, x);
 				currentLeft += w;
 			}
 
@@ -498,7 +498,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			{
 				PDFTextAlign firstDigitAlign = (this.dataDisplayLocation == BarcodeTextLocation.AboveEmbedded) ?
 					PDFTextAlign.TopLeft : PDFTextAlign.BottomLeft;
-				ii.pdf4net_symbol00(GetFirstDigit(), this.font, this.left + this.leftQuietZone * x, top + fontSize / 2,
+				graphics.WriteString(GetFirstDigit(), this.font, this.left + this.leftQuietZone * x, top + fontSize / 2,
 					firstDigitWidth, actualHeight - fontSize, firstDigitWidth, firstDigitAlign, this.textColor, null);
 			}
 
@@ -515,14 +515,14 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				double groupWidth = this.numberWidth * x * this.groupEncodeCount;
 				string firstGroup = barcodeText.Substring(startIndex, this.groupDisplayCount);
 				textWidth = this.font.MeasureString(firstGroup);
-				ii.pdf4net_symbol00(firstGroup, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + guardWidth,
+				graphics.WriteString(firstGroup, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + guardWidth,
 					top, groupWidth, actualHeight, textWidth, dataAlign, this.textColor, null);
 
 				string secondGroup = barcodeText.Substring(this.groupDisplayCount + startIndex);
 				if (this.separateCheckDigit)
 					secondGroup = secondGroup.Substring(0, secondGroup.Length - 1);
 				textWidth = this.font.MeasureString(secondGroup);
-				ii.pdf4net_symbol00(secondGroup, this.font,
+				graphics.WriteString(secondGroup, this.font,
 					this.left + this.leftQuietZone * x + firstDigitWidth + guardWidth + groupWidth + guardWidth + x,
 					top, groupWidth, actualHeight, textWidth, dataAlign, this.textColor, null);
 			}
@@ -536,7 +536,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 					text = text.Substring(1);
 				if (this.separateCheckDigit)
 					text = text.Substring(0, text.Length - 1);
-				ii.pdf4net_symbol00(text, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + 1 + guardWidth,
+				graphics.WriteString(text, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + 1 + guardWidth,
 					top, textWidth, actualHeight, textWidth, dataAlign, this.textColor, null);
 			}
 
@@ -547,7 +547,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				// leaves the bar width; the check digit goes just right of the bars.
 				double barsWidth = base.GetActualWidth() - (this.leftQuietZone + this.rightQuietZone) * x;
 				string checkDigit = barcodeText.Substring(barcodeText.Length - 1);
-				ii.pdf4net_symbol00(checkDigit, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + barsWidth,
+				graphics.WriteString(checkDigit, this.font, this.left + this.leftQuietZone * x + firstDigitWidth + barsWidth,
 					top + fontSize / 2, checkDigitWidth, actualHeight - fontSize, checkDigitWidth, dataAlign, this.textColor, null);
 			}
 
@@ -558,7 +558,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		///		Draws a single symbol and returns its width. The bar reduction factor is applied
 		///		to the symbols that need compensation for the ink spread.
 		/// </summary>
-		internal override double pdf4net_symbol00(char ch, double offset, double top, double height, double xDimension)
+		internal override double DrawSymbol(char ch, double offset, double top, double height, double xDimension)
 		{
 			// Bar width reduction: for these digits the nearby bar and space edges are shifted by
 			// BarReductionFactor modules in the given direction, and the sign flips between bar
@@ -600,7 +600,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 					// width reduction would leave it zero or negative, but its space is still
 					// advanced.
 					if (i % 2 == 0 && symbol.Bars[i] * xDimension - this.barWidthReduction > 0)
-						ii.pdf4net_symbol01(offset + this.barWidthReduction / 2, top,
+						graphics.FillRect(offset + this.barWidthReduction / 2, top,
 							symbol.Bars[i] * xDimension - this.barWidthReduction - adjustment, height, this.barColor);
 					// Zero-width elements do not flip the direction, so the reduction stays
 					// matched to the real bar/space sequence.
@@ -696,7 +696,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				{
 					BarSymbol symbolData = (BarSymbol) this.barcodeSymbols[symbol[i]];
 					// Each width is read at one module and then scaled by the module width.
-					w += symbolData.pdf4net_symbol00(1) * this.xDimension;
+					w += symbolData.GetWidth(1) * this.xDimension;
 				}
 				
 				w += this.suppDelineatorWidth * this.xDimension + this.rightQuietZone * this.xDimension;
@@ -733,7 +733,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			string symbol = GetSupplementData();
 			for (int i=0; i<symbol.Length; i++)
 			{
-				w = pdf4net_symbol00(symbol[i], delimWidth, originalTop, supHeight, x);
+				w = DrawSymbol(symbol[i], delimWidth, originalTop, supHeight, x);
 				delimWidth += w;
 			}
 
@@ -744,7 +744,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 					this.supplementDisplayLocation == BarcodeTextLocation.Above) ? 
 					PDFTextAlign.TopCenter : PDFTextAlign.BottomCenter);
 				double suppStrWidth = this.font.MeasureString(this.supplement);
-				ii.pdf4net_symbol00(this.supplement, this.font, this.left+this.Width-totalSupWidth, top, 
+				graphics.WriteString(this.supplement, this.font, this.left+this.Width-totalSupWidth, top, 
 					totalSupWidth, actualHeight, suppStrWidth, hSupAlign, this.textColor, null);
 			}
 		}

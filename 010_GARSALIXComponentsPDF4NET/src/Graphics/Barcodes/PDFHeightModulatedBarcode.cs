@@ -1,7 +1,7 @@
 using GARSALIX.Components.PDF4NET;
 using GARSALIX.Components.PDF4NET.Graphics;
-using BarSymbol = pdf4net_symbol01.pdf4net_symbol06;
-using HeightModulatedBarSymbol = pdf4net_symbol05.pdf4net_symbol02;
+using BarSymbol = GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common.BarcodeSymbol;
+using HeightModulatedBarSymbol = GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common.HeightModulatedBarcodeSymbol;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {
@@ -80,12 +80,12 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			}
 
 			if (this.backColor != null)
-				ii.pdf4net_symbol01(this.left, this.top, availWidth, barHeight, this.backColor);
+				graphics.FillRect(this.left, this.top, availWidth, barHeight, this.backColor);
 
 			double currentLeftValue = this.leftQuietZone*this.xDimension;
 			for (int i=0; i < symbols.Length; i++)
 			{
-				double barWidth = pdf4net_symbol00(symbols[i], currentLeftValue, top, availbarHeight, this.xDimension);
+				double barWidth = DrawSymbol(symbols[i], currentLeftValue, top, availbarHeight, this.xDimension);
 				currentLeftValue = currentLeftValue + barWidth + this.intercharacterGapSize*this.xDimension;
 			}
 
@@ -94,7 +94,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				PDFTextAlign t = (this.dataDisplayLocation == BarcodeTextLocation.Above ||
 					this.dataDisplayLocation == BarcodeTextLocation.AboveEmbedded) ?
 					PDFTextAlign.TopCenter : PDFTextAlign.BottomCenter;
-				ii.pdf4net_symbol00(barcodeText,this.font,this.left,this.top+this.topQuietZone*this.xDimension,
+				graphics.WriteString(barcodeText,this.font,this.left,this.top+this.topQuietZone*this.xDimension,
 					this.Width,barHeight - (topQuietZone + bottomQuietZone) * this.xDimension, textWidth, t, this.textColor,
 					this.backColor);
 			}
@@ -104,7 +104,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		/// Each element is one module wide and followed by a one-module gap, except after the last.
 		/// Bar values choose the height and vertical band; other values leave a blank slot.
 		/// </summary>
-		internal override double pdf4net_symbol00(char ch, double currentLeft,double top,double height,double xDimension)
+		internal override double DrawSymbol(char ch, double currentLeft,double top,double height,double xDimension)
 		{
 			HeightModulatedBarSymbol symbol = (HeightModulatedBarSymbol) this.barcodeSymbols[ch];
 			double lStart = currentLeft;
@@ -119,23 +119,23 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				{	
 					// lower half
 					if (bar.Bars[i] == 1)
-						ii.pdf4net_symbol01(currentLeft + barWidthReduction/2,top+height/2,
+						graphics.FillRect(currentLeft + barWidthReduction/2,top+height/2,
 							xDimension-barWidthReduction,height/2, this.barColor);
 					// full height
 					if (bar.Bars[i] == 2)
-						ii.pdf4net_symbol01(currentLeft+barWidthReduction/2, top, 
+						graphics.FillRect(currentLeft+barWidthReduction/2, top, 
 							xDimension-barWidthReduction, height, this.barColor);
 					// upper part
 					if (bar.Bars[i] == 3)
-						ii.pdf4net_symbol01(currentLeft+barWidthReduction/2,top,
+						graphics.FillRect(currentLeft+barWidthReduction/2,top,
 							xDimension-barWidthReduction,0.625*height, this.barColor);
 					// middle part
 					if (bar.Bars[i] == 0)
-						ii.pdf4net_symbol01(currentLeft+barWidthReduction/2,top+0.375*height,
+						graphics.FillRect(currentLeft+barWidthReduction/2,top+0.375*height,
 							xDimension-barWidthReduction,0.25*height, this.barColor);
 					// middle and lower part
 					if (bar.Bars[i] == 6)
-						ii.pdf4net_symbol01(currentLeft+barWidthReduction/2,top+0.375*height,
+						graphics.FillRect(currentLeft+barWidthReduction/2,top+0.375*height,
 							xDimension-barWidthReduction,0.625*height, this.barColor);
 						
 					currentLeft = currentLeft + xDimension;

@@ -19,18 +19,18 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			// There is no gap between symbols, so the element patterns join into one continuous
 			// sequence.
 			this.intercharacterGapSize=0;
-			barcodeSymbols['0']=new PDFBarcodeSymbol('0',0,new byte[]{1,2,1,2,1,2,1,2});
-			barcodeSymbols['1']=new PDFBarcodeSymbol('1',1,new byte[]{1,2,1,2,1,2,2,1});
-			barcodeSymbols['2']=new PDFBarcodeSymbol('2',2,new byte[]{1,2,1,2,2,1,1,2});
-			barcodeSymbols['3']=new PDFBarcodeSymbol('3',3,new byte[]{1,2,1,2,2,1,2,1});
-			barcodeSymbols['4']=new PDFBarcodeSymbol('4',4,new byte[]{1,2,2,1,1,2,1,2});
-			barcodeSymbols['5']=new PDFBarcodeSymbol('5',5,new byte[]{1,2,2,1,1,2,2,1});
-			barcodeSymbols['6']=new PDFBarcodeSymbol('6',6,new byte[]{1,2,2,1,2,1,1,2});
-			barcodeSymbols['7']=new PDFBarcodeSymbol('7',7,new byte[]{1,2,2,1,2,1,2,1});
-			barcodeSymbols['8']=new PDFBarcodeSymbol('8',8,new byte[]{2,1,1,2,1,2,1,2});
-			barcodeSymbols['9']=new PDFBarcodeSymbol('9',9,new byte[]{2,1,1,2,1,2,2,1});
-			barcodeSymbols['\u00FE']=new PDFBarcodeSymbol('\u00FE',0,new byte[]{2,1});
-			barcodeSymbols['\u00FF']=new PDFBarcodeSymbol('\u00FF',0,new byte[]{1,2,1});
+			barcodeSymbols['0']=new Common.BarcodeSymbol('0',0,new byte[]{1,2,1,2,1,2,1,2});
+			barcodeSymbols['1']=new Common.BarcodeSymbol('1',1,new byte[]{1,2,1,2,1,2,2,1});
+			barcodeSymbols['2']=new Common.BarcodeSymbol('2',2,new byte[]{1,2,1,2,2,1,1,2});
+			barcodeSymbols['3']=new Common.BarcodeSymbol('3',3,new byte[]{1,2,1,2,2,1,2,1});
+			barcodeSymbols['4']=new Common.BarcodeSymbol('4',4,new byte[]{1,2,2,1,1,2,1,2});
+			barcodeSymbols['5']=new Common.BarcodeSymbol('5',5,new byte[]{1,2,2,1,1,2,2,1});
+			barcodeSymbols['6']=new Common.BarcodeSymbol('6',6,new byte[]{1,2,2,1,2,1,1,2});
+			barcodeSymbols['7']=new Common.BarcodeSymbol('7',7,new byte[]{1,2,2,1,2,1,2,1});
+			barcodeSymbols['8']=new Common.BarcodeSymbol('8',8,new byte[]{2,1,1,2,1,2,1,2});
+			barcodeSymbols['9']=new Common.BarcodeSymbol('9',9,new byte[]{2,1,1,2,1,2,2,1});
+			barcodeSymbols['\u00FE']=new Common.BarcodeSymbol('\u00FE',0,new byte[]{2,1});
+			barcodeSymbols['\u00FF']=new Common.BarcodeSymbol('\u00FF',0,new byte[]{1,2,1});
 		}
 		/// <summary>
 		/// Weights run 2,3,...,7 and then wrap back to 2, starting from the rightmost digit. A

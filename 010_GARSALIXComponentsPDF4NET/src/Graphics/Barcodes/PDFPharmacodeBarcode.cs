@@ -63,8 +63,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			this.wideToNarrowRatio = 3;
 			this.intercharacterGapSize = 2.8f;
 			this.allowedSymbols = "0123456789";
-			this.barcodeSymbols['0']=new PDFBarcodeSymbol('0',0,new byte[]{3});
-			this.barcodeSymbols['1']=new PDFBarcodeSymbol('1',1,new byte[]{1});
+			this.barcodeSymbols['0']=new Common.BarcodeSymbol('0',0,new byte[]{3});
+			this.barcodeSymbols['1']=new Common.BarcodeSymbol('1',1,new byte[]{1});
 		}
 		/// <summary>
 		/// Each symbol is one bar. A stored value above 1 draws a bar wideToNarrowRatio times xDim
@@ -73,17 +73,17 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		/// </summary>
 		internal override double DrawSymbol(char c,double x,double top, double yDim, double xDim)
 		{
-			PDFBarcodeSymbol symbol = (PDFBarcodeSymbol) barcodeSymbols[c];
+			Common.BarcodeSymbol symbol = (Common.BarcodeSymbol) barcodeSymbols[c];
 			double width=x;
 			x=left+x;
 			if(symbol.Bars[0]>1)
 			{
-				PDFUtils.FillRect(x+barWidthReduction/2,top,xDim*wideToNarrowRatio-barWidthReduction,yDim,barColor);
+				graphics.FillRect(x+barWidthReduction/2,top,xDim*wideToNarrowRatio-barWidthReduction,yDim,barColor);
 				x=x+xDim*wideToNarrowRatio;
 			}
 			else
 			{
-				PDFUtils.FillRect(x+barWidthReduction/2,top,xDim-barWidthReduction,yDim,barColor);
+				graphics.FillRect(x+barWidthReduction/2,top,xDim-barWidthReduction,yDim,barColor);
 				x=x+xDim;
 			}
 			return x-left-width;

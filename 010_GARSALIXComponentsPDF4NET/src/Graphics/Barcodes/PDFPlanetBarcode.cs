@@ -25,17 +25,17 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			this.requiredLength = new int[] {12,14};
 			// Each digit is five bars, and the values give the bar heights. The weight in
 			// CheckValue is unused, because the checksum reads the digits directly.
-			this.barcodeSymbols['0']=new PDFHeightModulatedBarcodeSymbol('0',0x0000,new byte[]{2,2,1,1,1});
-			this.barcodeSymbols['1']=new PDFHeightModulatedBarcodeSymbol('1',0x0001,new byte[]{1,1,1,2,2});
-			this.barcodeSymbols['2']=new PDFHeightModulatedBarcodeSymbol('2',0x0002,new byte[]{1,1,2,1,2});
-			this.barcodeSymbols['3']=new PDFHeightModulatedBarcodeSymbol('3',0x0003,new byte[]{1,1,2,2,1});
-			this.barcodeSymbols['4']=new PDFHeightModulatedBarcodeSymbol('4',0x0004,new byte[]{1,2,1,1,2});
-			this.barcodeSymbols['5']=new PDFHeightModulatedBarcodeSymbol('5',0x0005,new byte[]{1,2,1,2,1});
-			this.barcodeSymbols['6']=new PDFHeightModulatedBarcodeSymbol('6',0x0006,new byte[]{1,2,2,1,1});
-			this.barcodeSymbols['7']=new PDFHeightModulatedBarcodeSymbol('7',0x0007,new byte[]{2,1,1,1,2});
-			this.barcodeSymbols['8']=new PDFHeightModulatedBarcodeSymbol('8',0x0008,new byte[]{2,1,1,2,1});
-			this.barcodeSymbols['9']=new PDFHeightModulatedBarcodeSymbol('9',0x0009,new byte[]{2,1,2,1,1});
-			this.barcodeSymbols['*']=new PDFHeightModulatedBarcodeSymbol('*',0x0000,new byte[]{2});
+			this.barcodeSymbols['0']=new Common.HeightModulatedBarcodeSymbol('0',0x0000,new byte[]{2,2,1,1,1});
+			this.barcodeSymbols['1']=new Common.HeightModulatedBarcodeSymbol('1',0x0001,new byte[]{1,1,1,2,2});
+			this.barcodeSymbols['2']=new Common.HeightModulatedBarcodeSymbol('2',0x0002,new byte[]{1,1,2,1,2});
+			this.barcodeSymbols['3']=new Common.HeightModulatedBarcodeSymbol('3',0x0003,new byte[]{1,1,2,2,1});
+			this.barcodeSymbols['4']=new Common.HeightModulatedBarcodeSymbol('4',0x0004,new byte[]{1,2,1,1,2});
+			this.barcodeSymbols['5']=new Common.HeightModulatedBarcodeSymbol('5',0x0005,new byte[]{1,2,1,2,1});
+			this.barcodeSymbols['6']=new Common.HeightModulatedBarcodeSymbol('6',0x0006,new byte[]{1,2,2,1,1});
+			this.barcodeSymbols['7']=new Common.HeightModulatedBarcodeSymbol('7',0x0007,new byte[]{2,1,1,1,2});
+			this.barcodeSymbols['8']=new Common.HeightModulatedBarcodeSymbol('8',0x0008,new byte[]{2,1,1,2,1});
+			this.barcodeSymbols['9']=new Common.HeightModulatedBarcodeSymbol('9',0x0009,new byte[]{2,1,2,1,1});
+			this.barcodeSymbols['*']=new Common.HeightModulatedBarcodeSymbol('*',0x0000,new byte[]{2});
 		}
 		/// <summary>
 		/// The check digit is the plain digit sum taken up to the next multiple of ten. Example:

@@ -1,4 +1,4 @@
-using HeightModulatedSymbolTypes;
+using GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {
@@ -53,19 +53,19 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
             // Every digit has five bars, of which exactly two are full height (the 2s), so each
             // row holds two 2s and three 1s; the index passed as the second argument is the
             // digit's value.
-            this.barcodeSymbols['0'] = new HeightModulatedSymbol('0', 0, new byte[] { 2, 2, 1, 1, 1 });
-            this.barcodeSymbols['1'] = new HeightModulatedSymbol('1', 1, new byte[] { 1, 1, 1, 2, 2 });
-            this.barcodeSymbols['2'] = new HeightModulatedSymbol('2', 2, new byte[] { 1, 1, 2, 1, 2 });
-            this.barcodeSymbols['3'] = new HeightModulatedSymbol('3', 3, new byte[] { 1, 1, 2, 2, 1 });
-            this.barcodeSymbols['4'] = new HeightModulatedSymbol('4', 4, new byte[] { 1, 2, 1, 1, 2 });
-            this.barcodeSymbols['5'] = new HeightModulatedSymbol('5', 5, new byte[] { 1, 2, 1, 2, 1 });
-            this.barcodeSymbols['6'] = new HeightModulatedSymbol('6', 6, new byte[] { 1, 2, 2, 1, 1 });
-            this.barcodeSymbols['7'] = new HeightModulatedSymbol('7', 7, new byte[] { 2, 1, 1, 1, 2 });
-            this.barcodeSymbols['8'] = new HeightModulatedSymbol('8', 8, new byte[] { 2, 1, 1, 2, 1 });
-            this.barcodeSymbols['9'] = new HeightModulatedSymbol('9', 9, new byte[] { 2, 1, 2, 1, 1 });
+            this.barcodeSymbols['0'] = new HeightModulatedBarcodeSymbol('0', 0, new byte[] { 2, 2, 1, 1, 1 });
+            this.barcodeSymbols['1'] = new HeightModulatedBarcodeSymbol('1', 1, new byte[] { 1, 1, 1, 2, 2 });
+            this.barcodeSymbols['2'] = new HeightModulatedBarcodeSymbol('2', 2, new byte[] { 1, 1, 2, 1, 2 });
+            this.barcodeSymbols['3'] = new HeightModulatedBarcodeSymbol('3', 3, new byte[] { 1, 1, 2, 2, 1 });
+            this.barcodeSymbols['4'] = new HeightModulatedBarcodeSymbol('4', 4, new byte[] { 1, 2, 1, 1, 2 });
+            this.barcodeSymbols['5'] = new HeightModulatedBarcodeSymbol('5', 5, new byte[] { 1, 2, 1, 2, 1 });
+            this.barcodeSymbols['6'] = new HeightModulatedBarcodeSymbol('6', 6, new byte[] { 1, 2, 2, 1, 1 });
+            this.barcodeSymbols['7'] = new HeightModulatedBarcodeSymbol('7', 7, new byte[] { 2, 1, 1, 1, 2 });
+            this.barcodeSymbols['8'] = new HeightModulatedBarcodeSymbol('8', 8, new byte[] { 2, 1, 1, 2, 1 });
+            this.barcodeSymbols['9'] = new HeightModulatedBarcodeSymbol('9', 9, new byte[] { 2, 1, 2, 1, 1 });
             // Start and stop share the '*' symbol, a single full-height bar whose value of 0 is
             // never used by the checksum below.
-            this.barcodeSymbols['*'] = new HeightModulatedSymbol('*', 0, new byte[] { 2 });
+            this.barcodeSymbols['*'] = new HeightModulatedBarcodeSymbol('*', 0, new byte[] { 2 });
         }
         #endregion
 

@@ -1,6 +1,6 @@
 using System.Text;
 
-using SymbolTypes;
+using GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {

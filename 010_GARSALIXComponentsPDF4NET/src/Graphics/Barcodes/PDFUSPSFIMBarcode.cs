@@ -1,4 +1,4 @@
-using SymbolTypes;
+using GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {

@@ -1,4 +1,4 @@
-using SymbolTypes;
+using GARSALIX.Components.PDF4NET.Graphics.Barcodes.Common;
 
 namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 {
@@ -130,7 +130,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
             if (this.backColor != null)
             {
-                renderer.FillRectangle(left, top,
+                graphics.FillRect(left, top,
                     barW, barH, backColor);
             }
 
@@ -154,7 +154,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
             for (int i = 0; i < barSyms.Length; i++)
             {
-                renderer.FillRectangle(posX,
+                graphics.FillRect(posX,
                      posY,
                      this.yDimension, this.xDimension, barColor);
 
@@ -168,7 +168,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
                     this.dataDisplayLocation == BarcodeTextLocation.AboveEmbedded
                     ? PDFTextAlign.CenterTop : PDFTextAlign.CenterBottom);
 
-                renderer.DrawText(text, this.font,
+                graphics.WriteString(text, this.font,
                     left, top + topQuietZone * this.xDimension, actualWidth, barH,
                     textWidth, textAlign, textColor, backColor);
             }
