@@ -10,27 +10,24 @@ namespace EvreRex.RoundTextBox.Tests
         /// <summary>
         /// Every layout file that frmDuration_v3, frmKeypad_55x45_v2 and the language pack name.
         /// </summary>
-        [Theory]
-        [InlineData("kbNumpad_75x75.bkd")]
-        [InlineData("kbNumpadFull_75x75.bkd")]
-        [InlineData("kbNumpadDecimal_75x75.bkd")]
-        [InlineData("kbKeypad_55x45.bkd")]
-        [InlineData("kbKeypad_55x45_uppercase.bkd")]
-        [InlineData("kbKeypad_Commands.bkd")]
-        [InlineData("kbKeypad_Commands_Backslash.bkd")]
-        [InlineData("kbKeypad_Commands_German.bkd")]
-        [InlineData("kbKeypad_Commands_Backslash_German.bkd")]
-        public void EveryShippedLayoutLoadsAndDrawsKeys(string file)
+        [Fact]
+        public void EveryShippedLayoutLoadsAndDrawsKeys()
         {
+            string[] files = { "kbNumpad_75x75.bkd", "kbNumpadFull_75x75.bkd", "kbNumpadDecimal_75x75.bkd",
+                "kbKeypad_55x45.bkd", "kbKeypad_55x45_uppercase.bkd", "kbKeypad_Commands.bkd",
+                "kbKeypad_Commands_Backslash.bkd", "kbKeypad_Commands_German.bkd", "kbKeypad_Commands_Backslash_German.bkd" };
             KeyboardControl keyboard = new KeyboardControl();
             keyboard.Size = new Size(685, 315);
-            keyboard.BKDFile = file;
             using (Form form = UI.Host(keyboard))
             {
                 form.BackColor = Color.Navy;
-                Bitmap keys = UI.Paint(keyboard);
-                Assert.Equal(Color.Navy.ToArgb(), keys.GetPixel(684, 314).ToArgb());
-                Assert.NotEqual(Color.Navy.ToArgb(), keys.GetPixel(30, 30).ToArgb());
+                foreach (string file in files)
+                {
+                    keyboard.BKDFile = file;
+                    Bitmap keys = UI.Paint(keyboard);
+                    Assert.Equal(Color.Navy.ToArgb(), keys.GetPixel(684, 314).ToArgb());
+                    Assert.NotEqual(Color.Navy.ToArgb(), keys.GetPixel(30, 30).ToArgb());
+                }
             }
         }
 

@@ -39,6 +39,7 @@ namespace EvreRex.Keyboard
         {
             ParentBgNeeded = true;
             SetStyle(ControlStyles.Selectable, false);
+            Font = new Font(FontFamily.GenericSansSerif, 14, FontStyle.Regular);
         }
 
         /// <summary>
