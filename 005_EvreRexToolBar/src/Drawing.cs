@@ -110,30 +110,14 @@ namespace EvreRex.ToolBar
         }
 
         /// <summary>
-        /// Places a box of the given size in the area; the alignment's name gives the row (Top,
-        /// Middle, Bottom) and the column (Left, Center, Right).
+        /// Places a box of the given size in the area. The alignments run from TopLeft (0) to
+        /// BottomRight (8) row by row, so the value gives the row and the column.
         /// </summary>
         private static Rectangle Align(Rectangle area, Size size, Alignment alignment)
         {
-            string name = alignment.ToString();
-            int x = area.X, y = area.Y;
-            if (name.EndsWith("Center"))
-            {
-                x += (area.Width - size.Width) / 2;
-            }
-            else if (name.EndsWith("Right"))
-            {
-                x += area.Width - size.Width;
-            }
-            if (name.StartsWith("Middle") || name.StartsWith("Center"))
-            {
-                y += (area.Height - size.Height) / 2;
-            }
-            else if (name.StartsWith("Bottom"))
-            {
-                y += area.Height - size.Height;
-            }
-            return new Rectangle(new Point(x, y), size);
+            int row = (int)alignment / 3, column = (int)alignment % 3;
+            return new Rectangle(area.X + (area.Width - size.Width) * column / 2,
+                area.Y + (area.Height - size.Height) * row / 2, size.Width, size.Height);
         }
     }
 }

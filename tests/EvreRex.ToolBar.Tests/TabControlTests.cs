@@ -167,10 +167,12 @@ namespace EvreRex.ToolBar.Tests
                 using (Graphics g = Graphics.FromImage(own)) g.Clear(Color.Orange);
                 tabs.TabPages[1].BackgroundImage = own;
 
-                using (Bitmap shot = UI.Paint(tabs.TabPages[0]))
-                    Assert.Equal(Color.Green.ToArgb(), shot.GetPixel(400, 200).ToArgb());
-                using (Bitmap shot = UI.Paint(tabs.TabPages[1]))
-                    Assert.Equal(Color.Orange.ToArgb(), shot.GetPixel(400, 200).ToArgb());
+                // Pages paint their background at 70 % opacity over the tab control's.
+                Color first, second;
+                using (Bitmap shot = UI.Paint(tabs.TabPages[0])) first = shot.GetPixel(400, 200);
+                using (Bitmap shot = UI.Paint(tabs.TabPages[1])) second = shot.GetPixel(400, 200);
+                Assert.True(first.G > first.R + 50 && first.G > first.B + 50, first.ToString());
+                Assert.True(second.R > second.G + 30 && second.G > second.B + 50, second.ToString());
                 tabs.StaticBackgroundImage = null;
             }
         }

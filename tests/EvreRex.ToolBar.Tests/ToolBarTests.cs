@@ -1,6 +1,9 @@
 using System.Collections.Generic;
 using System.Drawing;
+using System.Drawing.Imaging;
+using System.IO;
 using System.Windows.Forms;
+using EvreRex.Common;
 using Xunit;
 
 namespace EvreRex.ToolBar.Tests
@@ -112,34 +115,60 @@ namespace EvreRex.ToolBar.Tests
         }
 
         [Fact]
-        public void ToolsShowTheirTextInTheColourOfTheirState()
+        public void ToolsShowTheImageAndTextColourOfTheirState()
         {
             ToolBar bar = Bar(0);
             bar.UseGradientBackground = false;
             bar.BackColor = Color.Black;
             bar.DisplayCursor = false;
             bar.ShowToolsSeparators = false;
-            for (int i = 0; i < 2; i++)
+            foreach (Color color in new[] { Color.Red, Color.Blue, Color.Lime })
+            {
+                bar.Images.Add(Png(color));
+            }
+            for (int i = 0; i < 3; i++)
             {
                 Tool tool = new Tool();
                 tool.Text = "MMMM";
-                tool.Font = new Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold);
-                tool.FontSelected = tool.Font;
+                tool.Font = tool.FontSelected = new Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold);
                 tool.ForeColor = Color.White;
                 tool.ForeColorSelected = Color.Yellow;
+                tool.ImageIndex = 0;
+                tool.ImageSelectedIndex = 1;
+                tool.ImageHighlightedIndex = 2;
                 bar.Tools.Add(tool);
             }
             using (UI.Host(bar))
             {
+                bar.KeyNavigation.KeyNavigation = true;
                 bar.SelectedToolIndex = 1;
+                UI.Key(bar, Keys.Right);
                 bar.Tools[0].Enabled = false;
                 using (Bitmap shot = UI.Paint(bar))
                 {
+                    // Each image is fitted to the slot's height at the left (10 x 20 becomes 27 x 54).
+                    Assert.Equal(Color.Red.ToArgb(), shot.GetPixel(8, 6).ToArgb());
+                    Assert.Equal(Color.Blue.ToArgb(), shot.GetPixel(108, 6).ToArgb());
+                    Assert.Equal(Color.Lime.ToArgb(), shot.GetPixel(208, 6).ToArgb());
+                    Assert.Equal(Color.Black.ToArgb(), shot.GetPixel(40, 6).ToArgb());
                     Assert.True(Has(shot, new Rectangle(0, 0, 100, 60), Color.Gray));
-                    Assert.False(Has(shot, new Rectangle(0, 0, 100, 60), Color.White));
                     Assert.True(Has(shot, new Rectangle(100, 0, 100, 60), Color.Yellow));
-                    Assert.False(Has(shot, new Rectangle(200, 0, 200, 60), Color.Yellow));
+                    Assert.False(Has(shot, new Rectangle(0, 0, 400, 60), Color.White));
                 }
+            }
+        }
+
+        private static PngImage Png(Color color)
+        {
+            using (Bitmap bitmap = new Bitmap(10, 20))
+            using (MemoryStream stream = new MemoryStream())
+            {
+                using (Graphics g = Graphics.FromImage(bitmap)) g.Clear(color);
+                bitmap.Save(stream, ImageFormat.Png);
+                stream.Position = 0;
+                PngImage image = new PngImage();
+                image.LoadImageFromStream(stream);
+                return image;
             }
         }
 
