@@ -606,7 +606,9 @@ namespace EvreRex.TouchList
       Rectangle bounds = itemStyle.Bounds;
       bounds.Offset(rowOffset);
       edit.Bounds = bounds;
-      Controls.Add(edit);
+      // The control stays a child of the list once added and is only hidden between edits.
+      if (edit.Parent != this)
+        Controls.Add(edit);
       edit.Visible = true;
       edit.BringToFront();
       edit.Focus();
@@ -646,7 +648,8 @@ namespace EvreRex.TouchList
           item.Data = auto.EditData;
       }
 
-      Controls.Remove(itemStyle.EditControl);
+      itemStyle.EditControl.Visible = false;
+      Focus();
       RedrawForeground();
     }
 

@@ -244,14 +244,14 @@ namespace EvreRex.TouchList.Tests
             {
                 UI.Tap(list, 50, 60);
 
-                EditBox box = Assert.Single(list.Controls.OfType<EditBox>());
+                EditBox box = Assert.Single(list.Controls.OfType<EditBox>(), c => c.Visible);
                 Assert.Equal("Row 1", box.Text);
                 Assert.Equal(new Point(10, 45), box.Location);
 
                 box.Text = "Flow 5";
                 UI.Key(box, Keys.Enter);
 
-                Assert.Empty(list.Controls.OfType<EditBox>());
+                Assert.DoesNotContain(list.Controls.OfType<EditBox>(), c => c.Visible);
                 AutoEditingEndEventArgs end = Assert.Single(ended);
                 Assert.True(end.SaveChanges);
                 Assert.Equal("Flow 5", end.EditedRowItem.Data);
@@ -275,16 +275,16 @@ namespace EvreRex.TouchList.Tests
             {
                 // A handler may refuse the edit.
                 UI.Tap(list, 180, 20);
-                Assert.Empty(list.Controls.OfType<EditBox>());
+                Assert.DoesNotContain(list.Controls.OfType<EditBox>(), c => c.Visible);
 
                 // The refused tap selected row 0, whose selected style has no edit item.
                 refuse = false;
                 UI.Tap(list, 180, 80);
-                EditBox box = Assert.Single(list.Controls.OfType<EditBox>());
+                EditBox box = Assert.Single(list.Controls.OfType<EditBox>(), c => c.Visible);
                 box.Text = "typed";
                 UI.Key(box, Keys.Escape);
 
-                Assert.Empty(list.Controls.OfType<EditBox>());
+                Assert.DoesNotContain(list.Controls.OfType<EditBox>(), c => c.Visible);
                 AutoEditingEndEventArgs end = Assert.Single(ended);
                 Assert.False(end.SaveChanges);
                 Assert.Equal("Row 1", end.EditedRowItem.Data);
@@ -310,10 +310,11 @@ namespace EvreRex.TouchList.Tests
                 Assert.Same(text, begun.EditableItemStyle);
                 Assert.Equal("Row 2", begun.EditedRowItem.Data);
                 Assert.Same(list, control.Parent);
+                Assert.True(control.Visible);
                 Assert.Equal(new Point(160, 80), control.Location);
 
                 UI.Down(list, 50, 10);
-                Assert.Null(control.Parent);
+                Assert.False(control.Visible);
             }
         }
 
