@@ -44,6 +44,15 @@ namespace GARSALIX.Components.PDF4NET
 		}
 
 		/// <summary>
+		/// Gets or sets the style the title is shown in (/F: italic 1, bold 2).
+		/// </summary>
+		public PDFBookmarkDisplayStyle DisplayStyle
+		{
+			get { return (PDFBookmarkDisplayStyle)outline.Dictionary.GetInteger("/F", 0); }
+			set { outline.Dictionary.SetInteger("/F", (int)value); }
+		}
+
+		/// <summary>
 		/// Gets or sets the action run when the bookmark is clicked.
 		/// </summary>
 		public PDFAction Action

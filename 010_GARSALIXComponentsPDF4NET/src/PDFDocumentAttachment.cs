@@ -8,27 +8,22 @@ namespace GARSALIX.Components.PDF4NET
 	/// </summary>
 	public class PDFDocumentAttachment
 	{
-		private PDFCosObject attachmentObject;
-		private PDFEmbeddedFile embeddedFile;
+		private PDFFileSpecification fileSpecification;
 
 		public PDFDocumentAttachment()
 		{
-			attachmentObject = new PDFCosObject();
-			attachmentObject.Dictionary.SetName("/Type", "/Filespec");
-			embeddedFile = new PDFEmbeddedFile();
-			PDFDictionary ef = new PDFDictionary();
-			ef.SetCosObject("/F", embeddedFile.EmbeddedFileObject);
-			attachmentObject.Dictionary.SetDictionary("/EF", ef);
+			fileSpecification = new PDFFileSpecification();
+			fileSpecification.EmbeddedFile = new PDFEmbeddedFile();
 		}
 
 		internal PDFDocumentAttachment(PDFCosObject attachmentObject)
 		{
-			this.attachmentObject = attachmentObject;
+			fileSpecification = new PDFFileSpecification(attachmentObject);
 		}
 
 		internal PDFCosObject AttachmentObject
 		{
-			get { return attachmentObject; }
+			get { return fileSpecification.FileSpecificationObject; }
 		}
 
 		/// <summary>
@@ -36,16 +31,43 @@ namespace GARSALIX.Components.PDF4NET
 		/// </summary>
 		public string FileName
 		{
-			get { return attachmentObject.Dictionary.GetString("/F", ""); }
-			set { attachmentObject.Dictionary.SetString("/F", value); }
+			get { return fileSpecification.FileName; }
+			set { fileSpecification.FileName = value; }
 		}
 
 		/// <summary>
-		/// Gets the embedded file (null for an attachment read from a file).
+		/// Gets or sets the content of the attached file.
+		/// </summary>
+		public byte[] FileData
+		{
+			get { return EmbeddedFile.FileData; }
+			set { EmbeddedFile.FileData = value; }
+		}
+
+		/// <summary>
+		/// Gets or sets the MIME type of the attached file, such as "text/plain".
+		/// </summary>
+		public string MimeType
+		{
+			get { return EmbeddedFile.MimeType; }
+			set { EmbeddedFile.MimeType = value; }
+		}
+
+		/// <summary>
+		/// Gets the embedded file; one read from a file is wrapped from its /EF /F stream.
 		/// </summary>
 		internal PDFEmbeddedFile EmbeddedFile
 		{
-			get { return embeddedFile; }
+			get
+			{
+				if (fileSpecification.EmbeddedFile == null)
+				{
+					PDFDictionary ef = AttachmentObject.Dictionary.GetDictionary("/EF", null);
+					PDFCosObject stream = ef != null ? ef.GetCosObject("/F", null) : null;
+					fileSpecification.EmbeddedFile = stream != null ? new PDFEmbeddedFile(stream) : new PDFEmbeddedFile();
+				}
+				return fileSpecification.EmbeddedFile;
+			}
 		}
 	}
 

@@ -20,6 +20,12 @@ namespace GARSALIX.Components.PDF4NET
         internal PDFEmbeddedFile()
         {
             m_efObject = new PDFCosObject();
+            m_efObject.Dictionary.SetName("/Type", "/EmbeddedFile");
+        }
+
+        internal PDFEmbeddedFile(PDFCosObject efObject)
+        {
+            m_efObject = efObject;
         }
 
         internal PDFCosObject EmbeddedFileObject

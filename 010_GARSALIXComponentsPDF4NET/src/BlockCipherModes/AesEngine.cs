@@ -40,8 +40,11 @@ namespace BlockCipherModes
 namespace GARSALIX.Components.PDF4NET.Common.Algorithm
 {
 	/// <summary>
-	/// AES in CBC mode over whole buffers, with PKCS#7 padding: bytes are gathered into blocks,
-	/// the last block is padded when encrypting and unpadded when decrypting.
+	/// AES in CBC mode over whole buffers, with PKCS#7 padding. Bytes are gathered into blocks,
+	/// and a full block is kept back until more bytes come or DoFinal is called: when encrypting
+	/// it is written there before the padding block, when decrypting it is the block the padding
+	/// is taken from. So a block pushed on its own (AESEncryption's IV) comes out with the
+	/// first bytes that follow it.
 	/// </summary>
 	internal class AesCbcCipher
 	{
@@ -61,44 +64,48 @@ namespace GARSALIX.Components.PDF4NET.Common.Algorithm
 		public int GetUpdateOutputSize(int length)
 		{
 			int total = count + length;
-			// When decrypting a full last block is kept back for DoFinal.
-			int keep = encrypting ? total % 16 : (total % 16 == 0 ? Math.Min(16, total) : total % 16);
-			return total - keep;
+			int leftOver = total % 16;
+			return leftOver == 0 ? Math.Max(0, total - 16) : total - leftOver;
 		}
 
 		public int GetOutputSize(int length)
 		{
 			int total = count + length;
-			return encrypting ? total - total % 16 + 16 : total;
+			int leftOver = total % 16;
+			if (leftOver == 0)
+				return encrypting ? total + 16 : total;
+			return total - leftOver + (encrypting ? 16 : 0);
 		}
 
-		public void ProcessBytes(byte[] input, int inOff, int length, byte[] output, int outOff)
+		public int ProcessBytes(byte[] input, int inOff, int length, byte[] output, int outOff)
 		{
+			int written = 0;
 			for (int i = 0; i < length; i++)
 			{
 				if (count == 16)
 				{
-					cipher.ProcessBlock(buffer, 0, output, outOff);
-					outOff += 16;
+					written += cipher.ProcessBlock(buffer, 0, output, outOff + written);
 					count = 0;
 				}
 				buffer[count++] = input[inOff + i];
 			}
-			if (count == 16 && encrypting)
-			{
-				cipher.ProcessBlock(buffer, 0, output, outOff);
-				count = 0;
-			}
+			return written;
 		}
 
 		public int DoFinal(byte[] output, int outOff)
 		{
 			if (encrypting)
 			{
+				int written = 0;
+				if (count == 16)
+				{
+					written = cipher.ProcessBlock(buffer, 0, output, outOff);
+					count = 0;
+				}
 				padding.AddPadding(buffer, count);
-				cipher.ProcessBlock(buffer, 0, output, outOff);
+				written += cipher.ProcessBlock(buffer, 0, output, outOff + written);
 				count = 0;
-				return 16;
+				return written;
 			}
 			if (count != 16)
 				throw new ArgumentException("last block incomplete in decryption");

@@ -225,7 +225,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 				docInfoID = string.Format(CultureInfo.InvariantCulture, "/Info {0} 0 R\n", documentInformation.ObjectID);
 			}
 
-			string hexDocumentID = CommonMethods.ToHexString(this.document_id);
+			string hexDocumentID = CommonMethods.ToHexLiteral(this.document_id);
 			// The ID array repeats the same hex string for both entries.
 			string trailer = string.Format(CultureInfo.InvariantCulture, "trailer\n<<\n/Size {0}\n/Root {1} 0 R\n{4}{5}{6}/ID [{3}{3}]\n>>\nstartxref\n{2}\n%%EOF", size, documentCatalog.ObjectID, tailer_position, hexDocumentID, encryptDictID, docInfoID, oldTrailer);
 			byte[] buff_trailer = Encoding.ASCII.GetBytes(trailer);
