@@ -46,8 +46,8 @@ Public Class frmFileTransfer
         Dim folders() As System.IO.DirectoryInfo
         Dim dir As System.IO.DirectoryInfo
         Dim fi As System.IO.FileInfo
-        Dim comparer As New NameComparer
-        Dim dirComparer As New DirectoryComparer
+        Dim comparer As New frmLoadSave_v3.NameComparer
+        Dim dirComparer As New frmLoadSave_v3.DirectoryComparer
         Dim FolderPath As System.IO.DirectoryInfo
         Dim RootPath As String
         Dim FilePath As String
@@ -114,7 +114,7 @@ Public Class frmFileTransfer
             If SortByName = True Then
                 Array.Sort(files, comparer)
             Else
-                Dim DateComparer As New DateComparer
+                Dim DateComparer As New frmLoadSave_v3.DateComparer
                 Array.Sort(files, DateComparer)
             End If
 

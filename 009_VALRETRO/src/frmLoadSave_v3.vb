@@ -47,7 +47,7 @@ Public Class frmLoadSave_v3
     ''' </summary>
     Public HDStartPath As String = ""
 
-    Private Class DateComparer
+    Friend Class DateComparer
         Implements IComparer
         ''' <summary>
         ''' Orders by LastWriteTime ascending, so the oldest file comes first.
@@ -71,7 +71,7 @@ Public Class frmLoadSave_v3
         End Function
     End Class
 
-    Private Class DirectoryComparer
+    Friend Class DirectoryComparer
         Implements IComparer
         Public Function Compare(ByVal info1 As Object, ByVal info2 As Object) As Integer Implements System.Collections.IComparer.Compare
             Dim FileInfo1 As DirectoryInfo = CType(info1, DirectoryInfo)
@@ -93,7 +93,7 @@ Public Class frmLoadSave_v3
         End Function
     End Class
 
-    Private Class NameComparer
+    Friend Class NameComparer
         Implements IComparer
         Public Function Compare(ByVal info1 As Object, ByVal info2 As Object) As Integer Implements System.Collections.IComparer.Compare
             Dim FileInfo1 As FileInfo = CType(info1, FileInfo)

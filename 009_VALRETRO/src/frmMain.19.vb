@@ -71,9 +71,9 @@ Partial Public Class frmMain
             m_Occ1.Add(",")
         Else
             'Upper Limit
-            m_Occ1.Add("    " + CurrentLanguage.strUpperLimit + ":," + Format(tempChannel.Settings.Occ.OccUpperLimit * PressureMultiplier, PressureFormat) + " " + PressureUnit)
+            m_Occ1.Add("    " + CurrentLanguage.strUpperLimit + ":," + Strings.Format(tempChannel.Settings.Occ.OccUpperLimit * PressureMultiplier, PressureFormat) + " " + PressureUnit)
             'Lower Limit
-            m_Occ1.Add("    " + CurrentLanguage.strLowerLimit + ":," + Format(tempChannel.Settings.Occ.OccLowerLimit * PressureMultiplier, PressureFormat) + " " + PressureUnit)
+            m_Occ1.Add("    " + CurrentLanguage.strLowerLimit + ":," + Strings.Format(tempChannel.Settings.Occ.OccLowerLimit * PressureMultiplier, PressureFormat) + " " + PressureUnit)
             m_Occ1.Add(",")
         End If
 
@@ -95,7 +95,7 @@ Partial Public Class frmMain
         'MUST populate the rows collection with row objects
         'A newly created touchlist already handles this automatically
         Dim row As TouchList.Row
-        For X = 0 To m_ActiveOccMenu.Count - 1
+        For X As Integer = 0 To m_ActiveOccMenu.Count - 1
             'assign properties for row here
             row = New TouchList.Row
             'add row object to the rows
@@ -370,7 +370,7 @@ Partial Public Class frmMain
 
         ' All four channel series are hidden and only this channel's is shown, so ChannelIndex
         ' must be 0 to 3.
-        For X = 0 To 3
+        For X As Integer = 0 To 3
             datOccPressure(X).Visible = False
         Next
 

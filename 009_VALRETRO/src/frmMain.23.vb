@@ -31,19 +31,21 @@ Partial Public Class frmMain
 #Region "SETUP Panel"
 #Region "Class Variables"
 
-    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, _
-                                                    ByVal lpInBuf As String, _
-                                                    ByVal nInBufSize As Long, _
-                                                    ByVal lpOutBuf As String, _
-                                                    ByVal lnOutBufferSize As Long, _
-                                                    ByVal lpBytesReturned As Long) As Boolean
+    ' Declared once, in frmMain.vb.
+'    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, _
+'                                                    ByVal lpInBuf As String, _
+'                                                    ByVal nInBufSize As Long, _
+'                                                    ByVal lpOutBuf As String, _
+'                                                    ByVal lnOutBufferSize As Long, _
+'                                                    ByVal lpBytesReturned As Long) As Boolean
 
 #End Region
 
 #End Region
 #Region "AUTO SEQUENCE Panel"
 #Region "Class Variables"
-    Public Const HKEY_LOCAL_MACHINE As Int32 = &H80000002
+    ' Declared once, in frmMain.14.vb.
+'    Public Const HKEY_LOCAL_MACHINE As Int32 = &H80000002
 #End Region
 #Region "Private Methods"
     ''' <summary>
@@ -378,22 +380,23 @@ Partial Public Class frmMain
     Private Const INTERNET_DEFAULT_HTTP_PORT As Integer = 80
     Private Const INTERNET_DEFAULT_FTP_PORT As Integer = 21
 
-    Private Declare Function InternetOpenW Lib "wininet.dll" (ByVal sAgent As String, _
-                                                    ByVal lAccessType As Integer, _
-                                                    ByVal sProxyName As String, _
-                                                    ByVal sProxyBypass As String, _
-                                                    ByVal lFlags As Integer) As Integer
-
-    Public Declare Function InternetConnectW Lib "wininet.dll" (ByVal hInternetSession As Integer, _
-                                                    ByVal sServerName As String, _
-                                                    ByVal nServerPort As Integer, _
-                                                    ByVal sUserName As String, _
-                                                    ByVal sPassword As String, _
-                                                    ByVal lService As Integer, _
-                                                    ByVal lFlags As Integer, _
-                                                    ByVal lContext As Integer) As Integer
-
-    Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByRef hInet As Integer) As Integer
+    ' Declared once, in frmMain.vb; this second copy of the wininet declarations stays out.
+'    Private Declare Function InternetOpenW Lib "wininet.dll" (ByVal sAgent As String, _
+'                                                    ByVal lAccessType As Integer, _
+'                                                    ByVal sProxyName As String, _
+'                                                    ByVal sProxyBypass As String, _
+'                                                    ByVal lFlags As Integer) As Integer
+'
+'    Public Declare Function InternetConnectW Lib "wininet.dll" (ByVal hInternetSession As Integer, _
+'                                                    ByVal sServerName As String, _
+'                                                    ByVal nServerPort As Integer, _
+'                                                    ByVal sUserName As String, _
+'                                                    ByVal sPassword As String, _
+'                                                    ByVal lService As Integer, _
+'                                                    ByVal lFlags As Integer, _
+'                                                    ByVal lContext As Integer) As Integer
+'
+'    Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByRef hInet As Integer) As Integer
 #End Region
 #Region "Ctrl Handles"
     Private Sub cmdSysUpdatesBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSysUpdatesBack.Click

@@ -17,7 +17,8 @@ Partial Class frmMain
 
     'Used for Kernel calls, like programatically shutting off device.
     Private Const IOCTRL_HAL_REBOOT As Long = &H101003C
-    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, ByVal lpInBuf As String, ByVal nInBufSize As Long, ByVal lpOutBuf As String, ByVal lnOutBufferSize As Long, ByVal lpBytesReturned As Long) As Boolean
+    ' Declared once, in frmMain.vb.
+'    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, ByVal lpInBuf As String, ByVal nInBufSize As Long, ByVal lpOutBuf As String, ByVal lnOutBufferSize As Long, ByVal lpBytesReturned As Long) As Boolean
     Private Shared ftpConnect As ExFTPConnection
 
     'Variable to store error status of modules
@@ -460,7 +461,7 @@ Partial Class frmMain
 
     Private Function ResizeStringMsgBox(ByVal InputString As String, ByVal MaxWidth As Integer, ByVal PrintFont As Font) As String
         Dim bmp As Bitmap
-        Dim gfx As Graphics
+        Dim gfx As System.Drawing.Graphics
         Dim OutputString As String = ""
         InputString = Replace(InputString, vbCrLf, " " & vbCrLf)
         Dim TextSize As SizeF
@@ -468,7 +469,7 @@ Partial Class frmMain
         Dim TestString As String = ""
         Words = Split(InputString, " ")
         bmp = New Bitmap(600, 280)
-        gfx = Graphics.FromImage(bmp)
+        gfx = System.Drawing.Graphics.FromImage(bmp)
         For Each Word As String In Words
             TestString &= Word
             TextSize = gfx.MeasureString(TestString, PrintFont)

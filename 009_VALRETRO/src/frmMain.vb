@@ -287,14 +287,14 @@ Partial Public Class frmMain
 
 
     ''' <summary>
-    ''' Ch1 to Ch4 are private, and Channels() is the one public way to reach the channels. As an
-    ''' array with no bounds it stays Nothing until it is assigned or ReDim'd.
+    ''' Ch1 to Ch4 are private, and Channels is the one public way to reach the channels. It stays
+    ''' Nothing until a list is assigned.
     ''' </summary>
     Private Ch1 As Channel
     Private Ch2 As Channel
     Private Ch3 As Channel
     Private Ch4 As Channel
-    Public Channels() As Channel
+    Public Channels As List(Of Channel)
     Private ChAs As Channel
 
     ''' <summary>
