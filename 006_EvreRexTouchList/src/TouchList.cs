@@ -21,8 +21,18 @@ namespace EvreRex.TouchList
   /// <see cref="GatheringItemEvent"/> and is kept in the row until <see cref="ReloadData()"/>.
   /// A tap selects a row, a drag scrolls it (with kinetic scrolling after release).
   /// </summary>
-  public class TouchList : DoubleBufferingControl, ITouchable, IScrollable
+  public class TouchList : DoubleBufferingControl, ITouchable, IScrollable, ISupportInitialize
   {
+    /// <summary>
+    /// Designer initialization: the list needs nothing held back while its properties are set.
+    /// </summary>
+    public void BeginInit() { }
+
+    /// <summary>
+    /// Ends designer initialization.
+    /// </summary>
+    public void EndInit() { }
+
     /// <summary>
     /// A row, reachable as TouchList.Row where both the namespace and the class are in scope.
     /// </summary>
