@@ -58,7 +58,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 	/// corner of the bounding rectangle, y growing downwards; the operators go to RawStream and
 	/// the fonts and colour spaces they use are registered in the container's resources.
 	/// </summary>
-	public class PDFBasicCanvas
+	public partial class PDFBasicCanvas
 	{
 		private PDFGraphicsContainer container;
 		private PDFCosObject rawStream;
@@ -147,6 +147,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 		private void WriteColor(MemoryStream stream, PDFColor color, bool stroke)
 		{
 			string csName;
+			PreparePattern(color);
 			container.GetColorSpace(color.ColorSpace, out csName);
 			string space = csName ?? color.ColorSpace.Name;
 			GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol00(stream, space + (stroke ? " CS\n" : " cs\n"));
@@ -202,6 +203,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 		/// <summary>Draws a rectangle with its top-left corner at (x, y), rotated by angle degrees.</summary>
 		public void DrawRectangle(PDFPen pen, PDFBrush brush, double x, double y, double width, double height, double angle)
 		{
+			shapeBounds = new double[] { x, y, x + width, y + height };
 			MemoryStream stream = Begin(pen, brush);
 			ContentStreamWriter.WriteRectangle(stream, x, y, width, height, angle);
 			Paint(stream, pen, brush);
@@ -210,6 +212,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 		/// <summary>Draws the ellipse inscribed in the rectangle at (x, y).</summary>
 		public void DrawEllipse(PDFPen pen, PDFBrush brush, double x, double y, double width, double height, double angle)
 		{
+			shapeBounds = new double[] { x, y, x + width, y + height };
 			MemoryStream stream = Begin(pen, brush);
 			ContentStreamWriter.WriteEllipse(stream, x, y, width, height, angle);
 			Paint(stream, pen, brush);
@@ -221,6 +224,26 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			MemoryStream stream = Begin(pen, brush);
 			path.Stream.WriteTo(stream);
 			Paint(stream, pen, brush);
+		}
+
+		/// <summary>
+		/// Draws an image with its top-left corner at (x, y), scaled to width by height and
+		/// rotated by angle degrees; the image is registered once in the resources.
+		/// </summary>
+		public void DrawImage(PDFImage image, double x, double y, double width, double height, double angle)
+		{
+			PDFDictionary resources = Resources;
+			PDFDictionary xObjects = resources.GetDictionary("/XObject", null);
+			if (xObjects == null)
+			{
+				xObjects = new PDFDictionary();
+				resources.SetDictionary("/XObject", xObjects);
+			}
+			PDFCosObject imageObject = container.GetCacheImage(resources, image.ImageObject);
+			string name = imageObject.Dictionary.GetString("/Name", image.Name);
+			if (xObjects.GetObject(name) == null)
+				xObjects.SetCosObject(name, imageObject);
+			ContentStreamWriter.WriteImage(Output, name, x, y, width, height, angle, width, height, 1, 1);
 		}
 
 		/// <summary>
@@ -281,7 +304,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 	/// </summary>
 	public class PDFCanvas : PDFBasicCanvas
 	{
-		private PDFCanvasLayerCollection layers = new PDFCanvasLayerCollection();
+		private PDFCanvasLayerCollection layers;
 
 		private PDFPage page;
 
@@ -289,6 +312,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			: base(page)
 		{
 			this.page = page;
+			layers = new PDFCanvasLayerCollection(page);
 			RawStream.Dictionary.SetName("/PDF4NET:Type", "/Canvas");
 		}
 
@@ -302,69 +326,14 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			get { return (int)page.Rotation; }
 		}
 
-		internal PDFCanvasLayerCollection Layers
+		/// <summary>
+		/// Gets the layers (optional content groups) drawn over this canvas.
+		/// </summary>
+		public PDFCanvasLayerCollection Layers
 		{
 			get { return layers; }
 		}
 	}
-
-	/// <summary>
-	/// An optional content group with its own canvas.
-	/// </summary>
-	public class PDFLayer
-	{
-		private PDFCosObject layerObject = new PDFCosObject();
-		private PDFBasicCanvas canvas;
-		private string id = "/OC_" + Guid.NewGuid().ToString("N").ToUpper();
-
-		internal PDFLayer(PDFPage page, string name)
-		{
-			layerObject.Dictionary.SetName("/Type", "/OCG");
-			layerObject.Dictionary.SetString("/Name", name);
-			canvas = new PDFBasicCanvas(page);
-		}
-
-		internal string ID { get { return id; } }
-		internal PDFCosObject LayerObject { get { return layerObject; } }
-		internal PDFBasicCanvas Canvas { get { return canvas; } }
-		/// <summary>Gets or sets whether the layer is shown when the file opens.</summary>
-		public bool Visible { get; set; } = true;
-	}
-
-	/// <summary>
-	/// The layers of a page canvas.
-	/// </summary>
-	internal class PDFCanvasLayerCollection : List<PDFLayer>
-	{
-		internal List<PDFLayer> GetLayers()
-		{
-			return new List<PDFLayer>(this);
-		}
-
-		/// <summary>The layer streams, each between BDC and EMC, in order.</summary>
-		internal PDFArray GetLayerContents()
-		{
-			PDFArray contents = new PDFArray();
-			foreach (PDFLayer layer in this)
-				contents.Add(layer.Canvas.RawStream);
-			return contents;
-		}
-
-		internal PDFArray GetFinalLayerToWriteOn() { return GetLayerContents(); }
-		internal PDFArray GetCurrentLayerResourcesDictionary() { return null; }
-		internal PDFArray GetCurrentLayerExtGStateDictionary() { return null; }
-		internal PDFArray GetCurrentLayerShadingDictionary() { return null; }
-
-		internal PDFArray GetGroups(bool? visible)
-		{
-			PDFArray groups = new PDFArray();
-			foreach (PDFLayer layer in this)
-				if (visible == null || layer.Visible == visible.Value)
-					groups.Add(layer.LayerObject);
-			return groups;
-		}
-	}
-
 }
 
 namespace GARSALIX.Components.PDF4NET

@@ -1,0 +1,78 @@
+using System;
+using System.Drawing;
+using System.IO;
+using GARSALIX.Components.PDF4NET.Cos;
+using GARSALIX.Components.PDF4NET.Graphics;
+using GARSALIX.Components.PDF4NET.Graphics.Fonts;
+using GARSALIX.Components.PDF4NET.Graphics.Shapes;
+using Xunit;
+
+namespace GARSALIX.Components.PDF4NET.Tests
+{
+	/// <summary>
+	/// Embedded TrueType fonts and images, read back with poppler-utils.
+	/// </summary>
+	public class FontImageTests
+	{
+		internal const string DejaVu = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf";
+		internal const string Liberation = "/usr/share/fonts/truetype/liberation/LiberationSerif-Regular.ttf";
+
+		private static readonly PDFBrush Black = new PDFBrush(new PDFRgbColor(0, 0, 0));
+
+		[Fact]
+		public void TextInEmbeddedTrueTypeFontsReadsBack()
+		{
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			TrueTypeFont unicode = new TrueTypeFont(DejaVu, 16, true, true);
+			TrueTypeFont ansi = new TrueTypeFont(Liberation, 16, true);
+			page.Canvas.DrawText("Grüße Ωμέγα 123", unicode, null, Black, 50, 100, 0, PDFTextAlign.TopLeft);
+			page.Canvas.DrawText("Liberation Café", ansi, null, Black, 50, 200, 0, PDFTextAlign.TopLeft);
+			string path = Poppler.Save(document);
+
+			string text = Poppler.Text(path);
+			Assert.Contains("Grüße Ωμέγα 123", text);
+			Assert.Contains("Liberation Café", text);
+			string fonts = Poppler.Run("pdffonts", "\"" + path + "\"");
+			Assert.Matches(@"[A-Z]{6}\+DejaVuSans\s+CID TrueType\s+Identity-H\s+yes\s+yes\s+yes", fonts);
+			Assert.Matches(@"[A-Z]{6}\+LiberationSerif\s+TrueType\s+WinAnsi\s+yes\s+yes", fonts);
+			// The word is as wide on the page as the font's metrics say.
+			var word = Poppler.Words(path, 1).Find(w => w.Item1 == "Liberation");
+			Assert.InRange(word.Item4 - word.Item2, ansi.MeasureString("Liberation") - 1, ansi.MeasureString("Liberation") + 1);
+		}
+
+		[Fact]
+		public void ImageIsDrawnWhereItIsPlaced()
+		{
+			string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".png");
+			using (Bitmap bitmap = new Bitmap(40, 20))
+			{
+				using (System.Drawing.Graphics g = System.Drawing.Graphics.FromImage(bitmap))
+				{
+					g.Clear(Color.Red);
+					g.FillRectangle(Brushes.Blue, 20, 0, 20, 20);
+				}
+				bitmap.Save(file);
+			}
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			PDFImage image = new PDFImage(file);
+			page.Canvas.DrawImage(image, 100, 200, 200, 100, 0);
+			page.Canvas.DrawImage(image, 100, 400, 100, 50, 0);
+			string path = Poppler.Save(document);
+
+			int[,] pixels = Poppler.Render(path, 1);
+			Assert.True(IsRed(pixels[150, 250]) && IsBlue(pixels[250, 250]));
+			Assert.True(IsWhite(pixels[95, 250]) && IsWhite(pixels[305, 250]) && IsWhite(pixels[150, 195]) && IsWhite(pixels[150, 305]));
+			Assert.True(IsRed(pixels[125, 425]) && IsBlue(pixels[175, 425]) && IsWhite(pixels[150, 455]));
+			// The second drawing reuses the one image object.
+			string[] list = Poppler.Run("pdfimages", "-list \"" + path + "\"").Split('\n');
+			Func<string, string> objectNumber = line => line.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[10];
+			Assert.Equal(objectNumber(list[2]), objectNumber(list[3]));
+		}
+
+		private static bool IsRed(int rgb) { return (rgb >> 16) > 200 && ((rgb >> 8) & 255) < 60 && (rgb & 255) < 60; }
+		private static bool IsBlue(int rgb) { return (rgb >> 16) < 60 && ((rgb >> 8) & 255) < 60 && (rgb & 255) > 200; }
+		private static bool IsWhite(int rgb) { return rgb == 0xFFFFFF; }
+	}
+}
