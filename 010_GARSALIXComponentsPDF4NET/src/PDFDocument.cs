@@ -636,6 +636,10 @@ namespace GARSALIX.Components.PDF4NET
 						{
 							lastIndex = contents.Length - 1;
 						}
+						else
+						{
+							lastIndex--;
+						}
 					}
 					PDFArray newContents;
 					newContents = new PDFArray();

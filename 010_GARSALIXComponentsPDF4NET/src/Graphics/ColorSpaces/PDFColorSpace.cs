@@ -97,6 +97,17 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
         /// A name gives a device space and an array is chosen by its first name; anything else,
         /// including an empty array, returns null.
         /// </summary>
+        /// <summary>
+        /// How another colour space array names this one: a device space by its name, any
+        /// other by its array.
+        /// </summary>
+        internal static PDFObject Reference(PDFColorSpace colorSpace)
+        {
+            if (colorSpace.Type == PDFColorSpaceType.DeviceRGB || colorSpace.Type == PDFColorSpaceType.DeviceCMYK || colorSpace.Type == PDFColorSpaceType.DeviceGray)
+                return new PDFName(colorSpace.Name);
+            return colorSpace.RawColorSpace;
+        }
+
         internal static PDFColorSpace GetColorSpace(PDFObject rawColorSpace)
         {
             PDFColorSpace colorSpace = null;

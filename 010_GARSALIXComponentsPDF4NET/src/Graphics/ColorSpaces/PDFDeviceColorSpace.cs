@@ -50,6 +50,43 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 		}
 
 		/// <summary>
+		/// Creates an indexed space over baseColorSpace: entry i of the palette is the
+		/// components of the base space at lookup[i * n], n bytes each (0..255).
+		/// </summary>
+		public PDFIndexedColorSpace(PDFColorSpace baseColorSpace, int maxIndex, byte[] lookup)
+			: this(new PDFArray())
+		{
+			PDFArray raw = (PDFArray)RawColorSpace;
+			raw.Add(new PDFName("/Indexed"));
+			raw.Add(Reference(baseColorSpace));
+			raw.Add(new PDFNumber(maxIndex));
+			raw.Add(new PDFHexString(lookup));
+			this.baseColorSpace = baseColorSpace;
+		}
+
+		private PDFColorSpace baseColorSpace;
+
+		/// <summary>
+		/// Gets the base colour space (null for a space read from a file).
+		/// </summary>
+		public PDFColorSpace BaseColorSpace
+		{
+			get { return baseColorSpace; }
+		}
+
+		internal override PDFRgbColor GetColor(double[] components)
+		{
+			PDFHexString lookup = ((PDFArray)RawColorSpace).GetItem(3) as PDFHexString;
+			if (baseColorSpace == null || lookup == null)
+				return null;
+			byte[] table = lookup.BinaryValue;
+			int n = table.Length / (MaxIndex + 1);
+			byte[] entry = new byte[n];
+			System.Array.Copy(table, (int)components[0] * n, entry, 0, n);
+			return baseColorSpace.GetColor(entry);
+		}
+
+		/// <summary>
 		/// Gets the highest index (hival).
 		/// </summary>
 		public int MaxIndex
@@ -67,6 +104,23 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 			: base(rawColorSpace)
 		{
 			type = PDFColorSpaceType.DeviceN;
+		}
+
+		/// <summary>
+		/// Creates a DeviceN space of the named colorants; the tint transform maps their tints
+		/// to the alternate space.
+		/// </summary>
+		public PDFDeviceNColorSpace(string[] colorantNames, PDFColorSpace alternateColorSpace, GARSALIX.Components.PDF4NET.Functions.PDFFunction tintTransform)
+			: this(new PDFArray())
+		{
+			PDFArray raw = (PDFArray)RawColorSpace;
+			PDFArray names = new PDFArray();
+			foreach (string colorant in colorantNames)
+				names.Add(new PDFName("/" + colorant.Replace(" ", "#20")));
+			raw.Add(new PDFName("/DeviceN"));
+			raw.Add(names);
+			raw.Add(Reference(alternateColorSpace));
+			raw.Add(tintTransform.RawFunction);
 		}
 
 		/// <summary>
@@ -94,6 +148,43 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 			: base(rawColorSpace)
 		{
 			type = PDFColorSpaceType.CalRGB;
+		}
+
+		/// <summary>
+		/// Creates a CalRGB space with the D65 white point, unit gammas and the identity matrix.
+		/// </summary>
+		public PDFCalRgbColorSpace()
+			: this(new PDFArray())
+		{
+			((PDFArray)RawColorSpace).Add(new PDFName("/CalRGB"));
+			((PDFArray)RawColorSpace).Add(new PDFDictionary());
+			WhitePoint = new double[] { 0.9505, 1.000, 1.089 };
+		}
+
+		private PDFDictionary Parameters
+		{
+			get { return ((PDFArray)RawColorSpace).GetDictionary(1); }
+		}
+
+		/// <summary>Gets or sets the white point X Y Z.</summary>
+		public double[] WhitePoint
+		{
+			get { return Parameters.GetArray("/WhitePoint", new PDFArray()).ToDoubleArray(); }
+			set { Parameters.SetArray("/WhitePoint", new PDFArray(value)); }
+		}
+
+		/// <summary>Gets or sets the gammas of red, green and blue.</summary>
+		public double[] Gamma
+		{
+			get { return Parameters.GetArray("/Gamma", new PDFArray(new double[] { 1, 1, 1 })).ToDoubleArray(); }
+			set { Parameters.SetArray("/Gamma", new PDFArray(value)); }
+		}
+
+		/// <summary>Gets or sets the 3 x 3 matrix from the gamma-corrected components to X Y Z.</summary>
+		public double[] Matrix
+		{
+			get { return Parameters.GetArray("/Matrix", new PDFArray(new double[] { 1, 0, 0, 0, 1, 0, 0, 0, 1 })).ToDoubleArray(); }
+			set { Parameters.SetArray("/Matrix", new PDFArray(value)); }
 		}
 	}
 

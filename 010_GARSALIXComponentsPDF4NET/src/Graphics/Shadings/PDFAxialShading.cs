@@ -36,6 +36,16 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             EndColor = new PDFRgbColor((byte)1, (byte)1, (byte)1);
         }
 
+        /// <summary>
+        /// Gives the axis x0 y0 x1 y1 from the start and end points (the origin when unset).
+        /// </summary>
+        internal override double[] GetCoordinates()
+        {
+            PDFPoint start = startPoint ?? new PDFPoint();
+            PDFPoint end = endPoint ?? new PDFPoint();
+            return new double[] { start.X, start.Y, end.X, end.Y };
+        }
+
         internal PDFFunction Function
         {
             get { return function; }

@@ -36,6 +36,16 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
             EndColor = new PDFRgbColor((byte)1, (byte)1, (byte)1);
         }
 
+        /// <summary>
+        /// Gives the two circles x0 y0 r0 x1 y1 r1 (centres at the origin when unset).
+        /// </summary>
+        internal override double[] GetCoordinates()
+        {
+            PDFPoint start = startCircleCenter ?? new PDFPoint();
+            PDFPoint end = endCircleCenter ?? new PDFPoint();
+            return new double[] { start.X, start.Y, startCircleRadius, end.X, end.Y, endCircleRadius };
+        }
+
         internal PDFFunction Function
         {
             get { return function; }

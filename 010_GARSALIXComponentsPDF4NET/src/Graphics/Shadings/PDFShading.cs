@@ -29,11 +29,26 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shadings
 					shadingObject.Dictionary.SetObject("/ColorSpace", value.Type == PDFColorSpaceType.DeviceRGB || value.Type == PDFColorSpaceType.DeviceCMYK || value.Type == PDFColorSpaceType.DeviceGray ? new PDFName(value.Name) : value.RawColorSpace);
 			}
 		}
+
+		/// <summary>
+		/// Gives the /Coords of the shading from its points.
+		/// </summary>
+		internal abstract double[] GetCoordinates();
+
+		/// <summary>
+		/// Writes /Coords from the current points; called when the shading is drawn.
+		/// </summary>
+		internal void WriteCoordinates()
+		{
+			shadingObject.Dictionary.SetArray("/Coords", new PDFArray(GetCoordinates()));
+		}
 	}
 }
 
 namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 {
+	using GARSALIX.Components.PDF4NET.Graphics.Shadings;
+
 	/// <summary>
 	/// Base of the patterns: a pattern object drawn through a Pattern colour space.
 	/// </summary>
@@ -56,33 +71,136 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 	}
 
 	/// <summary>
-	/// A tiling pattern (/PatternType 1).
+	/// A tiling pattern (/PatternType 1): a coloured cell of Width x Height drawn on its Canvas
+	/// (top-left origin) and repeated over the filled area.
 	/// </summary>
 	public class PDFTilingPattern : PDFPattern
 	{
+		private PDFBasicCanvas canvas;
+
 		public PDFTilingPattern()
 		{
 			RawGraphicsContainer.Dictionary.SetInteger("/PatternType", 1);
+			RawGraphicsContainer.Dictionary.SetInteger("/PaintType", 1);
+			RawGraphicsContainer.Dictionary.SetInteger("/TilingType", 1);
+			RawGraphicsContainer.Dictionary.SetDictionary("/Resources", new PDFDictionary());
+			canvas = new PDFBasicCanvas(this);
+			canvas.RawStream = RawGraphicsContainer;
+			canvas.RawStream.InternalStream = new System.IO.MemoryStream();
+		}
+
+		public PDFTilingPattern(double width, double height)
+			: this()
+		{
+			Width = width;
+			Height = height;
+		}
+
+		/// <summary>Gets or sets the width of the cell (and the horizontal step).</summary>
+		public double Width
+		{
+			get { return RawGraphicsContainer.Dictionary.GetNumber("/XStep", 0); }
+			set { RawGraphicsContainer.Dictionary.SetNumber("/XStep", value); SetBox(); }
+		}
+
+		/// <summary>Gets or sets the height of the cell (and the vertical step).</summary>
+		public double Height
+		{
+			get { return RawGraphicsContainer.Dictionary.GetNumber("/YStep", 0); }
+			set { RawGraphicsContainer.Dictionary.SetNumber("/YStep", value); SetBox(); }
+		}
+
+		/// <summary>Gets the canvas the cell is drawn on.</summary>
+		public PDFBasicCanvas Canvas
+		{
+			get { return canvas; }
+		}
+
+		/// <summary>
+		/// The cell needs no transform of its own: the /Matrix the filling canvas gives the
+		/// pattern already turns its space top-down.
+		/// </summary>
+		private void SetBox()
+		{
+			RawGraphicsContainer.Dictionary.SetArray("/BBox", new PDFArray(new double[] { 0, 0, Width, Height }));
 		}
 	}
 
 	/// <summary>
-	/// A shading pattern (/PatternType 2).
+	/// A shading pattern (/PatternType 2): fills with its shading.
 	/// </summary>
 	public class PDFShadingPattern : PDFPattern
 	{
+		private PDFShading shading;
+
 		public PDFShadingPattern()
 		{
 			RawGraphicsContainer.Dictionary.SetInteger("/PatternType", 2);
 		}
+
+		public PDFShadingPattern(PDFShading shading)
+			: this()
+		{
+			Shading = shading;
+		}
+
+		/// <summary>
+		/// Gets or sets the shading; its points are in the coordinates of the canvas that fills
+		/// with the pattern.
+		/// </summary>
+		public PDFShading Shading
+		{
+			get { return shading; }
+			set
+			{
+				shading = value;
+				if (value == null)
+					RawGraphicsContainer.Dictionary.Remove("/Shading");
+				else
+					RawGraphicsContainer.Dictionary.SetCosObject("/Shading", value.ShadingObject);
+			}
+		}
 	}
 
 	/// <summary>
-	/// A shading pattern whose shading is an axial gradient along x or y.
+	/// A shading pattern whose shading is an axial gradient along x or y, from StartColor to
+	/// EndColor across the shape it fills (the last one drawn, when shapes share the pattern).
 	/// </summary>
 	public class PDFLinearGradientPattern : PDFShadingPattern
 	{
 		private bool isHorizontal = true;
+
+		public PDFLinearGradientPattern()
+			: base(new PDFAxialShading())
+		{
+		}
+
+		public PDFLinearGradientPattern(PDFDeviceColor startColor, PDFDeviceColor endColor, bool isHorizontal)
+			: this()
+		{
+			StartColor = startColor;
+			EndColor = endColor;
+			IsHorizontal = isHorizontal;
+		}
+
+		private PDFAxialShading Axial
+		{
+			get { return (PDFAxialShading)Shading; }
+		}
+
+		/// <summary>Gets or sets the colour at the left (or top) edge.</summary>
+		public PDFDeviceColor StartColor
+		{
+			get { return Axial.StartColor; }
+			set { Axial.StartColor = value; }
+		}
+
+		/// <summary>Gets or sets the colour at the right (or bottom) edge.</summary>
+		public PDFDeviceColor EndColor
+		{
+			get { return Axial.EndColor; }
+			set { Axial.EndColor = value; }
+		}
 
 		/// <summary>
 		/// Gets or sets whether the gradient runs along x.
@@ -100,14 +218,11 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
 		{
 			set
 			{
-				PDFDictionary shading = RawGraphicsContainer.Dictionary.GetDictionary("/Shading", null);
-				if (shading == null)
-				{
-					shading = new PDFDictionary();
-					shading.SetInteger("/ShadingType", 2);
-					RawGraphicsContainer.Dictionary.SetDictionary("/Shading", shading);
-				}
-				shading.SetArray("/Coords", new PDFArray(value));
+				Axial.StartPoint = new PDFPoint(value[0], value[1]);
+				Axial.EndPoint = new PDFPoint(value[2], value[3]);
+				Axial.ExtendStart = true;
+				Axial.ExtendEnd = true;
+				Axial.WriteCoordinates();
 			}
 		}
 	}
