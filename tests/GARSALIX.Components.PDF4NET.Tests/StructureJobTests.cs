@@ -5,6 +5,7 @@ using System.Text;
 using System.Text.RegularExpressions;
 using GARSALIX.Components.PDF4NET;
 using GARSALIX.Components.PDF4NET.Actions;
+using GARSALIX.Components.PDF4NET.Annotations;
 using GARSALIX.Components.PDF4NET.Graphics;
 using GARSALIX.Components.PDF4NET.Security;
 using Xunit;
@@ -102,6 +103,66 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			Assert.Matches("Serial:\\s+IPA-3400-17", custom);
 			Assert.Contains("<x:xmpmeta", meta);
 			Assert.Contains("Occlusion", meta);
+		}
+
+		[Fact]
+		public void LinksCarryTheirActions()
+		{
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			PDFPageDestination local = new PDFPageDestination();
+			local.Page = document.AddPage();
+			PDFRemotePageDestination remote = new PDFRemotePageDestination();
+			remote.PageNumber = 2;
+			PDFAction[] actions =
+			{
+				new PDFGoToAction { Destination = local },
+				new PDFRemoteGoToAction { FileName = "calibration.pdf", Destination = remote },
+				new PDFJavaScriptAction("app.alert('flow');"),
+				new PDFNamedAction(NamedAction.LastPage),
+				new PDFSubmitFormAction("http://localhost/results", SubmitDataFormat.HTML),
+			};
+			for (int i = 0; i < actions.Length; i++)
+			{
+				page.Canvas.DrawText("Link" + i, new Graphics.Fonts.PDFFont(Graphics.Fonts.PDFFontFace.Helvetica, 12), null, new PDFBrush(new PDFRgbColor(0, 0, 0)), 100, 100 + 30 * i, 0, PDFTextAlign.TopLeft);
+				PDFLinkAnnotation link = new PDFLinkAnnotation();
+				link.Rectangle = new System.Drawing.RectangleF(95, 95 + 30 * i, 80, 20);
+				link.Action = actions[i];
+				page.Annotations.Add(link);
+			}
+			string path = Poppler.Save(document);
+			string xml = Poppler.Run("pdftohtml", "-xml -i -stdout -q \"" + path + "\" /tmp/links");
+			string file = Encoding.ASCII.GetString(File.ReadAllBytes(path));
+
+			Assert.Contains("<a href=\"links.html#2\">Link0</a>", xml);
+			Assert.Contains("<a href=\"calibration.pdf\">Link1</a>", xml);
+			Assert.Contains("Link Annotation Activated:\napp.alert('flow');", Poppler.Run("pdfinfo", "-js \"" + path + "\""));
+			Assert.Matches(@"/S /Named\s+/N /LastPage", file);
+			Assert.Matches(@"/S /SubmitForm\s+/F << /Type /Filespec /FS /URL /F \(http://localhost/results\) >>\s+/Flags 4", file);
+		}
+
+		[Fact]
+		public void StampsShowTheirAppearance()
+		{
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			PDFStampAnnotation standard = new PDFStampAnnotation("Approved");
+			standard.Rectangle = new System.Drawing.RectangleF(100, 100, 100, 50);
+			page.Annotations.Add(standard);
+			PDFStampAnnotation custom = new PDFStampAnnotation("Final");
+			custom.Rectangle = new System.Drawing.RectangleF(300, 100, 100, 50);
+			page.Annotations.Add(custom);
+			PDFAnnotationAppearance appearance = new PDFAnnotationAppearance();
+			appearance.Width = 100;
+			appearance.Height = 50;
+			appearance.Canvas.DrawRectangle(null, new PDFBrush(new PDFRgbColor(255, 0, 0)), 0, 0, 100, 25, 0);
+			custom.Appearance = appearance;
+			int[,] pixels = Poppler.Render(Poppler.Save(document), 1);
+
+			// The standard appearances are missing art: the stamp is blank.
+			Assert.Equal(0xFFFFFF, pixels[150, 125]);
+			Assert.Equal(0xFF0000, pixels[350, 110]);
+			Assert.Equal(0xFFFFFF, pixels[350, 140]);
 		}
 
 		[Theory]

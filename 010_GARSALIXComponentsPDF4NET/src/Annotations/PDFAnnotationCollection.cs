@@ -104,15 +104,27 @@ namespace PdfInternals
 	using GARSALIX.Components.PDF4NET.Cos;
 
 	/// <summary>
-	/// The standard (stamp) appearances listed by StampAnnotationResourceNames. Their resources
-	/// are not in the repository (missing art), so no appearance is found and the annotation
-	/// gets a blank one.
+	/// The standard (stamp) appearances listed by StampAnnotationResourceNames: the resource
+	/// named for a stamp's /Name holds the content of its appearance. The resources are not in
+	/// the repository (missing art), so none is found and the annotation gets a blank one.
 	/// </summary>
 	internal static class StandardAppearance
 	{
 		internal static PDFCosObject Find(PDFDictionary annotation, PDFCosObject defaultAppearance)
 		{
-			return defaultAppearance;
+			if (annotation.GetString("/Subtype", "") != "/Stamp")
+				return defaultAppearance;
+			System.Reflection.FieldInfo field = typeof(GARSALIX.Components.PDF4NET.StampAnnotationResourceNames).GetField(annotation.GetString("/Name", "/Draft").Substring(1) + "Appearance");
+			System.IO.Stream resource = field == null ? null : typeof(StandardAppearance).Assembly.GetManifestResourceStream((string)field.GetValue(null));
+			if (resource == null)
+				return defaultAppearance;
+			using (System.IO.MemoryStream content = new System.IO.MemoryStream())
+			{
+				resource.CopyTo(content);
+				PDFCosObject appearance = new PDFCosObject();
+				appearance.Stream = content.ToArray();
+				return appearance;
+			}
 		}
 	}
 }
