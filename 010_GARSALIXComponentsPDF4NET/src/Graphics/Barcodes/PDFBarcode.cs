@@ -22,7 +22,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		protected int[] requiredLength;
 		protected bool enableCheckSum;
 		protected bool displayCheckSum = true;
-		protected bool displayStartStopSymbols;
+		protected bool displayStartStopSymbols = true;
 		protected double intercharacterGapSize;
 		protected double wideToNarrowRatio = 1;
 		protected double barWidthReduction;
@@ -45,6 +45,9 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		{
 			Initialize();
 		}
+
+		/// <summary>Gets or sets whether the symbology's check symbols are added.</summary>
+		public bool EnableCheckSum { get { return enableCheckSum; } set { enableCheckSum = value; } }
 
 		/// <summary>Gets or sets the data to encode; data the symbology cannot encode is refused.</summary>
 		public string Data
@@ -126,25 +129,22 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		/// <summary>The symbols drawn: start, data, check symbols and stop.</summary>
 		protected virtual string GetBarcodeSymbols()
 		{
+			// The data is encoded first: a symbology may choose its start symbol there.
+			string encoded = GetDataToEncode(data);
 			StringBuilder sb = new StringBuilder();
-			if (startSymbol != '\0') sb.Append(startSymbol);
-			sb.Append(GetDataToEncode(data));
+			if (displayStartStopSymbols && startSymbol != '\0') sb.Append(startSymbol);
+			sb.Append(encoded);
 			char[] check = GetCheckSumSymbols();
 			if (check != null) sb.Append(check);
-			if (stopSymbol != '\0') sb.Append(stopSymbol);
+			if (displayStartStopSymbols && stopSymbol != '\0') sb.Append(stopSymbol);
 			return sb.ToString();
 		}
 
 		/// <summary>The text shown with the bars.</summary>
 		protected virtual string GetBarcodeText()
 		{
-			StringBuilder sb = new StringBuilder();
-			if (displayStartStopSymbols && startSymbol != '\0') sb.Append(startSymbol);
-			sb.Append(data);
 			char[] check = GetCheckSumSymbols();
-			if (displayCheckSum && check != null) sb.Append(check);
-			if (displayStartStopSymbols && stopSymbol != '\0') sb.Append(stopSymbol);
-			return sb.ToString();
+			return displayCheckSum && check != null ? data + new string(check) : data;
 		}
 
 		internal Hashtable BarcodeSymbols { get { return barcodeSymbols; } }

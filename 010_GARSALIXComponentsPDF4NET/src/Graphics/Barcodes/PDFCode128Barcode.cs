@@ -184,6 +184,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 						dataChecksum = (dataChecksum + symbol.CheckValue)%103;
 
 						var code = barcodeA.GetSymbolByValue(dataChecksum);
+						checksumKeyOffset = code - dataChecksum;
 
 						barcodeSymbols[code] = barcodeA.BarcodeSymbols[code];
 
@@ -207,6 +208,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
 						dataChecksum = (dataChecksum + symbol.CheckValue)%103;
 						var code = barcodeB.GetSymbolByValue(dataChecksum);
+						checksumKeyOffset = code - dataChecksum;
 
 						barcodeSymbols[code] = barcodeB.BarcodeSymbols[code];
 

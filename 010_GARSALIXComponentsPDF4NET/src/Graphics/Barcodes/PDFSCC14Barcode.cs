@@ -117,7 +117,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
             char[] newCheckSyms = GetCheckSumSymbols();
             string checkSym = new string(newCheckSyms[0], 1);
 
-            return startSym + fnc1Sym + "01" + data + checkSym + stopSym;
+            return startSym + GetDataToEncode(fnc1Sym + "01" + data + checkSym) + base.GetCheckSumSymbols()[0] + stopSym;
         }
 	}
 }

@@ -103,7 +103,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
         }
 
         /// <summary>
-        /// The symbols are FNC1, then identifier "00", the data, and the check digit. A null
+        /// The symbols are FNC1, then identifier "00", the data, and the check digit, in digit
+        /// pairs, then the Code 128 check symbol. A null
         /// checksum, which happens when enableCheckSum is false, throws here.
         /// </summary>
         protected override string GetBarcodeSymbols()
@@ -119,7 +120,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
             char[] newCheckSyms = GetCheckSumSymbols();
             string checkSym = new string(newCheckSyms[0], 1);
 
-            return startSym + fnc1Sym + "00" + data + checkSym + stopSym;
+            return startSym + GetDataToEncode(fnc1Sym + "00" + data + checkSym) + base.GetCheckSumSymbols()[0] + stopSym;
         }
 	}
 }
