@@ -52,6 +52,8 @@ namespace PdfExample
 			second.Canvas.DrawText("An infusion pump analyser measures flow, occlusion pressure and PCA boluses on four channels. " +
 				"This paragraph is wrapped into a box of 300 points.", new PDFFont(PDFFontFace.Helvetica, 12), null, textBrush, 50, 50, 300, 200, options);
 
+			StructurePages.Add(document);
+			StructurePages.SaveSecured(Path.Combine(Path.GetDirectoryName(Path.GetFullPath(fileName)), "example-secured.pdf"));
 			document.Save(fileName);
 			using (MemoryStream stream = new MemoryStream())
 			{

@@ -513,7 +513,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 {
                     // The object number is used in encryption, and the generation number is always
                     // 0, so IDs must be assigned before saving.
-                    data = pdf4net_symbol04.pdf4net_symbol00(securityManager, (int)this.cosObjectID, 0, diskData);
+                    // The metadata stream stays plain when the security manager says so.
+                    bool plainMetadata = securityManager != null && !securityManager.EncryptMetadata && this.dictionary.GetString("/Type", "") == "/Metadata";
+                    data = pdf4net_symbol04.pdf4net_symbol00(plainMetadata ? null : securityManager, (int)this.cosObjectID, 0, diskData);
                     // /Length is set to the encrypted size before the dictionary is written, since
                     // encryption can change the length.
                     this.dictionary.SetInteger("/Length", data.Length);
