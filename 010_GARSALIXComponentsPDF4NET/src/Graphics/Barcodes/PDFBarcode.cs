@@ -164,22 +164,23 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			return '\0';
 		}
 
-		/// <summary>The width of the bars without quiet zones.</summary>
+		/// <summary>The width of the bars without quiet zones, in modules (multiples of xDimension).</summary>
 		protected double GetBarcodeWidth()
 		{
 			double width = 0;
-			foreach (char c in GetBarcodeSymbols())
+			string symbols = GetBarcodeSymbols();
+			for (int i = 0; i < symbols.Length; i++)
 			{
-				BarcodeSymbol symbol = barcodeSymbols[c] as BarcodeSymbol;
+				BarcodeSymbol symbol = barcodeSymbols[symbols[i]] as BarcodeSymbol;
 				if (symbol != null)
-					width += (symbol.GetWidth(wideToNarrowRatio) + intercharacterGapSize) * xDimension;
+					width += symbol.GetWidth(wideToNarrowRatio) + (i < symbols.Length - 1 ? intercharacterGapSize : 0);
 			}
 			return width;
 		}
 
 		protected virtual double GetActualWidth()
 		{
-			return GetBarcodeWidth() + (leftQuietZone + rightQuietZone) * xDimension;
+			return (GetBarcodeWidth() + leftQuietZone + rightQuietZone) * xDimension;
 		}
 
 		protected virtual double GetActualHeight()
@@ -189,7 +190,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		}
 
 		/// <summary>
-		/// Draws one symbol with its left edge offset from Left and gives its width.
+		/// Draws one symbol with its left edge offset from Left and gives its width (the gap to the
+		/// next symbol is the caller's).
 		/// </summary>
 		internal virtual double DrawSymbol(char c, double offset, double top, double height, double xDimension)
 		{
@@ -204,7 +206,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 					graphics.FillRect(x + barWidthReduction / 2, top, w - barWidthReduction, height, barColor);
 				x += w;
 			}
-			return x - left - offset + intercharacterGapSize * xDimension;
+			return x - left - offset;
 		}
 
 		/// <summary>
@@ -220,11 +222,11 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			double barsTop = top + topQuietZone * x + (dataDisplayLocation == BarcodeTextLocation.Above ? textSize : 0);
 			double offset = leftQuietZone * x;
 			foreach (char c in GetBarcodeSymbols())
-				offset += DrawSymbol(c, offset, barsTop, yDimension, x);
+				offset += DrawSymbol(c, offset, barsTop, yDimension, x) + intercharacterGapSize * x;
 			if (textSize > 0)
 			{
 				string text = GetBarcodeText();
-				double barsWidth = GetBarcodeWidth();
+				double barsWidth = GetBarcodeWidth() * x;
 				double textTop = dataDisplayLocation == BarcodeTextLocation.Above ? top + topQuietZone * x : barsTop + yDimension;
 				graphics.WriteString(text, font, left + leftQuietZone * x, textTop, barsWidth, textSize, font.MeasureString(text), PDFTextAlign.TopCenter, textColor, null);
 			}
