@@ -106,6 +106,25 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void ViewerPreferencesAreInTheCatalog()
+		{
+			PDFDocument document = new PDFDocument();
+			document.AddPage();
+			document.ViewerPreferences = new PDFViewerPreferences();
+			document.ViewerPreferences.HideToolbar = true;
+			document.ViewerPreferences.DisplayDocTitle = true;
+			document.DisplayMode = PDFDisplayMode.UseOutlines;
+			document.PageLayout = PDFPageLayout.TwoColumnLeft;
+			string file = Encoding.ASCII.GetString(File.ReadAllBytes(Poppler.Save(document)));
+			string catalog = Regex.Match(file, @"/Type /Catalog.*?endobj", RegexOptions.Singleline).Value;
+
+			Assert.Matches(@"/ViewerPreferences <<[^>]*/HideToolbar true", catalog);
+			Assert.Matches(@"/ViewerPreferences <<[^>]*/DisplayDocTitle true", catalog);
+			Assert.Contains("/PageMode /UseOutlines", catalog);
+			Assert.Contains("/PageLayout /TwoColumnLeft", catalog);
+		}
+
+		[Fact]
 		public void LinksCarryTheirActions()
 		{
 			PDFDocument document = new PDFDocument();
