@@ -42,6 +42,45 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void SubsetKeepsTheGlyphsUsed()
+		{
+			TrueTypeFonts.TrueTypeFontParser parser;
+			using (FileStream stream = File.OpenRead(DejaVu))
+				parser = new TrueTypeFonts.TrueTypeFontParser(stream);
+			parser.Parse();
+			parser.MarkUsedGlyphs("Hello Ä");
+			byte[] subset = parser.GetFontProgram();
+			TrueTypeFonts.TrueTypeFontParser read = new TrueTypeFonts.TrueTypeFontParser(new MemoryStream(subset));
+			read.Parse();
+
+			Assert.Equal(GlyphLength(parser, 'H'), GlyphLength(read, 'H'));
+			Assert.True(GlyphLength(read, 'o') > 0);
+			Assert.Equal(0, GlyphLength(read, 'Z'));
+			// A composite glyph keeps the glyphs it is built of.
+			Assert.True(GlyphLength(read, 'A') > 0);
+			Assert.True(subset.Length < new FileInfo(DejaVu).Length / 10);
+			int h = parser.GetGlyphIndex('H'), z = parser.GetGlyphIndex('Z');
+			Assert.NotEqual(0, parser.CIDSet[h / 8] & (0x80 >> (h % 8)));
+			Assert.Equal(0, parser.CIDSet[z / 8] & (0x80 >> (z % 8)));
+
+			// Without subsetting every glyph stays.
+			parser.IsFontSubset = false;
+			read = new TrueTypeFonts.TrueTypeFontParser(new MemoryStream(parser.GetFontProgram()));
+			read.Parse();
+			Assert.Equal(GlyphLength(parser, 'Z'), GlyphLength(read, 'Z'));
+		}
+
+		private static int GlyphLength(TrueTypeFonts.TrueTypeFontParser parser, char c)
+		{
+			int glyph = parser.GetGlyphIndex(c);
+			byte[] loca = parser.TableDirectory["loca"].Data;
+			Func<int, int> offset = i => parser.HeadTable.IndexToLocFormat == 0
+				? ((loca[2 * i] << 8) | loca[2 * i + 1]) * 2
+				: (loca[4 * i] << 24) | (loca[4 * i + 1] << 16) | (loca[4 * i + 2] << 8) | loca[4 * i + 3];
+			return offset(glyph + 1) - offset(glyph);
+		}
+
+		[Fact]
 		public void ImageIsDrawnWhereItIsPlaced()
 		{
 			string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".png");
