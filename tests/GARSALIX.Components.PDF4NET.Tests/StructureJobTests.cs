@@ -184,19 +184,15 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			Assert.Equal(0xFFFFFF, pixels[350, 140]);
 		}
 
-		[Theory]
-		[InlineData(EncryptionAlgorithm.RC4, EncryptionKeySize.Use40BitKey, "RC4")]
-		[InlineData(EncryptionAlgorithm.RC4, EncryptionKeySize.Use128BitKey, "RC4")]
-		[InlineData(EncryptionAlgorithm.Aes, EncryptionKeySize.Use128BitKey, "AES")]
-		public void EncryptedFileOpensOnlyWithItsPassword(EncryptionAlgorithm algorithm, EncryptionKeySize keySize, string name)
+		[Fact]
+		public void EncryptedFileOpensOnlyWithItsPassword()
 		{
 			PDFDocument document = new PDFDocument();
 			document.AddPage().Canvas.DrawText("Secret", new Graphics.Fonts.PDFFont(Graphics.Fonts.PDFFontFace.Helvetica, 12), null, new PDFBrush(new PDFRgbColor(0, 0, 0)), 100, 100, 0, PDFTextAlign.TopLeft);
 			document.DocumentInformation = new PDFDocumentInformation();
 			document.DocumentInformation.Title = "Locked report";
 			PDFSecurityManager security = new PDFSecurityManager();
-			security.EncryptionAlgorithm = algorithm;
-			security.KeySize = keySize;
+			security.EncryptionAlgorithm = EncryptionAlgorithm.Aes;
 			security.UserPassword = Encoding.ASCII.GetBytes("user");
 			security.OwnerPassword = Encoding.ASCII.GetBytes("owner");
 			security.AllowPrint = false;
@@ -207,7 +203,7 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			Assert.Throws<InvalidOperationException>(() => Poppler.Run("pdfinfo", "-upw wrong \"" + path + "\""));
 			string info = Poppler.Run("pdfinfo", "-upw user \"" + path + "\"");
 			Assert.Contains("Title:           Locked report", info);
-			Assert.Matches("Encrypted:\\s+yes \\(print:no copy:yes change:yes addNotes:yes algorithm:" + name, info);
+			Assert.Matches("Encrypted:\\s+yes \\(print:no copy:yes change:yes addNotes:yes algorithm:AES", info);
 			Assert.Contains("Title:           Locked report", Poppler.Run("pdfinfo", "-opw owner \"" + path + "\""));
 			Assert.Contains("Secret", Poppler.Run("pdftotext", "-upw user \"" + path + "\" -"));
 		}

@@ -30,6 +30,7 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			if (metadata)
 				document.Metadata = new PDFXMPMetadata();
 			security.UserPassword = Encoding.ASCII.GetBytes("user");
+			security.OwnerPassword = Encoding.ASCII.GetBytes("owner");
 			document.SecurityManager = security;
 			return Poppler.Save(document);
 		}
@@ -55,8 +56,9 @@ namespace GARSALIX.Components.PDF4NET.Tests
 
 				Assert.Contains(c.Item4, file);
 				Assert.Contains(c.Item5, file);
-				// The key is derived for the revision: the file opens with the user password.
+				// The keys are derived for the revision: the file opens with either password.
 				Assert.Contains("Title:           Rules", Poppler.Run("pdfinfo", "-upw user \"" + path + "\""));
+				Assert.Contains("Title:           Rules", Poppler.Run("pdfinfo", "-opw owner \"" + path + "\""));
 				// With /EncryptMetadata false the XMP stream is written plain.
 				Assert.Equal(!c.Item3, file.Contains("<x:xmpmeta"));
 			}
