@@ -5,6 +5,7 @@ using GARSALIX.Components.PDF4NET.Cos;
 using GARSALIX.Components.PDF4NET.Graphics;
 using GARSALIX.Components.PDF4NET.Graphics.Fonts;
 using GARSALIX.Components.PDF4NET.Graphics.Shapes;
+using GARSALIX.Components.PDF4NET.Graphics.Shapes.Transparency;
 using Xunit;
 
 namespace GARSALIX.Components.PDF4NET.Tests
@@ -108,6 +109,38 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			string[] list = Poppler.Run("pdfimages", "-list \"" + path + "\"").Split('\n');
 			Func<string, string> objectNumber = line => line.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[10];
 			Assert.Equal(objectNumber(list[2]), objectNumber(list[3]));
+		}
+
+		[Fact]
+		public void MasksHideTheImageWhereTheyAreDarkOrTransparent()
+		{
+			Func<Color, Color, Bitmap> halves = (left, right) =>
+			{
+				Bitmap bitmap = new Bitmap(40, 40);
+				using (System.Drawing.Graphics g = System.Drawing.Graphics.FromImage(bitmap))
+				{
+					g.Clear(right);
+					using (SolidBrush brush = new SolidBrush(left))
+						g.FillRectangle(brush, 0, 0, 20, 40);
+				}
+				return bitmap;
+			};
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			PDFImage soft = new PDFImage(halves(Color.Red, Color.Red));
+			soft.Mask = new PDFAlphaChannelMask(halves(Color.White, Color.Transparent));
+			page.Canvas.DrawImage(soft, 100, 100, 100, 100, 0);
+			PDFImage stencil = new PDFImage(halves(Color.Red, Color.Red));
+			stencil.Mask = new PDFImageMask(halves(Color.White, Color.Black));
+			page.Canvas.DrawImage(stencil, 100, 300, 100, 100, 0);
+			PDFImage keyed = new PDFImage(halves(Color.Blue, Color.Red));
+			keyed.Mask = new PDFColorImageMask(new PDFRgbColor(0, 0, 160), new PDFRgbColor(90, 90, 255));
+			page.Canvas.DrawImage(keyed, 100, 500, 100, 100, 0);
+			int[,] pixels = Poppler.Render(Poppler.Save(document), 1);
+
+			Assert.True(IsRed(pixels[125, 150]) && IsWhite(pixels[175, 150]));
+			Assert.True(IsRed(pixels[125, 350]) && IsWhite(pixels[175, 350]));
+			Assert.True(IsWhite(pixels[125, 550]) && IsRed(pixels[175, 550]));
 		}
 
 		private static bool IsRed(int rgb) { return (rgb >> 16) > 200 && ((rgb >> 8) & 255) < 60 && (rgb & 255) < 60; }

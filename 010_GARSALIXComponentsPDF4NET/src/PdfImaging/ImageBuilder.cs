@@ -90,6 +90,47 @@ namespace PdfImaging {
             return image;
         }
 
+        /// <summary>
+        /// Builds the image of a mask, where light (or opaque) pixels show the masked image: 8-bit
+        /// DeviceGray from the alpha channel (or, in a bitmap with no transparent pixel, the
+        /// brightness) for a soft mask; 1 bit a pixel, set where the bitmap is dark (masked out),
+        /// for a stencil mask. Masks stay lossless (Flate): JPEG would blur their edges.
+        /// </summary>
+        internal static PDFCosObject CreateMask(Bitmap bitmap, bool softMask)
+        {
+            int width = bitmap.Width;
+            int height = bitmap.Height;
+            bool alpha = false;
+            for (int y = 0; y < height && !alpha; y++)
+                for (int x = 0; x < width && !alpha; x++)
+                    alpha = bitmap.GetPixel(x, y).A < 255;
+            int rowBytes = softMask ? width : (width + 7) / 8;
+            byte[] samples = new byte[rowBytes * height];
+            for (int y = 0; y < height; y++)
+            {
+                for (int x = 0; x < width; x++)
+                {
+                    Color pixel = bitmap.GetPixel(x, y);
+                    int level = alpha ? pixel.A : (pixel.R * 299 + pixel.G * 587 + pixel.B * 114) / 1000;
+                    if (softMask)
+                        samples[y * rowBytes + x] = (byte)level;
+                    else if (level < 128)
+                        samples[y * rowBytes + x / 8] |= (byte)(0x80 >> (x % 8));
+                }
+            }
+
+            PDFCosObject image = new PDFCosObject();
+            image.Dictionary.SetInteger("/Width", width);
+            image.Dictionary.SetInteger("/Height", height);
+            image.Dictionary.SetInteger("/BitsPerComponent", softMask ? 8 : 1);
+            image.Dictionary.SetName("/Subtype", "/Image");
+            image.Dictionary.SetName("/ColorSpace", "/DeviceGray");
+            image.Dictionary.SetName("/Filter", "/FlateDecode");
+            image.Stream = pdf4net_symbol04.pdf4net_symbol05(samples);
+            image.Dictionary.SetInteger("/Length", image.Stream.Length);
+            return image;
+        }
+
         private static PDFCosObject CreateCmykImage(Bitmap bitmap, PDFImageCompression compression)
         {
             int width = bitmap.Width;

@@ -48,17 +48,18 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes.Transparency
                     startComponent = new double[3] { (int)((startComponent[0] * 255.0) + 0.5), (int)((startComponent[1] * 255.0) + 0.5), (int)((startComponent[2] * 255.0) + 0.5) };
                 }
 
-                maskArray = new PDFArray(startComponent);
+                maskArray = new PDFArray();
                 double[] endComponent = endColor.ToColorComponents();
                 if (endComponent.Length == 3)
                 {
                     endComponent = new double[3] { (int)((endComponent[0] * 255.0) + 0.5), (int)((endComponent[1] * 255.0) + 0.5), (int)((endComponent[2] * 255.0) + 0.5) };
                 }
 
-                // The array holds all start components followed by all end components, for example
-                // [10 20 30 200 210 220].
+                // The array holds the range of each component, start then end, for example
+                // [10 200 20 210 30 220].
                 for (int index = 0; index < endComponent.Length; index++)
                 {
+                    maskArray.Add(new PDFNumber(startComponent[index]));
                     maskArray.Add(new PDFNumber(endComponent[index]));
                 }
             }
