@@ -53,6 +53,7 @@ namespace PdfExample
 				"This paragraph is wrapped into a box of 300 points.", new PDFFont(PDFFontFace.Helvetica, 12), null, textBrush, 50, 50, 300, 200, options);
 
 			StructurePages.Add(document);
+			MediaPages.Add(document);
 			StructurePages.SaveSecured(Path.Combine(Path.GetDirectoryName(Path.GetFullPath(fileName)), "example-secured.pdf"));
 			document.Save(fileName);
 			using (MemoryStream stream = new MemoryStream())
