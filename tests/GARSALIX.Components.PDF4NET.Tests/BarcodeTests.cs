@@ -85,6 +85,28 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void BarcodeTextStandsWhereItsLocationSays()
+		{
+			PDFDocument document = new PDFDocument();
+			PDFPage page = document.AddPage();
+			BarcodeTextLocation[] locations = { BarcodeTextLocation.Above, BarcodeTextLocation.Below, BarcodeTextLocation.None };
+			string[] data = { "ABOVE", "BELOW", "NONE" };
+			for (int i = 0; i < 3; i++)
+			{
+				PDFCode39Barcode barcode = new PDFCode39Barcode(data[i], 50, 100 + 150 * i);
+				barcode.DataDisplayLocation = locations[i];
+				barcode.Draw(page.Canvas);
+			}
+			var words = Poppler.Words(Poppler.Save(document), 1);
+			var above = words.Find(w => w.Item1 == "ABOVE");
+			var below = words.Find(w => w.Item1 == "BELOW");
+			// Bars are 50 points high under or over 10-point text.
+			Assert.InRange(above.Item5, 100, 112);
+			Assert.InRange(below.Item3, 250 + 50, 250 + 52);
+			Assert.Null(words.Find(w => w.Item1 == "NONE"));
+		}
+
+		[Fact]
 		public void CheckSymbolsFollowEachFamilysRule()
 		{
 			// Weights 3 and 1 from the right, to the next ten (GS1: EAN, SSCC, interleaved 2 of 5).

@@ -219,7 +219,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			if (backColor != null)
 				graphics.FillRect(left, top, GetActualWidth(), height, backColor);
 			double textSize = dataDisplayLocation == BarcodeTextLocation.None ? 0 : font.Size;
-			double barsTop = top + topQuietZone * x + (dataDisplayLocation == BarcodeTextLocation.Above ? textSize : 0);
+			bool above = dataDisplayLocation == BarcodeTextLocation.Above || dataDisplayLocation == BarcodeTextLocation.AboveEmbedded;
+			double barsTop = top + topQuietZone * x + (above ? textSize : 0);
 			double offset = leftQuietZone * x;
 			foreach (char c in GetBarcodeSymbols())
 				offset += DrawSymbol(c, offset, barsTop, yDimension, x) + intercharacterGapSize * x;
@@ -227,7 +228,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			{
 				string text = GetBarcodeText();
 				double barsWidth = GetBarcodeWidth() * x;
-				double textTop = dataDisplayLocation == BarcodeTextLocation.Above ? top + topQuietZone * x : barsTop + yDimension;
+				double textTop = above ? top + topQuietZone * x : barsTop + yDimension;
 				graphics.WriteString(text, font, left + leftQuietZone * x, textTop, barsWidth, textSize, font.MeasureString(text), PDFTextAlign.TopCenter, textColor, null);
 			}
 		}
