@@ -76,8 +76,14 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		{
 			PDFDataMatrixBarcode small = new PDFDataMatrixBarcode();
 			small.Data = "123456";
+			small.Encoding = DataMatrixEncoding.Auto;
 			small.XDimension = 4;
 			Assert.Equal("123456", Scan("dmtxread", small).Trim());
+			PDFDataMatrixBarcode bytes = new PDFDataMatrixBarcode();
+			bytes.Data = "Base 256 bytes";
+			bytes.Encoding = DataMatrixEncoding.Base256;
+			bytes.XDimension = 4;
+			Assert.Equal(bytes.Data, Scan("dmtxread", bytes).Trim());
 			PDFDataMatrixBarcode regions = new PDFDataMatrixBarcode();
 			regions.Data = "VALRETRO IPA-3400, channel 1: flow 12.5 ml/h, occlusion";
 			regions.XDimension = 3;
@@ -148,18 +154,21 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		[Fact]
 		public void DataMatrixTakesTheSmallestSizeThatHoldsItsData()
 		{
-			Func<string, double> side = data =>
+			Func<string, DataMatrixEncoding, double> side = (data, encoding) =>
 			{
 				PDFDataMatrixBarcode barcode = new PDFDataMatrixBarcode();
 				barcode.Data = data;
+				barcode.Encoding = encoding;
 				barcode.XDimension = 1;
 				return barcode.Width - 2;
 			};
-			// Digit pairs take one codeword: 6 digits fit 10x10 (3), 8 need 12x12 (5), 7 letters 14x14 (8).
-			Assert.Equal(10, side("123456"));
-			Assert.Equal(12, side("12345678"));
-			Assert.Equal(14, side("ABCDEFG"));
-			Assert.Equal(32, side(new string('A', 45)));
+			// Capacities: 10x10 3 codewords, 12x12 5, 14x14 8, 26x26 44, 32x32 62.
+			// ASCII: a codeword a character; numeric: a codeword a digit pair; base 256: latch and length too.
+			Assert.Equal(14, side("123456", DataMatrixEncoding.ASCII));
+			Assert.Equal(10, side("123456", DataMatrixEncoding.Auto));
+			Assert.Equal(12, side("1234567", DataMatrixEncoding.Auto));
+			Assert.Equal(12, side("ABC", DataMatrixEncoding.Base256));
+			Assert.Equal(32, side(new string('A', 45), DataMatrixEncoding.ASCII));
 			PDFDataMatrixBarcode tooSmall = new PDFDataMatrixBarcode();
 			tooSmall.Data = "ABCDEFG";
 			tooSmall.SymbolSize = DataMatrixSymbolSize.Size10x10;

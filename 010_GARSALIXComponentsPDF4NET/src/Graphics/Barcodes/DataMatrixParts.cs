@@ -46,73 +46,45 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 	}
 
 	/// <summary>
-	/// ASCII encodation: a digit pair is 130 + its value, a byte below 128 is itself plus one,
-	/// and a higher byte is the upper shift 235 followed by the byte less 127.
+	/// ASCII encodation, one codeword a byte (CMapEncoding does the work).
 	/// </summary>
 	internal class DataMatrixASCII : DataMatrixEncoderBase
 	{
 		internal override byte[] EncodeData(byte[] data)
 		{
+			return new GARSALIX.Components.PDF4NET.Graphics.Fonts.CMapEncoding().Convert(data);
+		}
+	}
+
+	/// <summary>
+	/// Numeric data: each pair of digits is one codeword, 130 plus its value; a last odd digit is
+	/// an ASCII codeword.
+	/// </summary>
+	internal class DataMatrixNumeric : DataMatrixEncoderBase
+	{
+		internal override byte[] EncodeData(byte[] data)
+		{
 			MemoryStream result = new MemoryStream();
-			for (int i = 0; i < data.Length; i++)
+			for (int i = 0; i < data.Length; i += 2)
 			{
-				if (i + 1 < data.Length && IsDigit(data[i]) && IsDigit(data[i + 1]))
-				{
+				if (i + 1 < data.Length)
 					result.WriteByte((byte)(130 + (data[i] - '0') * 10 + (data[i + 1] - '0')));
-					i++;
-				}
-				else if (data[i] < 128)
-					result.WriteByte((byte)(data[i] + 1));
 				else
-				{
-					result.WriteByte(235);
-					result.WriteByte((byte)(data[i] - 127));
-				}
+					result.WriteByte((byte)(data[i] + 1));
 			}
 			return result.ToArray();
 		}
-
-		private static bool IsDigit(byte b)
-		{
-			return b >= '0' && b <= '9';
-		}
 	}
 
 	/// <summary>
-	/// Numeric data: digit pairs, as in ASCII encodation.
-	/// </summary>
-	internal class DataMatrixNumeric : DataMatrixASCII
-	{
-	}
-
-	/// <summary>
-	/// Base 256 encodation: the latch 231, the length, then the bytes, each randomised by its
-	/// position (the 255-state algorithm).
+	/// Base 256 encodation: the latch, the length and the bytes, randomised by their position
+	/// (Type1PFBEncoding does the work).
 	/// </summary>
 	internal class DataMatrixBase256 : DataMatrixEncoderBase
 	{
 		internal override byte[] EncodeData(byte[] data)
 		{
-			byte[] values = new byte[data.Length + (data.Length > 249 ? 2 : 1)];
-			int n = 0;
-			if (data.Length > 249)
-			{
-				values[n++] = (byte)(data.Length / 250 + 249);
-				values[n++] = (byte)(data.Length % 250);
-			}
-			else
-				values[n++] = (byte)data.Length;
-			Array.Copy(data, 0, values, n, data.Length);
-			byte[] result = new byte[values.Length + 1];
-			result[0] = 231;
-			for (int i = 0; i < values.Length; i++)
-			{
-				int position = i + 2;
-				int random = ((149 * position) % 255) + 1;
-				int v = values[i] + random;
-				result[i + 1] = (byte)(v <= 255 ? v : v - 256);
-			}
-			return result;
+			return new GARSALIX.Components.PDF4NET.Graphics.Fonts.Type1PFBEncoding().Convert(data);
 		}
 	}
 

@@ -14,9 +14,9 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 			MemoryStream mem=new MemoryStream();
 			for(int i=0;i<data.Length;i++)
 			{
-				// Bytes below 127 are stored shifted up by one; higher bytes become a two-byte
+				// Bytes below 128 are stored shifted up by one; higher bytes become a two-byte
 				// pair, so output can be up to twice the input length.
-				if(data[i] < 127)
+				if(data[i] < 128)
 				{
 					mem.WriteByte((byte)(data[i]+1));
 				}
