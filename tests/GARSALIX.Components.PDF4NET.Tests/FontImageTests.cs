@@ -99,12 +99,20 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			PDFImage image = new PDFImage(file);
 			page.Canvas.DrawImage(image, 100, 200, 200, 100, 0);
 			page.Canvas.DrawImage(image, 100, 400, 100, 50, 0);
+			// Raw samples: 2 x 1 pixels, green then blue.
+			PDFRawImage raw = new PDFRawImage(new byte[] { 0, 255, 0, 0, 0, 255 });
+			raw.Width = 2;
+			raw.Height = 1;
+			raw.BitsPerComponent = 8;
+			raw.Dictionary.SetName("/ColorSpace", "/DeviceRGB");
+			page.Canvas.DrawImage(raw, 350, 200, 100, 50, 0);
 			string path = Poppler.Save(document);
 
 			int[,] pixels = Poppler.Render(path, 1);
 			Assert.True(IsRed(pixels[150, 250]) && IsBlue(pixels[250, 250]));
 			Assert.True(IsWhite(pixels[95, 250]) && IsWhite(pixels[305, 250]) && IsWhite(pixels[150, 195]) && IsWhite(pixels[150, 305]));
 			Assert.True(IsRed(pixels[125, 425]) && IsBlue(pixels[175, 425]) && IsWhite(pixels[150, 455]));
+			Assert.True(pixels[375, 225] == 0x00FF00 && IsBlue(pixels[425, 225]));
 			// The second drawing reuses the one image object.
 			string[] list = Poppler.Run("pdfimages", "-list \"" + path + "\"").Split('\n');
 			Func<string, string> objectNumber = line => line.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[10];

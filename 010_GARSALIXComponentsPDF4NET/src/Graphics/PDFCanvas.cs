@@ -375,11 +375,11 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shading
 	internal class PDFStream : PDFCosObject
 	{
 		/// <summary>
-		/// Gives the bytes a stream is built from; they are stored as given (already encoded).
+		/// Gives the Flate-encoded bytes of a /FlateDecode stream built from the data.
 		/// </summary>
 		internal static byte[] Create(byte[] data)
 		{
-			return (byte[])data.Clone();
+			return pdf4net_symbol04.pdf4net_symbol05(data);
 		}
 	}
 }

@@ -16,7 +16,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shapes
         public PDFRawImage(byte[] imageData)
         {
             ImageObject.Stream = PDFStream.Create(imageData);
-            // The bytes are written as given, so they must already be Flate-compressed.
+            // The samples are Flate-compressed.
             ImageObject.Dictionary.SetName("/Filter", "/FlateDecode");
             string uniqueName = Guid.NewGuid().ToString("N").ToUpper();
             ImageObject.Dictionary.SetName("/Name", "/Image_" + uniqueName);
