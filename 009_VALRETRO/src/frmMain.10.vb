@@ -301,7 +301,7 @@ ExitModuleWrite:
         If InStr(ModuleWrite, Chr(10)) > 0 Then ModuleWrite = ModuleWrite.Replace(Chr(10), "")
 
     End Function
-    Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
+    Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click, TVistaButton1.Click
 
         sndKeyClick.Play()
         ' Starts explorer.exe before closing, so the device shell is running after the application

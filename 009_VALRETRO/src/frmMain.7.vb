@@ -469,8 +469,9 @@ Partial Public Class frmMain
     Private Sub tmrDateTime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrDateTime.Tick
 
         ' The display format comes from FrameProfile on every tick, so a change to DateTimeFormat
-        ' shows on the next tick without restarting the timer.
-        lblDateTime.Text = Format(Date.Now, Me.FrameProfile.DateTimeFormat)
+        ' shows on the next tick without restarting the timer. The time is the device clock that
+        ' Set Time and Date sets.
+        lblDateTime.Text = Format(OpenNETCF.WindowsCE.DateTimeHelper.LocalTime, Me.FrameProfile.DateTimeFormat)
 
     End Sub
 
