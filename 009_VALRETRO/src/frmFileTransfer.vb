@@ -2,7 +2,7 @@ Imports EvreRex
 
 Public Class frmFileTransfer
 
-    Private Sub frmFileTransfer_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Friend Sub frmFileTransfer_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         LookForFlashDrive()
         ' Flash drives are polled every 5000 ms, but only while the form is active; Deactivate
         ' stops the timer.
@@ -12,7 +12,7 @@ Public Class frmFileTransfer
         FilePath2 = RootPath2 & StartPath2 & "\"
     End Sub
 
-    Private Sub frmFileTransfer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Friend Sub frmFileTransfer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The designer canvas is larger and parks the copying panel off-screen. Here the form is
         ' sized to 800×480 and the panel is moved into view, hidden.
         Me.Size = New Size(800, 480)

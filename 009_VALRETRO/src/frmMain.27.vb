@@ -141,14 +141,4 @@ Partial Public Class frmMain
         End With
     End Sub
 
-    ''' <summary>
-    ''' Opens the Transfer Files panel and starts looking for flash drives; its Back button
-    ''' (cmdSystemInfoBack_Click) stops the search.
-    ''' </summary>
-    Private Sub ShowTransferFiles()
-        pnlTransferFiles.Visible = True
-        pnlTransferFiles.BringToFront()
-        tmrLookForFlashDrive.Enabled = True
-    End Sub
-
 End Class

@@ -40,12 +40,14 @@ namespace OpenNETCF.Net.NetworkInformation
         }
 
         /// <summary>
-        /// Every adapter, those that reach another machine first and the loopback last.
+        /// Every adapter, those that reach another machine first (those up before those down) and
+        /// the loopback last.
         /// </summary>
         public static INetworkInterface[] GetAllNetworkInterfaces()
         {
             return Sys.NetworkInterface.GetAllNetworkInterfaces()
                 .OrderBy(n => n.NetworkInterfaceType == Sys.NetworkInterfaceType.Loopback)
+                .ThenBy(n => n.OperationalStatus != Sys.OperationalStatus.Up)
                 .Select(n => (INetworkInterface)new NetworkInterface(n)).ToArray();
         }
 

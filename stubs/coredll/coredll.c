@@ -1,0 +1,49 @@
+/*
+ * Stand-in for the Windows CE system library coredll.dll, with only the calls VALRETRO makes
+ * (loaded through the <dllmap> in VALRETRO.exe.config). There is no device here to reboot or
+ * touch screen to calibrate: each request is accepted and, when VALRETRO_COREDLL_LOG names a
+ * file, written to it as one line ("KernelIoControl 0x0101003C", "TouchCalibrate"), so that a
+ * run shows what the device was asked to do.
+ * Build: gcc -shared -fPIC -o libcoredll.so coredll.c
+ */
+#include <stdint.h>
+#include <stdio.h>
+#include <stdlib.h>
+
+#define IOCTL_HAL_REBOOT 0x0101003C
+
+static void note(const char *call, long long code)
+{
+	const char *path = getenv("VALRETRO_COREDLL_LOG");
+	FILE *log;
+	if (path == NULL || (log = fopen(path, "a")) == NULL)
+		return;
+	if (code < 0)
+		fprintf(log, "%s\n", call);
+	else
+		fprintf(log, "%s 0x%08llX\n", call, code);
+	fclose(log);
+}
+
+/* The declaration passes every number as a 64-bit Long and returns a BOOL. Only the reboot is
+ * a request this stand-in knows; any other code is refused, as a HAL does for a code it lacks. */
+int KernelIoControl(int64_t code, const char *in, int64_t in_size, const char *out,
+		    int64_t out_size, int64_t bytes_returned)
+{
+	(void)in; (void)in_size; (void)out; (void)out_size; (void)bytes_returned;
+	note("KernelIoControl", (long long)code);
+	return code == IOCTL_HAL_REBOOT;
+}
+
+int TouchCalibrate(void)
+{
+	note("TouchCalibrate", -1);
+	return 1;
+}
+
+/* Mono's registry writes each change to its files at once: there is nothing left to flush. */
+int RegFlushKey(int key)
+{
+	(void)key;
+	return 0;
+}
