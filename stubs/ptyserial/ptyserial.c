@@ -5,10 +5,15 @@
  * (TIOCMGET, TIOCMSET, TIOCMBIS, TIOCMBIC) fail on it; this library answers those
  * ioctls for pseudo-terminals (DTR, RTS, CTS, DSR and CD reported on) and hands every
  * other call to the real ioctl.
+ * Mono's SerialPort also polls before every read with the port's read timeout (infinite by
+ * default), even when ReadExisting reads the 0 bytes that are waiting, where .NET returns ""
+ * at once. A poll for input on one pseudo-terminal with no timeout therefore reports it
+ * readable when nothing waits, so that a read of 0 bytes returns at once.
  */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <poll.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
 #include <sys/stat.h>
@@ -47,4 +52,21 @@ int ioctl(int fd, unsigned long request, ...)
 		return 0;
 	}
 	return real_ioctl(fd, request, arg);
+}
+
+int poll(struct pollfd *fds, nfds_t nfds, int timeout)
+{
+	static int (*real_poll)(struct pollfd *, nfds_t, int);
+	int n;
+
+	if (!real_poll)
+		real_poll = (int (*)(struct pollfd *, nfds_t, int))dlsym(RTLD_NEXT, "poll");
+	if (nfds != 1 || timeout >= 0 || !(fds[0].events & POLLIN) || !is_pty(fds[0].fd))
+		return real_poll(fds, nfds, timeout);
+	n = real_poll(fds, nfds, 0);
+	if (n == 0) {
+		fds[0].revents = POLLIN;
+		n = 1;
+	}
+	return n;
 }
