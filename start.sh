@@ -7,6 +7,7 @@
 #   bash start.sh [modulesim options]
 set -euo pipefail
 cd "$(dirname "$0")"
+stubs/build-natives.sh
 dotnet build 009_VALRETRO/src/VALRETRO.vbproj -nologo -v q -clp:ErrorsOnly
 eval "$(stubs/start-devices.sh "$@")"
 trap 'stubs/stop-devices.sh' EXIT

@@ -83,7 +83,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The start, in the order the code depends on: the shared objects, the list styles, the
     ''' charts, the frame profile and its language, the menus, the serial lines, the modules and
-    ''' the backplane, then the screen and the timers.
+    ''' the backplane, then the screen, the timers and the PC link.
     ''' </summary>
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LayDataFolder()
@@ -175,6 +175,7 @@ Partial Public Class frmMain
 
         tmrReadData.Enabled = True
         tmrDateTime.Enabled = True
+        OpenPcLink()
     End Sub
 
     ''' <summary>
