@@ -6,6 +6,10 @@ namespace EvreRex.TransparentControls.Tests
 {
     public class PanelTests
     {
+        /// <summary>
+        /// Controls paint in the order the windowing system gives; a label in a TPanelVista gets
+        /// the panel's box behind it even when it paints first.
+        /// </summary>
         [Fact]
         public void PanelsDrawTheirBoxesAndShapesOverTheirParentAndUnderTheirChildren()
         {
@@ -25,13 +29,16 @@ namespace EvreRex.TransparentControls.Tests
             TLabel label = new TLabel();
             label.Bounds = new Rectangle(20, 20, 100, 40);
             label.BackColor = Color.Transparent;
+            label.Text = "Flow";
             vista.Controls.Add(label);
-            UI.Panel(shapes, vista);
 
+            UI.Panel(vista, shapes);
+
+            // The label paints before the panel beneath has built its buffer.
+            Assert.True(UI.Near(UI.Paint(label).GetPixel(90, 5), Color.Blue));
             Bitmap look = UI.Paint(shapes);
             Assert.True(UI.Near(look.GetPixel(50, 30), Color.Red));
             Assert.True(UI.Near(look.GetPixel(10, 50), Color.Green));
-            Assert.True(UI.Near(UI.Paint(label).GetPixel(50, 20), Color.Blue));
         }
     }
 }

@@ -495,6 +495,10 @@ namespace EvreRex.TransparentControls
                         // This runs the full paint path, which sets inPaint_ and may rebuild the
                         // surface.
                         OnPaintBackground(new PaintEventArgs(gfxPrev, new Rectangle(0, 0, this.Width, this.Height)));
+                        // A parent that builds its buffer during that paint discards the surface
+                        // half way and nothing is drawn (see DrawContent); the second pass draws it.
+                        if (offscreenImage_ == null)
+                            OnPaintBackground(new PaintEventArgs(gfxPrev, new Rectangle(0, 0, this.Width, this.Height)));
                         gfx.DrawImage(
                             parentBmp,
                             new Rectangle(0, 0, area.Width, area.Height), area, GraphicsUnit.Pixel);
