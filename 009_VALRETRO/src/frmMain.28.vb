@@ -96,11 +96,11 @@ Partial Public Class frmMain
         fDateTime = New frmDateTime()
         fDateTime.Translate()
         fLoadSave = New frmLoadSave_v3()
-        sndKeyClick = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, "KeyClick.wav"))
-        sndError = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, "Error.wav"))
-        sndOptSelect = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, "OptSelect.wav"))
-        sndQuestion = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, "Question.wav"))
-        sndTabSelect = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, "TabSelect.wav"))
+        sndKeyClick = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "KeyClick.wav"))
+        sndError = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "Error.wav"))
+        sndOptSelect = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "OptSelect.wav"))
+        sndQuestion = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "Question.wav"))
+        sndTabSelect = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "TabSelect.wav"))
 
         BuildTouchLists()
         BuildCharts()
@@ -184,8 +184,8 @@ Partial Public Class frmMain
     ''' shipped beside the program; files already there are kept.
     ''' </summary>
     Private Sub LayDataFolder()
-        Dim Shipped As String = Path.Combine(Application.StartupPath, "IPA-3400")
-        For Each Folder As String In New String() {"Configuration", "Data", "LanguagePacks", "Update"}
+        Dim Shipped As String = Path.Combine(My.Application.Info.DirectoryPath, "IPA-3400")
+        For Each Folder As String In New String() {"Configuration", "Data", "Data\_AutoSave", "LanguagePacks", "Update"}
             Directory.CreateDirectory(DataRootPath & "\" & Folder)
         Next
         If Not Directory.Exists(Shipped) Then Exit Sub
