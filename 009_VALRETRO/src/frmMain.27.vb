@@ -98,6 +98,22 @@ Partial Public Class frmMain
             Case Graph.LimitParameterType.PercentError
                 datFlowPercentError(ChannelIndex).Visible = True
         End Select
+        ' Only the axes of the series shown are drawn, and with them their limit lines.
+        FlowYAxisAvgFlow.Visible = datFlowAvgFlow(ChannelIndex).Visible
+        FlowYAxisInstFlow.Visible = datFlowInstFlow(ChannelIndex).Visible
+        FlowYAxisVolume.Visible = datFlowVolume(ChannelIndex).Visible
+        FlowYAxisPercentError.Visible = datFlowPercentError(ChannelIndex).Visible
+
+        ' Each axis spans the test's extremes so far, a tenth wider, as the live graph and the
+        ' replay of a finished step widen them.
+        If LastIndex >= 0 Then
+            With Channels(ChannelIndex).DataBucket(LastIndex)
+                SetFlowAxisRange(FlowYAxisAvgFlow, .MinAvgFlow * 0.9F, .MaxAvgFlow * 1.1F)
+                SetFlowAxisRange(FlowYAxisInstFlow, .MinInstFlow * 0.9F, .MaxInstFlow * 1.1F)
+                SetFlowAxisRange(FlowYAxisVolume, .MinVolume * 0.9F, .MaxVolume * 1.1F)
+                SetFlowAxisRange(FlowYAxisPercentError, .MinPercentErrror * If(.MinPercentErrror < 0, 1.1F, 0.9F), .MaxPercentError * If(.MaxPercentError > 0, 1.1F, 0.9F))
+            End With
+        End If
 
         FlowYAxisAvgFlow.LimitLines.Clear()
         FlowYAxisInstFlow.LimitLines.Clear()
@@ -137,6 +153,8 @@ Partial Public Class frmMain
             End If
             LimitAxis.LimitLines.Add(UpperLine)
             LimitAxis.LimitLines.Add(LowerLine)
+            ' The limits stay on the chart, as on the occlusion graph.
+            SetFlowAxisRange(LimitAxis, Math.Min(CSng(LimitAxis.MinValue), LowerLine.LimitValue), Math.Max(CSng(LimitAxis.MaxValue), UpperLine.LimitValue))
             LimitAxis.LimitLinesVisible = Channels(ChannelIndex).Graph.LimitLines
         End With
     End Sub
