@@ -9,6 +9,7 @@ Public Class LanguagePackTests
     Public Sub LoadLanguagePack_TakesTheFilesTextsAndKeepsEnglishForTheRest()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
+        Dim shippedFolder As String = Globals.LanguagePackDirectory
         Try
             File.WriteAllText(Path.Combine(folder, "Deutsch.lng"),
                               "{""strStart"": ""Starten"", ""strConfiguringTest"": ""Test wird konfiguriert""}")
@@ -20,6 +21,7 @@ Public Class LanguagePackTests
             Assert.Equal("Test wird konfiguriert", Globals.ConfiguringTestText)
             Assert.Equal(New LanguagePack.LanguagePack().strStop, Globals.CurrentLanguage.strStop)
         Finally
+            Globals.LanguagePackDirectory = shippedFolder
             Directory.Delete(folder, True)
         End Try
     End Sub
