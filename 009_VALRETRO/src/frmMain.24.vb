@@ -359,8 +359,11 @@ Partial Class frmMain
                 regKey.SetValue("EnableDHCP", 0, Microsoft.Win32.RegistryValueKind.DWord)
                 TempString(0) = lblNetInfoIpAddress.Text
                 regKey.SetValue("IpAddress", TempString, Microsoft.Win32.RegistryValueKind.MultiString)
+                ' Each value gets its own array: Mono's registry keeps the array it is given.
+                ReDim TempString(0)
                 TempString(0) = lblNetInfoSubnetMask.Text
                 regKey.SetValue("SubNetMask", TempString, Microsoft.Win32.RegistryValueKind.MultiString)
+                ReDim TempString(0)
                 TempString(0) = lblNetInfoDefaultGateway.Text
                 regKey.SetValue("DefaultGateway", TempString, Microsoft.Win32.RegistryValueKind.MultiString)
             End If

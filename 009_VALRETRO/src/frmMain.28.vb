@@ -124,6 +124,7 @@ Partial Public Class frmMain
         ' The System Maintenance access code, which System Maintenance keeps in the registry.
         AccessCode = CStr(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\SyraLor", "AccessCode", ""))
         LaySecurityKeys()
+        LayNetworkKeys()
 
         ' The serial lines: the four modules, then the backplane.
         Dim PortSetting As String = Environment.GetEnvironmentVariable("VALRETRO_PORTS")
