@@ -141,7 +141,8 @@ Partial Class frmMain
 
         sndKeyClick.Play()
 
-        If ftpConnect.IsConnected Then
+        ' With no file server found, the revision check never made a connection.
+        If ftpConnect IsNot Nothing AndAlso ftpConnect.IsConnected Then
             ftpConnect.Close()
         End If
 

@@ -268,11 +268,12 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Windows CE exposes WinINet only through its Unicode entry points, so the W names are spelled
     ''' out. Returns 0 when the session cannot be opened. A nonzero handle is released with
-    ''' InternetCloseHandle, after every handle that was made from it.
+    ''' InternetCloseHandle, after every handle that was made from it. The strings are wide, as the W
+    ''' names take them; Nothing passes a null pointer.
     ''' </summary>
-    Private Declare Function InternetOpenW Lib "wininet.dll" (ByVal sAgent As String, _
-        ByVal lAccessType As Integer, ByVal sProxyName As String, _
-        ByVal sProxyBypass As String, ByVal lFlags As Integer) As Integer
+    Private Declare Function InternetOpenW Lib "wininet.dll" (<MarshalAs(UnmanagedType.LPWStr)> ByVal sAgent As String, _
+        ByVal lAccessType As Integer, <MarshalAs(UnmanagedType.LPWStr)> ByVal sProxyName As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal sProxyBypass As String, ByVal lFlags As Integer) As Integer
     ''' <summary>
     ''' With INTERNET_SERVICE_FTP this call logs in to the server, so it blocks for the connect and
     ''' a nonzero handle means the login succeeded. With INTERNET_SERVICE_HTTP no connection is made
@@ -280,8 +281,8 @@ Partial Public Class frmMain
     ''' sUserName asks for an anonymous FTP login. It returns 0 on failure.
     ''' </summary>
     Public Declare Function InternetConnectW Lib "wininet.dll" (ByVal hInternetSession As Integer, _
-        ByVal sServerName As String, ByVal nServerPort As Integer, _
-        ByVal sUserName As String, ByVal sPassword As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal sServerName As String, ByVal nServerPort As Integer, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal sUserName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal sPassword As String, _
         ByVal lService As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
     Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByRef hInet As Integer) As Integer
 

@@ -3,7 +3,8 @@
  * check its connection (loaded through the <dllmap> in VALRETRO.exe.config). As WinINet does,
  * opening a session connects nowhere, an HTTP connect makes no connection yet, and an FTP
  * connect logs in to the server (anonymously when no user is given), so that a handle is
- * returned only when the login succeeded. Names resolve as this machine resolves them.
+ * returned only when the login succeeded. Names resolve as this machine resolves them. The
+ * strings are wide (UTF-16), as the W names take them.
  * Build: gcc -shared -fPIC -o libwininet.so wininet.c
  */
 #include <netdb.h>
@@ -17,9 +18,23 @@
 #define INTERNET_SERVICE_FTP 1
 #define INTERNET_SERVICE_HTTP 3
 
+typedef unsigned short wchar;
+
 static int next_handle = 0x100;
 
-int InternetOpenW(const char *agent, int access, const char *proxy, const char *bypass, int flags)
+/* The narrow form of a wide string of the ASCII a host or login name holds, or NULL. */
+static const char *narrow(const wchar *wide, char *buffer, size_t size)
+{
+	size_t i;
+	if (wide == NULL)
+		return NULL;
+	for (i = 0; i + 1 < size && wide[i] != 0; i++)
+		buffer[i] = wide[i] < 128 ? (char)wide[i] : '?';
+	buffer[i] = 0;
+	return buffer;
+}
+
+int InternetOpenW(const wchar *agent, int access, const wchar *proxy, const wchar *bypass, int flags)
 {
 	(void)agent; (void)access; (void)proxy; (void)bypass; (void)flags;
 	return next_handle += 4;
@@ -79,13 +94,16 @@ static int ftp_login(const char *server, int port, const char *user, const char 
 	return logged_in;
 }
 
-int InternetConnectW(int session, const char *server, int port, const char *user,
-		     const char *password, int service, int flags, int context)
+int InternetConnectW(int session, const wchar *server, int port, const wchar *user,
+		     const wchar *password, int service, int flags, int context)
 {
+	char name[256], login[256], secret[256];
 	(void)flags; (void)context;
 	if (session == 0 || server == NULL)
 		return 0;
-	if (service == INTERNET_SERVICE_FTP && !ftp_login(server, port, user, password))
+	if (service == INTERNET_SERVICE_FTP &&
+	    !ftp_login(narrow(server, name, sizeof name), port, narrow(user, login, sizeof login),
+		       narrow(password, secret, sizeof secret)))
 		return 0;
 	if (service != INTERNET_SERVICE_FTP && service != INTERNET_SERVICE_HTTP)
 		return 0;

@@ -47,6 +47,22 @@ Public Class UpdatesTransferNetworkTests
     End Sub
 
     <Fact>
+    Public Sub FtpUpdate_WithNoFileServerOffersNoUpdateAndCancelGoesBack()
+        Using p As ProgramHarness = Start()
+            p.SelectTab(5)
+            p.SelectRow(p.Main.lstSettings1, 2)
+            p.SelectRow(p.Main.lstSysUpdates1, 0)
+            Assert.Equal(Texts.strFileServerNotConnected, p.Run(Function() p.Main.lblSysUpdatesFtpConnect.Text))
+            Assert.Equal(Drawing.Color.Red, p.Run(Function() p.Main.lblSysUpdatesFtpConnect.ForeColor))
+            Assert.False(p.Run(Function() p.Main.cmdSysUpdatesUpdate.Visible))
+
+            p.Click(p.Main.cmdSysUpdatesCancel)
+            Assert.False(p.Run(Function() p.Main.pnlSysUpdatesFtp.Visible))
+            Assert.True(p.Run(Function() p.Main.cmdSysUpdatesBack.Visible))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TransferFiles_CopiesDeletesAndMakesFoldersBetweenTheDiskAndTheUsbDrive()
         File.WriteAllText(Drive & "/report.dat", "results")
         File.Delete("/Hard Disk/IPA-3400/Data/report.dat")
