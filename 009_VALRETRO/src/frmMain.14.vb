@@ -106,13 +106,13 @@ Partial Public Class frmMain
                     ' Any failure here is caught and shown, and subkeys deleted before it stay
                     ' deleted.
                     Dim key As RegistryKey = Registry.LocalMachine
-                    Dim acct As RegistryKey = key.OpenSubKey("\Comm\Security\CredMan\Creds", True)
+                    Dim acct As RegistryKey = key.OpenSubKey("Comm\Security\CredMan\Creds", True)
                     Dim cred_name() As String
                     cred_name = acct.GetSubKeyNames
                     Dim i As Integer
                     ' With no stored credentials UBound is -1, so the loop does not run.
                     For i = 0 To UBound(cred_name)
-                        Registry.LocalMachine.DeleteSubKey("\Comm\Security\CredMan\Creds\" & cred_name(i))
+                        Registry.LocalMachine.DeleteSubKey("Comm\Security\CredMan\Creds\" & cred_name(i))
                     Next
 
                     ShowMessage("", CurrentLanguage.strNetworkCredsCleared, MessageBoxType.Ok)
