@@ -126,7 +126,7 @@ Public Class UpdatesTransferNetworkTests
 
     ''' <summary>The USB drive goes, and the panes and the load/save dialog open on C: again.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(Drive, True)
+        If Directory.Exists(Drive) Then Directory.Delete(Drive, True)
         LastLoadSaveDrive = "C:"
         RootPath2 = DataRootPath
     End Sub
