@@ -186,7 +186,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub LayDataFolder()
         Dim Shipped As String = Path.Combine(My.Application.Info.DirectoryPath, "IPA-3400")
-        For Each Folder As String In New String() {"Configuration", "Data", "Data\_AutoSave", "LanguagePacks", "Update", "Restore"}
+        For Each Folder As String In New String() {"Configuration", "Data", "Data\_AutoSave", "LanguagePacks", "Update", "Restore", "ModelInfo"}
             Directory.CreateDirectory(DataRootPath & "\" & Folder)
         Next
         If Not Directory.Exists(Shipped) Then Exit Sub
