@@ -9,11 +9,12 @@ Partial Public Class frmMain
 
 #Region "AutoSequence PDF reports"
 
-    ''' <summary>The report being written, its current page and the top of its next line (points from the page's top).</summary>
+    ''' <summary>The report being written, its file, its current page and the top of its next line (points from the page's top).</summary>
     Private ReportDocument As PDFDocument
     Private ReportPage As PDFPage
     Private ReportTop As Double
     Private ReportTitle As String
+    Private ReportFilename As String
 
     ''' <summary>
     ''' Shows or hides the sequence view's print choices, as cmdAsResultsPrintReport_Click does
@@ -25,12 +26,8 @@ Partial Public Class frmMain
 
         sndKeyClick.Play()
 
-        If pnlAsListPrintSelect.Visible = True Then
-            pnlAsListPrintSelect.Visible = False
-        Else
-            pnlAsListPrintSelect.Visible = True
-            pnlAsListPrintSelect.BringToFront()
-        End If
+        pnlAsListPrintSelect.Visible = Not pnlAsListPrintSelect.Visible
+        pnlAsListPrintSelect.BringToFront()
     End Sub
 
     ''' <summary>
@@ -44,11 +41,7 @@ Partial Public Class frmMain
         pnlAsListPrintSelect.Visible = False
 
         Dim Ch As Channel = Channels(tabMain.SelectedTabIndex)
-        If Ch.CurrentSequence.Count = 0 Then Exit Sub
-        Dim Filename As String = ShowLoadSave(CurrentLanguage.strSaveAsPdf, ".pdf", "\Data", True)
-        If Filename = "" Then Exit Sub
-
-        StartReport(CurrentLanguage.strAutoSequence & ": " & Ch.LoadedAutoSequenceFilename)
+        If Ch.CurrentSequence.Count = 0 OrElse Not StartReport(CurrentLanguage.strAutoSequence & ": " & Ch.LoadedAutoSequenceFilename) Then Exit Sub
         ReportLine(CurrentLanguage.strManufacturer & ": " & Ch.CurrentSequence(0).DutManuf & "    " & CurrentLanguage.strModel & ": " & Ch.CurrentSequence(0).DutModel)
         ReportLine(CurrentLanguage.strPrintDate & ": " & Format(OpenNETCF.WindowsCE.DateTimeHelper.LocalTime, FrameProfile.DateTimeFormat))
         For i As Integer = 0 To Ch.CurrentSequence.Count - 1
@@ -58,7 +51,7 @@ Partial Public Class frmMain
                 ReportLine(Row, 20)
             Next
         Next
-        SaveReport(Filename)
+        SaveReport()
     End Sub
 
     ''' <summary>
@@ -72,13 +65,10 @@ Partial Public Class frmMain
         pnlAsResultsPrintSelect.Visible = False
 
         Dim Ch As Channel = Channels(tabMain.SelectedTabIndex)
-        Dim Filename As String = ShowLoadSave(CurrentLanguage.strSaveAsPdf, ".pdf", "\Data", True)
-        If Filename = "" Then Exit Sub
-
+        If Not StartReport(CurrentLanguage.strTestSummary & ": " & Ch.LoadedAutoSequenceFilename) Then Exit Sub
         Dim Frame As FrameInfo = If(Ch.LoadedFrameInfo, FrameInfo)
         Dim ModuleUsed As ModuleInfo = If(Ch.LoadedModuleInfo, Ch.ModuleInfo)
-        StartReport(CurrentLanguage.strTestSummary & ": " & Ch.LoadedAutoSequenceFilename)
-        ReportLine(Frame.Model & "  " & CurrentLanguage.strSn & ": " & Frame.SerialNumber & "    " & CurrentLanguage.strChannel & " " & (tabMain.SelectedTabIndex + 1) & " " & CurrentLanguage.strSn & ": " & ModuleUsed.SerialNumber & "    " & CurrentLanguage.strCalDue & ": " & ModuleUsed.CalibrationDue)
+        ReportLine(Trim(Frame.Model & "  " & CurrentLanguage.strSn & ": " & Frame.SerialNumber & "    " & CurrentLanguage.strChannel & " " & (tabMain.SelectedTabIndex + 1) & " " & CurrentLanguage.strSn & ": " & ModuleUsed.SerialNumber & "    " & CurrentLanguage.strCalDue & ": " & ModuleUsed.CalibrationDue))
         ReportLine(CurrentLanguage.strManufacturer & ": " & Ch.DutInfo.Manufacturer & "    " & CurrentLanguage.strModel & ": " & Ch.DutInfo.Model & "    " & CurrentLanguage.strSn & ": " & Ch.DutInfo.Serial)
         ReportLine(CurrentLanguage.strDutAssetNum & ": " & Ch.DutInfo.PumpId & "    " & CurrentLanguage.strTestedBy & ": " & Ch.DutInfo.Technician)
         ReportLine(CurrentLanguage.strTestDate & " " & Format(Ch.TestDate, FrameProfile.DateTimeFormat) & "    " & CurrentLanguage.strPrintDate & ": " & Format(OpenNETCF.WindowsCE.DateTimeHelper.LocalTime, FrameProfile.DateTimeFormat))
@@ -114,7 +104,7 @@ Partial Public Class frmMain
                 Next
             End If
         Next
-        SaveReport(Filename)
+        SaveReport()
     End Sub
 
     ''' <summary>A step in flow, PCA or occlusion meter mode is measured, never passed or failed.</summary>
@@ -250,15 +240,21 @@ Partial Public Class frmMain
         Return Rows
     End Function
 
-    ''' <summary>A new report (Letter, portrait) whose pages carry the title.</summary>
-    Private Sub StartReport(ByVal Title As String)
+    ''' <summary>
+    ''' Asks for the report's file; when one is given, a new report (Letter, portrait) whose
+    ''' pages carry the title.
+    ''' </summary>
+    Private Function StartReport(ByVal Title As String) As Boolean
+        ReportFilename = ShowLoadSave(CurrentLanguage.strSaveAsPdf, ".pdf", "\Data", True)
+        If ReportFilename = "" Then Return False
         ReportDocument = New PDFDocument()
         ReportDocument.PageSize = PDFPageSize.Letter
         ReportDocument.DocumentInformation = New PDFDocumentInformation()
         ReportDocument.DocumentInformation.Title = Title
         ReportTitle = Title
         ReportNewPage()
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' A page: the model's header image, the title (with "Continued" after the first page) and
@@ -288,13 +284,13 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>Writes the report to the chosen file, showing "Saving PDF Report" meanwhile.</summary>
-    Private Sub SaveReport(ByVal Filename As String)
+    Private Sub SaveReport()
         lblConfiguringText1.Text = CurrentLanguage.strSavingPdfReport
         pnlConfiguring.Visible = True
         pnlConfiguring.BringToFront()
         pnlConfiguring.Refresh()
         Try
-            ReportDocument.Save(Filename)
+            ReportDocument.Save(ReportFilename)
         Catch ex As Exception
             sndError.Play()
             ShowMessage(CurrentLanguage.strErrorGeneratingPdfFile, ex.Message, MessageBoxType.Ok)
