@@ -31,6 +31,7 @@ Partial Public Class frmMain
 
         'Reset variables
         LastVolumeRaw(ChannelIndex) = 0 'mls
+        LastSecondRaw(ChannelIndex) = 0
         LastSecond(ChannelIndex) = 0
         ' Maxima start at Single.MinValue and minima at Single.MaxValue, so the first reading
         ' replaces both.

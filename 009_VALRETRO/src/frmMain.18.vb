@@ -44,6 +44,7 @@ Partial Public Class frmMain
         lblPcaBolusCount.Text = "0"
 
         LastVolumeRaw(ChannelIndex) = 0.0
+        LastSecondRaw(ChannelIndex) = 0
         LastSecond(ChannelIndex) = 0
 
         ' Starting at Single.MinValue lets any first reading become the new maximum.
