@@ -96,11 +96,11 @@ Partial Public Class frmMain
         fDateTime = New frmDateTime()
         fDateTime.Translate()
         fLoadSave = New frmLoadSave_v3()
-        sndKeyClick = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "KeyClick.wav"))
-        sndError = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "Error.wav"))
-        sndOptSelect = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "OptSelect.wav"))
-        sndQuestion = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "Question.wav"))
-        sndTabSelect = New System.Media.SoundPlayer(Path.Combine(My.Application.Info.DirectoryPath, "TabSelect.wav"))
+        sndKeyClick = New System.Media.SoundPlayer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyClick.wav"))
+        sndError = New System.Media.SoundPlayer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Error.wav"))
+        sndOptSelect = New System.Media.SoundPlayer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OptSelect.wav"))
+        sndQuestion = New System.Media.SoundPlayer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Question.wav"))
+        sndTabSelect = New System.Media.SoundPlayer(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TabSelect.wav"))
 
         BuildTouchLists()
         BuildCharts()
@@ -185,7 +185,7 @@ Partial Public Class frmMain
     ''' shipped beside the program; files already there are kept.
     ''' </summary>
     Private Sub LayDataFolder()
-        Dim Shipped As String = Path.Combine(My.Application.Info.DirectoryPath, "IPA-3400")
+        Dim Shipped As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IPA-3400")
         For Each Folder As String In New String() {"Configuration", "Data", "Data\_AutoSave", "LanguagePacks", "Update", "Restore", "ModelInfo"}
             Directory.CreateDirectory(DataRootPath & "\" & Folder)
         Next
