@@ -84,17 +84,21 @@ Public NotInheritable Class ProgramHarness
         If Errors.Count > 0 Then Dispose()
     End Sub
 
-    ''' <summary>Runs code on the UI thread and returns its result.</summary>
+    ''' <summary>Runs code on the UI thread and returns its result; fails when the UI thread is stuck for a minute.</summary>
     Public Function Run(Of T)(ByVal Code As Func(Of T)) As T
-        Dim Result As T = CType(Main.Invoke(Code), T)
+        Dim Pending As IAsyncResult = Main.BeginInvoke(Code)
+        If Not Pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("the program's UI thread did not answer")
+        Dim Result As T = CType(Main.EndInvoke(Pending), T)
         ThrowErrors()
         Return Result
     End Function
 
     ''' <summary>Runs code on the UI thread.</summary>
     Public Sub Run(ByVal Code As Action)
-        Main.Invoke(Code)
-        ThrowErrors()
+        Run(Function()
+                Code()
+                Return True
+            End Function)
     End Sub
 
     ''' <summary>Waits, with the program running, until the condition (checked on the UI thread) holds.</summary>
@@ -144,6 +148,10 @@ Public NotInheritable Class ProgramHarness
             Main.BeginInvoke(Sub()
                                  For Each Port As IO.Ports.SerialPort In {Main.ComPort1, Main.ComPort2, Main.ComPort3, Main.ComPort4, Main.ComBackPlane}
                                      If Port IsNot Nothing Then Port.Close()
+                                 Next
+                                 ' The form's timers are not in its components and would tick on in the next program.
+                                 For Each Field As FieldInfo In GetType(frmMain).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(Windows.Forms.Timer))
+                                     CType(Field.GetValue(Main), Windows.Forms.Timer)?.Stop()
                                  Next
                                  Main.Close()
                              End Sub)
