@@ -1,0 +1,204 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports VALRETRO
+
+''' <summary>
+''' Test templates, saved results and auto-sequences as a user runs them from a channel's main
+''' menu: the load/save dialog is answered as a user would (a name typed on its keypad, or a file
+''' picked in its list, then OK), settings through the numpad and duration dialogs.
+''' </summary>
+Public Class TemplatesSequencesTests
+
+    Private Const Disk As String = "/Hard Disk/IPA-3400"
+    Private ReadOnly Texts As New LanguagePack.LanguagePack()
+    ''' <summary>What the next keypad, numpad or duration dialogs are given, each typed and entered.</summary>
+    Private ReadOnly Entries As New Queue(Of String)
+    ''' <summary>The file the next load/save dialog picks (load) or is given (save, typed without its type).</summary>
+    Private FileName As String
+
+    <Fact>
+    Public Sub SaveSetup_WritesTheTemplate_LoadTestTemplateReadsItIntoAnotherChannel()
+        File.Delete(Disk & "/Configuration/tpl17.tst")
+        Using p As ProgramHarness = Start("-m", "1,2")
+            p.SelectRow(p.Main.lstCmd1, 0)
+            Enter(p, p.Main.lstFlow1, 0, "123")
+            FileName = "tpl17"
+            p.Click(p.Main.cmdFlowSaveTest)
+            p.WaitUntil(Function() File.Exists(Disk & "/Configuration/tpl17.tst"))
+            Assert.Equal("tpl17", p.Run(Function() p.Main.Channels(0).FlowTestTemplateFilename))
+
+            p.SelectTab(1)
+            FileName = "tpl17.tst"
+            p.SelectRow(p.Main.lstCmd3, 0)
+            Assert.True(p.Run(Function() p.Main.pnlFlowTest.Visible))
+            Assert.Equal(123, p.Run(Function() p.Main.Channels(1).Settings.Flow.FlowFlowRate))
+            Assert.Equal("tpl17", p.Run(Function() p.Main.Channels(1).FlowTestTemplateFilename))
+            Assert.Empty(p.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveResults_WritesTheFlowTestsResults_ViewSavedResultsShowsThemOnAnotherChannel()
+        File.Delete(Disk & "/Data/res17.dat")
+        Using p As ProgramHarness = Start("-m", "1,2", "-c", "1:rate=360")
+            p.SelectRow(p.Main.lstCmd1, 0)
+            Enter(p, p.Main.lstFlow1, 0, "360")
+            Enter(p, p.Main.lstFlow1, 2, "0000002")
+            p.Click(p.Main.cmdFlowStartStop)
+            p.WaitUntil(Function() p.Main.cmdFlowSaveData.Visible, 20)
+            Dim AvgFlow As String = p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text)
+            FileName = "res17"
+            p.Click(p.Main.cmdFlowSaveData)
+            Dim Saved As SequenceData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of SequenceData)(File.ReadAllText(Disk & "/Data/res17.dat"))
+            Assert.True(Saved.SingleTest)
+            Assert.Equal(360, Saved.CurrentSequence(0).Settings.Flow.FlowFlowRate)
+
+            p.SelectTab(1)
+            FileName = "res17.dat"
+            p.SelectRow(p.Main.lstCmd3, 1)
+            p.WaitUntil(Function() p.Main.cmdFlowSaveData.Visible)
+            Assert.True(p.Run(Function() p.Main.pnlFlowTest.Visible))
+            Assert.Equal(AvgFlow, p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text))
+            Assert.Equal("00h:00m:02s", p.Run(Function() p.Main.lblFlowDoneSeconds.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AutoSequence_BuiltSavedLoadedAndRun_ShowsItsResults_NextDutStartsItAgain()
+        File.Delete(Disk & "/Configuration/seq17.seq")
+        Using p As ProgramHarness = Start("-m", "1,2", "-c", "2:rate=300")
+            p.SelectRow(p.Main.lstCmd3, 2)
+            p.SelectRow(p.Main.lstAs1, 1)
+            Type(p, p.Main.txtAsEditDutManuf, "acme")
+            Type(p, p.Main.txtAsEditDutModel, "m1")
+            ' An instruction step, then a flow step of 360 mL/h for 2 s titled "rate".
+            p.Click(p.Main.cmdAsEditAddStep)
+            p.Click(p.Main.cmdAsEditEditDone)
+            p.Click(p.Main.cmdAsEditAddStep)
+            p.Click(p.Main.cmdAsEditAddOk)
+            Check(p, p.Main.optAsEditEditFlowStep)
+            Enter(p, p.Main.lstAsEditSettings1, 0, "360")
+            Enter(p, p.Main.lstAsEditSettings1, 2, "0000002")
+            Type(p, p.Main.cmdAsEditEditTitle, "rate")
+            p.Click(p.Main.cmdAsEditEditDone)
+            FileName = "seq17"
+            p.Click(p.Main.cmdAsEditSave)
+            Assert.False(p.Run(Function() p.Main.pnlAsEdit.Visible))
+
+            ' Loaded and run on channel 2.
+            p.SelectTab(1)
+            p.SelectRow(p.Main.lstCmd3, 2)
+            FileName = "seq17.seq"
+            p.SelectRow(p.Main.lstAs1, 0)
+            Assert.Equal("seq17", p.Run(Function() p.Main.lblAsListFilename.Text))
+            Dim Steps As List(Of AutoSequenceStep) = p.Run(Function() p.Main.Channels(1).CurrentSequence)
+            Assert.Equal({TestType.Instructions, TestType.FlowTest}, Steps.Select(Function(s) s.StepType).ToArray())
+            Assert.Equal(Texts.strFlowTest & " - rate", Steps(1).StepTitle)
+            Assert.Equal(2, Steps(1).Settings.Flow.FlowDuration)
+
+            p.Click(p.Main.cmdAsListStart)
+            p.WaitUntil(Function() p.Main.pnlDutInfo.Visible)
+            Assert.Equal("acme", p.Run(Function() p.Main.txtDutManuf.Text))
+            p.Click(p.Main.cmdDutInfoNext)
+            p.WaitUntil(Function() p.Main.pnlInstrTest.Visible)
+            Check(p, p.Main.optInstrPassed)
+            p.Click(p.Main.cmdInstrNextStep)
+            p.WaitUntil(Function() p.Main.lblFlowTestPassFail.Text = Texts.strTestFailed, 20)
+            p.Click(p.Main.cmdFlowNextStep)
+            p.WaitUntil(Function() p.Main.pnlASResults.Visible)
+            Assert.Equal(2, p.Run(Function() p.Main.lstAsResults1.Rows.Count))
+
+            ' Next DUT keeps the unsaved results and asks for the next device's information.
+            Dim AutoSave As String = Disk & "/Data/_AutoSave/Ch2AutoSave.dat"
+            File.Delete(AutoSave)
+            p.Click(p.Main.cmdAsResultsNextDut)
+            p.WaitUntil(Function() p.Main.pnlDutInfo.Visible)
+            Dim Saved As SequenceData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of SequenceData)(File.ReadAllText(AutoSave))
+            Assert.Equal({True, False}, Saved.CurrentSequence.Select(Function(s) s.StepPassed).ToArray())
+            Assert.False(Saved.SequencePassed)
+            Assert.Equal("m1", Saved.DutInfo.Model)
+            Assert.Equal("acme", p.Run(Function() p.Main.txtDutManuf.Text))
+            Assert.Empty(p.Messages)
+        End Using
+    End Sub
+
+    ''' <summary>Starts the program on the stand-in; dialogs are answered by Answer.</summary>
+    Private Function Start(ParamArray DeviceOptions() As String) As ProgramHarness
+        Dim p As New ProgramHarness(DeviceOptions)
+        p.DialogHandler = AddressOf Answer
+        Return p
+    End Function
+
+    ''' <summary>Taps a settings row whose dialog is given Value.</summary>
+    Private Sub Enter(ByVal p As ProgramHarness, ByVal List As EvreRex.TouchList.TouchList, ByVal Row As Integer, ByVal Value As String)
+        Entries.Enqueue(Value)
+        p.SelectRow(List, Row)
+        Assert.Empty(Entries)
+    End Sub
+
+    ''' <summary>Taps an option button, once the tap debounce has passed.</summary>
+    Private Shared Sub Check(ByVal p As ProgramHarness, ByVal Target As Control)
+        p.WaitUntil(Function() Not p.Main.tmrDebounce.Enabled)
+        p.Run(Sub() ProgramHarness.Press(Target, New Point(Target.Width \ 2, Target.Height \ 2)))
+    End Sub
+
+    ''' <summary>Taps a control whose keypad is given Value.</summary>
+    Private Sub Type(ByVal p As ProgramHarness, ByVal Target As Control, ByVal Value As String)
+        Entries.Enqueue(Value)
+        p.Click(Target)
+        Assert.Empty(Entries)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the dialog on top, one step each time the program is idle once the tap debounce
+    ''' has passed: the load/save dialog gets FileName (typed through its keypad when saving,
+    ''' picked in its list when loading) and OK; the keypad, numpad and duration dialogs get the
+    ''' next entry (cleared, typed key by key as a finger does: Mono's SoundPlayer crashes when one
+    ''' sound is started again while it plays) and then Enter.
+    ''' </summary>
+    Private Sub Answer(ByVal Dialog As Form)
+        If VALRETRO.My.MyProject.Forms.frmMain.tmrDebounce.Enabled Then Exit Sub
+        Dim LoadSave As frmLoadSave_v3 = TryCast(Dialog, frmLoadSave_v3)
+        If LoadSave Is Nothing Then
+            Dim Keys As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find(If(TypeOf Dialog Is frmKeypad_55x45_v2, "kbCommandKeys", "kbNumpad"), True)(0), EvreRex.Keyboard.KeyboardControl)
+            If Entries.Count = 0 Then
+                Tap(Keys, "Enter")
+                Exit Sub
+            End If
+            Dim Pad As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find(If(TypeOf Dialog Is frmKeypad_55x45_v2, "kbKeypad55x45", "kbNumpad"), True)(0), EvreRex.Keyboard.KeyboardControl)
+            Tap(Keys, "PageUp")
+            For Each Key As Char In Entries.Dequeue()
+                Threading.Thread.Sleep(40)
+                Tap(Pad, Key)
+            Next
+        ElseIf Application.OpenForms.OfType(Of frmKeypad_55x45_v2)().Any(Function(f) f.Visible) Then
+        ElseIf LoadSave.SaveMode AndAlso LoadSave.txtFileName.Text = "" Then
+            ' A tap on the list first, as the name box may still hold the focus from the last save.
+            If Entries.Count = 0 Then Entries.Enqueue(FileName)
+            LoadSave.ListView1.Focus()
+            LoadSave.txtFileName.Focus()
+        Else
+            If Not LoadSave.SaveMode Then
+                Dim Item As ListViewItem = LoadSave.ListView1.FindItemWithText(FileName)
+                Item.Focused = True
+                Item.Selected = True
+            End If
+            ProgramHarness.Press(LoadSave.cmdOk, New Point(LoadSave.cmdOk.Width \ 2, LoadSave.cmdOk.Height \ 2))
+        End If
+    End Sub
+
+    ''' <summary>Taps the key of the keypad's layout that gives Value.</summary>
+    Private Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
+        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each Key As Object In CType(Pad.GetType().GetField("keys", Flags).GetValue(Pad), IEnumerable)
+            If CStr(Key.GetType().GetField("Value", Flags).GetValue(Key)) = Value Then
+                Dim Bounds As Rectangle = CType(Key.GetType().GetField("Bounds", Flags).GetValue(Key), Rectangle)
+                ProgramHarness.Press(Pad, New Point(Bounds.X + Bounds.Width \ 2, Bounds.Y + Bounds.Height \ 2))
+                Exit Sub
+            End If
+        Next
+        Throw New ArgumentException("no key " & Value)
+    End Sub
+
+End Class
