@@ -16,11 +16,11 @@ Public Module Globals
     Public fDateTime As frmDateTime
     Public fLoadSave As frmLoadSave_v3
 
-    Public sndKeyClick As System.Media.SoundPlayer
-    Public sndError As System.Media.SoundPlayer
-    Public sndOptSelect As System.Media.SoundPlayer
-    Public sndQuestion As System.Media.SoundPlayer
-    Public sndTabSelect As System.Media.SoundPlayer
+    Public sndKeyClick As SoundClip
+    Public sndError As SoundClip
+    Public sndOptSelect As SoundClip
+    Public sndQuestion As SoundClip
+    Public sndTabSelect As SoundClip
 
     ''' <summary>
     ''' Texts of the "please wait" panel, taken from the language pack by LoadLanguagePack.
@@ -179,3 +179,28 @@ Public Module Globals
     End Function
 
 End Module
+
+''' <summary>
+''' One of the program's sounds. Only one sound plays at a time: Mono's SoundPlayer shares the sound
+''' device between its threads and fails when a sound starts while another still plays.
+''' </summary>
+Public Class SoundClip
+    Private Shared ReadOnly PlayLock As New Object
+    Private ReadOnly Player As System.Media.SoundPlayer
+
+    Public Sub New(ByVal FileName As String)
+        Player = New System.Media.SoundPlayer(FileName)
+    End Sub
+
+    ''' <summary>Plays the sound without waiting for it.</summary>
+    Public Sub Play()
+        System.Threading.ThreadPool.QueueUserWorkItem(Sub(State) PlaySync())
+    End Sub
+
+    ''' <summary>Plays the sound and returns when it has played.</summary>
+    Public Sub PlaySync()
+        SyncLock PlayLock
+            Player.PlaySync()
+        End SyncLock
+    End Sub
+End Class

@@ -15,13 +15,13 @@ Public Class frmSoundPicker
 
     Private Sub lstSounds_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSounds.SelectedIndexChanged
         If lstSounds.SelectedIndex < 0 Then Exit Sub
-        Dim Player As New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, CStr(lstSounds.SelectedItem)))
+        Dim Player As New SoundClip(Path.Combine(Application.StartupPath, CStr(lstSounds.SelectedItem)))
         Player.Play()
     End Sub
 
     Private Sub TVistaButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TVistaButton1.Click
         If lstSounds.SelectedIndex < 0 Then Exit Sub
-        sndKeyClick = New System.Media.SoundPlayer(Path.Combine(Application.StartupPath, CStr(lstSounds.SelectedItem)))
+        sndKeyClick = New SoundClip(Path.Combine(Application.StartupPath, CStr(lstSounds.SelectedItem)))
         sndKeyClick.Play()
     End Sub
 End Class
