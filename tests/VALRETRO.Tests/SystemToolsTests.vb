@@ -117,10 +117,8 @@ Public Class SystemToolsTests
         End Using
 
         Using p As New ProgramHarness("-m", "1")
-            p.SelectRow(p.Main.lstCmd1, 0)
-            p.WaitUntil(Function() p.Main.pnlFlowTest.Visible)
             Assert.Equal("kPa", p.Run(Function() p.Main.lblFlowPressUnits.Text))
-            Assert.True(p.Run(Function() p.Main.lblFlowDataWeight.Visible))
+            Assert.True(p.Run(Function() p.Main.FrameProfile.DensityMode))
         End Using
     End Sub
 
