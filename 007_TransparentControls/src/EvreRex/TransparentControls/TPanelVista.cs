@@ -357,6 +357,9 @@ namespace EvreRex.TransparentControls
 
 
         private void DrawContent(Graphics g, Rectangle rect, InkColor gradient, Color borderColor, float borderWidth) {
+            // The parent's buffer is built before this surface exists: building it raises
+            // GraphicsChanged, which disposes this surface while a Graphics still draws on it.
+            if (Parent is IControlBackground) _ = (Parent as IControlBackground).OffscreenImage;
             if (offscreenImage_ == null) {
                 offscreenImage_ = new Bitmap(rect.Width, rect.Height);
                 using (Graphics gfxBack = Graphics.FromImage(offscreenImage_)) {
