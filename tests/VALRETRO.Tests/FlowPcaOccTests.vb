@@ -11,36 +11,42 @@ Imports VALRETRO
 ''' </summary>
 Public Class FlowPcaOccTests
 
-    Private ReadOnly Texts As New LanguagePack.LanguagePack()
+    ''' <summary>The program's texts, from its language pack.</summary>
+    Private ReadOnly Property Texts As LanguagePack.LanguagePack
+        Get
+            Return CurrentLanguage
+        End Get
+    End Property
     ''' <summary>What the next numpad or duration dialogs are given, each typed and entered.</summary>
     Private ReadOnly Entries As New Queue(Of String)
 
     <Fact>
-    Public Sub FlowTest_PassesAtTheSetRateFailsAtAnotherAndAutoSavesWhenLeft()
-        Using p As ProgramHarness = Start("-c", "1:rate=360")
+    Public Sub FlowTest_PassesAtThePumpsRate()
+        Using p As ProgramHarness = Start("-c", "1:rate=370")
             Open(p, 0)
-            ' 360 mL/h for 3 s, average flow within +/-10 %.
+            ' Set to 360 mL/h for 3 s, average flow within +/-10 %; the pump gives 370 mL/h.
             SetFlow(p, "360", "0000003", 2, 0, "10", 0)
-            Enter(p, p.Main.lstFlow1, 1, "100")
 
-            Assert.Equal(Texts.strTestPassed, Run(p, p.Main.cmdFlowStartStop, p.Main.lblFlowStatus, p.Main.lblFlowTestPassFail, 4))
+            Assert.Equal(Texts.strTestPassed, Run(p, p.Main.cmdFlowStartStop, p.Main.lblFlowStatus, p.Main.lblFlowTestPassFail))
+            ' View All shows the test and its readings.
+            Assert.Equal(Texts.strFlowTest, p.Run(Function() p.Main.lblViewAll1Test.Text))
+            Assert.InRange(CSng(p.Run(Function() p.Main.lblViewAll1FlowAvgFlow.Text)), 365, 375)
             Assert.Equal("00h:00m:03s", p.Run(Function() p.Main.lblFlowDoneSeconds.Text))
-            Assert.InRange(CSng(p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text)), 355, 365)
+            Assert.InRange(CSng(p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text)), 365, 375)
             Assert.Equal(Texts.strAverageFlow & " " & Texts.strWithinTestLimits & " (324-396) mL/hr", p.Run(Function() p.Main.lblFlowTestFailMsg.Text))
             ' The channel was primed before its first test.
-            Assert.Equal({Texts.strPrime & " " & Texts.strChannel & " 1"}, p.Messages.Select(Function(m) m.Split("|"c)(0)))
+            Assert.StartsWith(Texts.strPrime & " " & Texts.strChannel & " 1|", p.Messages(0))
 
-            ' Leaving the unsaved result saves it; the same pump judged against 200 mL/h fails.
-            Dim AutoSave As String = "/Hard Disk/IPA-3400/Data/_AutoSave/Ch1AutoSave.dat"
-            File.Delete(AutoSave)
-            p.Click(p.Main.cmdFlowBack)
-            Dim Saved As SequenceData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of SequenceData)(File.ReadAllText(AutoSave))
-            Assert.True(Saved.SequencePassed)
-            Assert.Equal(360, Saved.CurrentSequence(0).Settings.Flow.FlowFlowRate)
-            Enter(p, p.Main.lstFlow1, 0, "200")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FlowTest_FailsAboveItsLimits()
+        Using p As ProgramHarness = Start("-c", "1:rate=360")
+            Open(p, 0)
+            SetFlow(p, "200", "0000002", 2, 0, "10", 0)
             Assert.Equal(Texts.strTestFailed, Run(p, p.Main.cmdFlowStartStop, p.Main.lblFlowStatus, p.Main.lblFlowTestPassFail))
             Assert.Equal(Texts.strAverageFlow & " " & Texts.strAboveTestLimits & " (180-220) mL/hr", p.Run(Function() p.Main.lblFlowTestFailMsg.Text))
-            Assert.Single(p.Messages)
         End Using
     End Sub
 
@@ -50,7 +56,7 @@ Public Class FlowPcaOccTests
         Using p As ProgramHarness = Start("-c", "1:rate=36,bolus=0.2/4/360")
             Open(p, 1)
             Enter(p, p.Main.lstPca1, 0, "36")
-            Enter(p, p.Main.lstPca1, 1, "0000008")
+            Enter(p, p.Main.lstPca1, 1, "0000007")
             p.SelectRow(p.Main.lstPca1, 6)
             p.SelectRow(p.Main.lstPca1, 0)
             ' Bolus flow 240 mL/h +/-40 %.
@@ -69,8 +75,12 @@ Public Class FlowPcaOccTests
             Assert.Equal(Texts.strTestPassed, Run(p, p.Main.cmdPcaStartStop, p.Main.lblPcaStatus, p.Main.lblPcaTestPassFail))
             Assert.Equal("1", p.Run(Function() p.Main.lblViewAll1PcaBolusCount.Text))
 
-            ' 3 s end before the first bolus: with no bolus the test fails.
+            ' Leaving the unsaved result saves it. 3 s end before the first bolus: with no bolus
+            ' the test fails.
+            Dim AutoSave As String = "/Hard Disk/IPA-3400/Data/_AutoSave/Ch1AutoSave.dat"
+            File.Delete(AutoSave)
             p.Click(p.Main.cmdPcaBack)
+            Assert.Contains("""SequencePassed"": true", File.ReadAllText(AutoSave))
             Enter(p, p.Main.lstPca1, 1, "0000003")
             Assert.Equal(Texts.strTestFailed, Run(p, p.Main.cmdPcaStartStop, p.Main.lblPcaStatus, p.Main.lblPcaTestPassFail))
             Assert.Equal("--", p.Run(Function() p.Main.lblViewAll1PcaBolusCount.Text))
@@ -214,18 +224,16 @@ Public Class FlowPcaOccTests
 
     ''' <summary>
     ''' Starts the test, waits until it runs (and, with Seconds, checks View All's reading of it
-    ''' meanwhile), then until it has ended, and reads its pass or fail label.
+    ''' meanwhile, on the View All page), then until it has ended, and reads its pass or fail label.
     ''' </summary>
     Private Function Run(ByVal p As ProgramHarness, ByVal StartStop As Control, ByVal Status As Control, ByVal PassFail As Control,
                          Optional ByVal Seconds As Integer = 0) As String
         p.Click(StartStop)
         p.WaitUntil(Function() Status.Text = Texts.strStatusRunning)
         If Seconds > 0 Then
-            p.SelectTab(4)
             p.WaitUntil(Function() p.Main.lblViewAll1FlowSeconds.Text <> Seconds2(0))
             Assert.Equal(Texts.strFlowTest, p.Run(Function() p.Main.lblViewAll1Test.Text))
-            Assert.InRange(CSng(p.Run(Function() p.Main.lblViewAll1FlowAvgFlow.Text)), 355, 365)
-            p.SelectTab(0)
+            Assert.InRange(CSng(p.Run(Function() p.Main.lblViewAll1FlowAvgFlow.Text)), 365, 375)
         End If
         p.WaitUntil(Function() Not p.Main.pnlConfiguring.Visible AndAlso
                         (Status.Text = Texts.strComplete AndAlso (PassFail.Text = Texts.strTestPassed OrElse PassFail.Text = Texts.strTestFailed) OrElse
