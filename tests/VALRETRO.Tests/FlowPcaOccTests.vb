@@ -80,7 +80,8 @@ Public Class FlowPcaOccTests
             Dim AutoSave As String = "/Hard Disk/IPA-3400/Data/_AutoSave/Ch1AutoSave.dat"
             File.Delete(AutoSave)
             p.Click(p.Main.cmdPcaBack)
-            Assert.Contains("""SequencePassed"": true", File.ReadAllText(AutoSave))
+            ' The result is saved by a thread of its own.
+            p.WaitUntil(Function() File.Exists(AutoSave) AndAlso File.ReadAllText(AutoSave).Contains("""SequencePassed"": true"))
             Enter(p, p.Main.lstPca1, 1, "0000003")
             Assert.Equal(Texts.strTestFailed, Run(p, p.Main.cmdPcaStartStop, p.Main.lblPcaStatus, p.Main.lblPcaTestPassFail))
             Assert.Equal("--", p.Run(Function() p.Main.lblViewAll1PcaBolusCount.Text))

@@ -114,6 +114,7 @@ Public Class TemplatesSequencesTests
             File.Delete(AutoSave)
             p.Click(p.Main.cmdAsResultsNextDut)
             p.WaitUntil(Function() p.Main.pnlDutInfo.Visible)
+            p.WaitUntil(Function() File.Exists(AutoSave) AndAlso File.ReadAllText(AutoSave).TrimEnd().EndsWith("}"))
             Dim Saved As SequenceData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of SequenceData)(File.ReadAllText(AutoSave))
             Assert.Equal({True, False}, Saved.CurrentSequence.Select(Function(s) s.StepPassed).ToArray())
             Assert.False(Saved.SequencePassed)
