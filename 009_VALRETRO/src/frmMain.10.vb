@@ -273,7 +273,7 @@ ReWrite:
             ' and run together with it once the CR and LF are stripped below.
             Do Until InStr(Response, Chr(13)) <> 0
 
-                If ComPorts(ChannelIndex).BytesToRead > 0 Then Response = Response & ComPorts(ChannelIndex).ReadExisting()
+                Response = Response & ComPorts(ChannelIndex).ReadExisting()
 
                 If (Environment.TickCount And &H7FFFFFFF) - StartTicks > CommTimeout Then
 
