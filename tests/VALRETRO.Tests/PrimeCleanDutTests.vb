@@ -90,22 +90,9 @@ Public Class PrimeCleanDutTests
     ''' <summary>Types the next entry on the keypad and presses Enter.</summary>
     Private Sub Answer(ByVal Dialog As Form)
         For Each Key As Char In Entries.Dequeue()
-            Tap(CType(Dialog.Controls.Find("kbKeypad55x45", True)(0), EvreRex.Keyboard.KeyboardControl), Key)
+            ProgramHarness.Tap(CType(Dialog.Controls.Find("kbKeypad55x45", True)(0), EvreRex.Keyboard.KeyboardControl), Key)
         Next
-        Tap(CType(Dialog.Controls.Find("kbCommandKeys", True)(0), EvreRex.Keyboard.KeyboardControl), "Enter")
-    End Sub
-
-    ''' <summary>Taps the key of the keypad's layout that gives Value.</summary>
-    Private Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
-        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-        For Each Key As Object In CType(Pad.GetType().GetField("keys", Flags).GetValue(Pad), IEnumerable)
-            If CStr(Key.GetType().GetField("Value", Flags).GetValue(Key)) = Value Then
-                Dim Bounds As Rectangle = CType(Key.GetType().GetField("Bounds", Flags).GetValue(Key), Rectangle)
-                ProgramHarness.Press(Pad, New Point(Bounds.X + Bounds.Width \ 2, Bounds.Y + Bounds.Height \ 2))
-                Exit Sub
-            End If
-        Next
-        Throw New ArgumentException("no key " & Value)
+        ProgramHarness.Tap(CType(Dialog.Controls.Find("kbCommandKeys", True)(0), EvreRex.Keyboard.KeyboardControl), "Enter")
     End Sub
 
 End Class

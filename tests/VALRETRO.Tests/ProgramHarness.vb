@@ -1,3 +1,4 @@
+Imports System.Collections
 Imports System.Collections.Concurrent
 Imports System.Reflection
 Imports System.Threading
@@ -132,6 +133,19 @@ Public NotInheritable Class ProgramHarness
     Public Shared Sub Press(ByVal Target As Control, ByVal Where As Point)
         CallProtected(Target, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Where.X, Where.Y, 0))
         CallProtected(Target, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, Where.X, Where.Y, 0))
+    End Sub
+
+    ''' <summary>Taps the key of an on-screen keyboard that types Value (on the UI thread).</summary>
+    Public Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
+        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each Key As Object In CType(Pad.GetType().GetField("keys", Flags).GetValue(Pad), IEnumerable)
+            If CStr(Key.GetType().GetField("Value", Flags).GetValue(Key)) = Value Then
+                Dim Bounds As Rectangle = CType(Key.GetType().GetField("Bounds", Flags).GetValue(Key), Rectangle)
+                ProgramHarness.Press(Pad, New Point(Bounds.X + Bounds.Width \ 2, Bounds.Y + Bounds.Height \ 2))
+                Exit Sub
+            End If
+        Next
+        Throw New ArgumentException("no key " & Value)
     End Sub
 
     ''' <summary>Closes the program, its serial lines and the stand-in; throws what the program threw.</summary>

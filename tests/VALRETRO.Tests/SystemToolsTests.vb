@@ -166,22 +166,9 @@ Public Class SystemToolsTests
         If Entries.Count = 0 Then Exit Sub
         Dim Pad As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find("kbNumpad", True)(0), EvreRex.Keyboard.KeyboardControl)
         For Each Key As Char In Entries.Dequeue()
-            Tap(Pad, Key)
+            ProgramHarness.Tap(Pad, Key)
         Next
-        Tap(Pad, "Enter")
-    End Sub
-
-    ''' <summary>Taps the key of the keypad's layout that gives Value.</summary>
-    Private Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
-        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-        For Each Key As Object In CType(Pad.GetType().GetField("keys", Flags).GetValue(Pad), IEnumerable)
-            If CStr(Key.GetType().GetField("Value", Flags).GetValue(Key)) = Value Then
-                Dim Bounds As Rectangle = CType(Key.GetType().GetField("Bounds", Flags).GetValue(Key), Rectangle)
-                ProgramHarness.Press(Pad, New Point(Bounds.X + Bounds.Width \ 2, Bounds.Y + Bounds.Height \ 2))
-                Exit Sub
-            End If
-        Next
-        Throw New ArgumentException("no key " & Value)
+        ProgramHarness.Tap(Pad, "Enter")
     End Sub
 
 End Class

@@ -164,14 +164,14 @@ Public Class TemplatesSequencesTests
         If LoadSave Is Nothing Then
             Dim Keys As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find(If(TypeOf Dialog Is frmKeypad_55x45_v2, "kbCommandKeys", "kbNumpad"), True)(0), EvreRex.Keyboard.KeyboardControl)
             If Entries.Count = 0 Then
-                Tap(Keys, "Enter")
+                ProgramHarness.Tap(Keys, "Enter")
                 Exit Sub
             End If
             Dim Pad As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find(If(TypeOf Dialog Is frmKeypad_55x45_v2, "kbKeypad55x45", "kbNumpad"), True)(0), EvreRex.Keyboard.KeyboardControl)
-            Tap(Keys, "PageUp")
+            ProgramHarness.Tap(Keys, "PageUp")
             For Each Key As Char In Entries.Dequeue()
                 Threading.Thread.Sleep(40)
-                Tap(Pad, Key)
+                ProgramHarness.Tap(Pad, Key)
             Next
         ElseIf Application.OpenForms.OfType(Of frmKeypad_55x45_v2)().Any(Function(f) f.Visible) Then
         ElseIf LoadSave.SaveMode AndAlso LoadSave.txtFileName.Text = "" Then
@@ -187,19 +187,6 @@ Public Class TemplatesSequencesTests
             End If
             ProgramHarness.Press(LoadSave.cmdOk, New Point(LoadSave.cmdOk.Width \ 2, LoadSave.cmdOk.Height \ 2))
         End If
-    End Sub
-
-    ''' <summary>Taps the key of the keypad's layout that gives Value.</summary>
-    Private Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
-        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-        For Each Key As Object In CType(Pad.GetType().GetField("keys", Flags).GetValue(Pad), IEnumerable)
-            If CStr(Key.GetType().GetField("Value", Flags).GetValue(Key)) = Value Then
-                Dim Bounds As Rectangle = CType(Key.GetType().GetField("Bounds", Flags).GetValue(Key), Rectangle)
-                ProgramHarness.Press(Pad, New Point(Bounds.X + Bounds.Width \ 2, Bounds.Y + Bounds.Height \ 2))
-                Exit Sub
-            End If
-        Next
-        Throw New ArgumentException("no key " & Value)
     End Sub
 
 End Class
