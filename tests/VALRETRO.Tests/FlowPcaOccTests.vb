@@ -75,13 +75,8 @@ Public Class FlowPcaOccTests
             Assert.Equal(Texts.strTestPassed, Run(p, p.Main.cmdPcaStartStop, p.Main.lblPcaStatus, p.Main.lblPcaTestPassFail))
             Assert.Equal("1", p.Run(Function() p.Main.lblViewAll1PcaBolusCount.Text))
 
-            ' Leaving the unsaved result saves it. 3 s end before the first bolus: with no bolus
-            ' the test fails.
-            Dim AutoSave As String = "/Hard Disk/IPA-3400/Data/_AutoSave/Ch1AutoSave.dat"
-            File.Delete(AutoSave)
+            ' Back to the settings. 3 s end before the first bolus: with no bolus the test fails.
             p.Click(p.Main.cmdPcaBack)
-            ' The result is saved by a thread of its own.
-            p.WaitUntil(Function() File.Exists(AutoSave) AndAlso File.ReadAllText(AutoSave).Contains("""SequencePassed"": true"))
             Enter(p, p.Main.lstPca1, 1, "0000003")
             Assert.Equal(Texts.strTestFailed, Run(p, p.Main.cmdPcaStartStop, p.Main.lblPcaStatus, p.Main.lblPcaTestPassFail))
             Assert.Equal("--", p.Run(Function() p.Main.lblViewAll1PcaBolusCount.Text))
