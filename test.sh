@@ -7,10 +7,12 @@ export MONO_IOMAP=all
 stubs/build-natives.sh
 dotnet build VALRETRO.sln -nologo -v q
 # The program's tests reach the module stand-in over pseudo-terminals (stubs/ptyserial) and start
-# the device tools in stubs/devicetools; sound goes to stubs/alsa's null device.
+# the device tools in stubs/devicetools; sound goes to stubs/alsa's null device; Tahoma comes
+# from fonts-wine through stubs/fonts.
 export LD_PRELOAD=$PWD/stubs/ptyserial/libptyserial.so
 export PATH=$PWD/stubs/devicetools:$PATH
 export ALSA_CONFIG_PATH=$PWD/stubs/alsa/asound.conf
+export FONTCONFIG_FILE=$PWD/stubs/fonts/fonts.conf
 # The native stand-ins that VALRETRO.exe.config maps lie beside the program in the test output.
 export LD_LIBRARY_PATH=$PWD/tests/VALRETRO.Tests/bin/Debug/net48${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}
 log=$(mktemp)
