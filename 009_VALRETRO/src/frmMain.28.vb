@@ -303,8 +303,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The designer leaves the panels spread over its canvas; on the 800x480 screen each full
     ''' panel covers the tab pages' area above the tab bar (the update and sequence editor panels
-    ''' the whole screen), and the please-wait panel sits in its middle. The form fills the
-    ''' screen.
+    ''' the whole screen), the please-wait panel sits in its middle, and each sub-panel lies whole
+    ''' inside its parent beside the controls the same state shows. The form fills the screen.
     ''' </summary>
     Private Sub PlacePanels()
         StartPosition = FormStartPosition.Manual
@@ -317,6 +317,36 @@ Partial Public Class frmMain
         Next
         pnlSysUpdatesFtp.Location = New Point(0, 80)
         pnlConfiguring.Location = New Point((800 - pnlConfiguring.Width) \ 2, (420 - pnlConfiguring.Height) \ 2)
+        ' A test's data, result and graph panels lie under its header, as the code places the PCA
+        ' result; the sequence editor's step panel likewise, its instructions where its settings
+        ' list is; the pop-ups are centred on the lists they cover.
+        For Each Panel As Control In New Control() {pnlFlowData, pnlFlowDone, pnlFlowGraph, pnlPcaData, pnlPcaGraph,
+                pnlOccData, pnlOccDone, pnlOccGraph, pnlAsEditEdit}
+            Panel.Location = New Point(0, 80)
+        Next
+        pnlAsEditEditInstr.Location = New Point(pnlAsEditSettings1.Left, pnlAsEditSettings1.Top)
+        pnlAsEditAdd.Location = New Point(pnlAsEdit1.Left + (pnlAsEdit1.Width - pnlAsEditAdd.Width) \ 2, pnlAsEdit1.Top + (pnlAsEdit1.Height - pnlAsEditAdd.Height) \ 2)
+        ' The add-step choices on the right and the running flow's units end at their box's edge.
+        optAsAddBefore.Left = pnlAsEditAdd.Width - optAsAddBefore.Width
+        optAsAddAfter.Left = optAsAddBefore.Left
+        For Each Unit As Control In New Control() {TLabel11, TLabel14, TLabel20, TLabel21}
+            Unit.Width = TPanelVista1.Width - Unit.Left
+        Next
+        pnlAsListPrintSelect.Location = New Point((pnlAsList1.Width - pnlAsListPrintSelect.Width) \ 2, (pnlAsList1.Height - pnlAsListPrintSelect.Height) \ 2)
+        pnlAsResultsPrintSelect.Location = New Point((pnlAsResults1.Width - pnlAsResultsPrintSelect.Width) \ 2, (pnlAsResults1.Height - pnlAsResultsPrintSelect.Height) \ 2)
+        ' Each View All quadrant shows one test's readings under its name and test labels, and
+        ' only while that test runs on its channel.
+        For Each Panel As Control In New Control() {pnlViewAll1Flow, pnlViewAll1Pca, pnlViewAll1Occ, pnlViewAll1Cleaning,
+                pnlViewAll2Flow, pnlViewAll2Pca, pnlViewAll2Occ, pnlViewAll2Cleaning, pnlViewAll3Flow, pnlViewAll3Pca,
+                pnlViewAll3Occ, pnlViewAll3Cleaning, pnlViewAll4Flow, pnlViewAll4Pca, pnlViewAll4Occ, pnlViewAll4Cleaning}
+            Panel.Location = New Point(0, Panel.Parent.Height - Panel.Height)
+            Panel.Visible = False
+        Next
+        ' Nothing shows the flow test's instruction panel; the editor's panels show when a step is
+        ' added or edited.
+        pnlFlowInstr.Visible = False
+        pnlAsEditEdit.Visible = False
+        pnlAsEditAdd.Visible = False
     End Sub
 
 #End Region

@@ -36,6 +36,8 @@ Public Class FlowPcaOccTests
             Assert.Equal(Texts.strAverageFlow & " " & Texts.strWithinTestLimits & " (324-396) mL/hr", p.Run(Function() p.Main.lblFlowTestFailMsg.Text))
             ' The channel was primed before its first test.
             Assert.StartsWith(Texts.strPrime & " " & Texts.strChannel & " 1|", p.Messages(0))
+            p.SelectTab(4)
+            Assert.True(p.OnScreen(p.Main.pnlViewAll1Flow))
 
         End Using
     End Sub
@@ -169,6 +171,7 @@ Public Class FlowPcaOccTests
     Private Sub Open(ByVal p As ProgramHarness, ByVal Row As Integer)
         p.SelectRow(p.Main.lstCmd1, Row)
         p.WaitUntil(Function() {p.Main.pnlFlowTest, p.Main.pnlPcaTest, p.Main.pnlOccTest}(Row).Visible)
+        Assert.True(p.OnScreen({p.Main.lstFlow1, p.Main.lstPca1, p.Main.lstOcc1}(Row)))
     End Sub
 
     ''' <summary>
@@ -245,6 +248,7 @@ Public Class FlowPcaOccTests
     Private Function Occlusion(ByVal p As ProgramHarness) As String
         p.Click(p.Main.cmdOccStartStop)
         p.WaitUntil(Function() p.Main.lblOccStatus.Text = Texts.strStatusRunning AndAlso p.Main.lblOccPress.Text = Pressure(15) AndAlso p.Main.cmdOccAlarm.Enabled)
+        Assert.True(p.OnScreen(p.Main.cmdOccAlarm))
         p.Click(p.Main.cmdOccAlarm)
         p.WaitUntil(Function() p.Main.lblOccStatus.Text = Texts.strComplete AndAlso
                         (p.Main.lblOccTestPassFail.Text = Texts.strTestPassed OrElse p.Main.lblOccTestPassFail.Text = Texts.strTestFailed), 20)

@@ -24,7 +24,7 @@ Public Class GraphTests
             ' The graph is shown once the test is over: it is drawn from the readings kept.
             p.WaitUntil(Function() Ch.CurrentSequence(0).StepComplete, 20)
             p.Click(p.Main.cmdFlowGraph)
-            Assert.True(p.Run(Function() p.Main.pnlFlowGraph.Visible))
+            Assert.True(p.OnScreen(p.Main.chtFlow))
             Assert.Equal(Texts.strHideGraph, p.Run(Function() p.Main.cmdFlowGraph.Text))
 
             Dim Chart As LineChart = p.Main.chtFlow
@@ -71,7 +71,7 @@ Public Class GraphTests
                                                      End With
                                                  End Sub)
             p.Click(p.Main.cmdPcaGraph)
-            Assert.True(p.Run(Function() p.Main.pnlPcaGraph.Visible))
+            Assert.True(p.OnScreen(p.Main.chtPca))
             p.WaitUntil(Function() Ch.CurrentSequence(0).StepComplete, 20)
 
             Dim Chart As LineChart = p.Main.chtPca
@@ -94,7 +94,7 @@ Public Class GraphTests
                                 End With
                             End Sub)
             p.Click(p.Main.cmdOccGraph)
-            Assert.True(p.Run(Function() p.Main.pnlOccGraph.Visible))
+            Assert.True(p.OnScreen(p.Main.chtOcc))
             p.WaitUntil(Function() p.Main.Channels(0).DataBucket.Count >= 4)
 
             ' Read in one go on the program's thread, between two readings.

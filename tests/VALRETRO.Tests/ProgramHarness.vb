@@ -129,6 +129,27 @@ Public NotInheritable Class ProgramHarness
         Run(Sub() CallProtected(Target, "OnClick", EventArgs.Empty))
     End Sub
 
+    ''' <summary>
+    ''' Whether a tap can reach the whole of a control: it is shown, lies whole inside each of its
+    ''' parents up to the 800x480 form, and no shown control above it at any level covers it.
+    ''' </summary>
+    Public Function OnScreen(ByVal Target As Control) As Boolean
+        Return Run(Function()
+                       Dim Bounds As Rectangle = Target.Bounds
+                       Dim Child As Control = Target
+                       Do While Child IsNot Main
+                           Dim Parent As Control = Child.Parent
+                           If Not Child.Visible OrElse Not Parent.ClientRectangle.Contains(Bounds) Then Return False
+                           For Above As Integer = 0 To Parent.Controls.GetChildIndex(Child) - 1
+                               If Parent.Controls(Above).Visible AndAlso Parent.Controls(Above).Bounds.IntersectsWith(Bounds) Then Return False
+                           Next
+                           Bounds.Offset(Parent.Location)
+                           Child = Parent
+                       Loop
+                       Return Main.Bounds = New Rectangle(0, 0, 800, 480)
+                   End Function)
+    End Function
+
     ''' <summary>Presses and releases the mouse at a point of a control (on the UI thread).</summary>
     Public Shared Sub Press(ByVal Target As Control, ByVal Where As Point)
         CallProtected(Target, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Where.X, Where.Y, 0))

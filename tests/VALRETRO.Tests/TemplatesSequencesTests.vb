@@ -48,6 +48,7 @@ Public Class TemplatesSequencesTests
             p.Click(p.Main.cmdFlowStartStop)
             p.WaitUntil(Function() p.Main.cmdFlowSaveData.Visible, 20)
             Dim AvgFlow As String = p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text)
+            Assert.True(p.OnScreen(p.Main.cmdFlowSaveData))
             FileName = "res17"
             p.Click(p.Main.cmdFlowSaveData)
             Dim Saved As SequenceData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of SequenceData)(File.ReadAllText(Disk & "/Data/res17.dat"))
@@ -76,8 +77,10 @@ Public Class TemplatesSequencesTests
             p.Click(p.Main.cmdAsEditAddStep)
             p.Click(p.Main.cmdAsEditEditDone)
             p.Click(p.Main.cmdAsEditAddStep)
+            Assert.True(p.OnScreen(p.Main.cmdAsEditAddOk))
             p.Click(p.Main.cmdAsEditAddOk)
             Check(p, p.Main.optAsEditEditFlowStep)
+            Assert.True(p.OnScreen(p.Main.lstAsEditSettings1))
             Enter(p, p.Main.lstAsEditSettings1, 0, "360")
             Enter(p, p.Main.lstAsEditSettings1, 2, "0000002")
             Type(p, p.Main.cmdAsEditEditTitle, "rate")
