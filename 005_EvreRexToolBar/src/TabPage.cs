@@ -475,12 +475,14 @@ namespace EvreRex.ToolBar
         #region ForeColor
 
         /// <summary>
-        /// Kept for older callers; it is the same storage as TitleColor.
+        /// Kept for older callers: setting it sets TitleColor. Reading it gives the page's own
+        /// colour, not the title's: controls on the page that set no ForeColor read it, and draw
+        /// in their default colour as on the device.
         /// </summary>
         [Obsolete("This property is obsolete. Use TitleColor instead.")]
         public override Color ForeColor
         {
-            get { return m_pTool.ForeColor; }
+            get { return base.ForeColor; }
             set { m_pTool.ForeColor = value; }
         }
 
@@ -494,7 +496,7 @@ namespace EvreRex.ToolBar
         /// <seealso cref="ResetForeColor"/>
         protected virtual bool ShouldSerializeForeColor()
         {
-            return this.ForeColor != DEFAULT_TITLE_COLOR;
+            return this.TitleColor != DEFAULT_TITLE_COLOR;
         }
         #region TitleColor
 

@@ -30,6 +30,7 @@ Public Class FlowPcaOccTests
             Assert.Equal(Texts.strTestPassed, Run(p, p.Main.cmdFlowStartStop, p.Main.lblFlowStatus, p.Main.lblFlowTestPassFail))
             ' View All shows the test and its readings.
             Assert.Equal(Texts.strFlowTest, p.Run(Function() p.Main.lblViewAll1Test.Text))
+            Assert.Equal(Control.DefaultForeColor, p.Run(Function() p.Main.lblViewAll1Test.ForeColor))
             Assert.InRange(CSng(p.Run(Function() p.Main.lblViewAll1FlowAvgFlow.Text)), 365, 375)
             Assert.Equal("00h:00m:03s", p.Run(Function() p.Main.lblFlowDoneSeconds.Text))
             Assert.InRange(CSng(p.Run(Function() p.Main.lblFlowDoneAvgFlow.Text)), 365, 375)

@@ -111,6 +111,7 @@ Public Class UpdatesTransferNetworkTests
             ' An octet above 255 is refused and the gateway kept.
             p.Click(p.Main.lblNetInfoDefaultGateway)
             Assert.Equal("192.168.10.1", p.Run(Function() p.Main.lblNetInfoDefaultGateway.Text))
+            Assert.Equal(Control.DefaultForeColor, p.Run(Function() p.Main.lblNetInfoDefaultGateway.ForeColor))
             p.Click(p.Main.cmdNetInfoOk)
 
             Assert.Equal({"", Texts.strSetIpConfiguration}, p.Messages.Select(Function(m) m.Split("|"c)(0)))
