@@ -14,6 +14,7 @@ namespace EvreRex.TransparentControls.Tests
             option.Size = new Size(160, 30);
             option.Text = "   " + name;
             option.IconPosition = new Point(2, 5);
+            option.TextAlignment = Alignment.MiddleRight;
             option.CheckStateChanged += delegate { events.Add(name + "=" + option.Checked); };
             return option;
         }
