@@ -116,7 +116,7 @@ Partial Class frmColorPicker
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(798, 455)
+        Me.ClientSize = New System.Drawing.Size(800, 480)
         Me.Controls.Add(Me.TLabel4)
         Me.Controls.Add(Me.txtR)
         Me.Controls.Add(Me.txtG)
@@ -125,8 +125,10 @@ Partial Class frmColorPicker
         Me.Controls.Add(Me.TLabel2)
         Me.Controls.Add(Me.TLabel1)
         Me.Controls.Add(Me.TVistaButton1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Menu = Me.mainMenu1
         Me.Name = "frmColorPicker"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Form1"
         Me.ResumeLayout(False)
 

@@ -162,10 +162,11 @@ Partial Class frmDateTime
         Me.Controls.Add(Me.cboDay)
         Me.Controls.Add(Me.cboMonth)
         Me.Controls.Add(Me.lblTitle)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDateTime"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmDateTimePicker"
         CType(Me.cboMonth, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.cboDay, System.ComponentModel.ISupportInitialize).EndInit()

@@ -226,6 +226,7 @@ Partial Class frmDuration_v3
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDuration_v3"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmDuration_v3"
         Me.pnlDuration.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -102,6 +102,7 @@ Partial Class frmKeypad_55x45_v2
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmKeypad_55x45_v2"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmKeypad_55x45_v2"
         Me.ResumeLayout(False)
 

@@ -318,6 +318,7 @@ Partial Class frmLoadSave_v3
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmLoadSave_v3"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmLoadSave_v3"
         Me.ResumeLayout(False)
 

@@ -67,6 +67,7 @@ Partial Class frmNumpad_75x75
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmNumpad_75x75"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmNumpad_75x75"
         Me.ResumeLayout(False)
 

@@ -56,11 +56,13 @@ Partial Class frmSoundPicker
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(798, 455)
+        Me.ClientSize = New System.Drawing.Size(800, 480)
         Me.Controls.Add(Me.TLabel1)
         Me.Controls.Add(Me.lstSounds)
         Me.Controls.Add(Me.TVistaButton1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmSoundPicker"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmSoundPicker"
         Me.ResumeLayout(False)
 

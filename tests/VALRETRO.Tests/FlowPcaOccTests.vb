@@ -261,6 +261,7 @@ Public Class FlowPcaOccTests
     ''' selects, and presses Enter (Cancel with none).
     ''' </summary>
     Private Sub Answer(ByVal Dialog As Form)
+        Assert.Equal(New Rectangle(0, 0, 800, 480), Dialog.Bounds)
         Dim Pad As EvreRex.Keyboard.KeyboardControl = CType(Dialog.Controls.Find("kbNumpad", True)(0), EvreRex.Keyboard.KeyboardControl)
         If Entries.Count = 0 Then
             ProgramHarness.Tap(Pad, "Escape")

@@ -89,6 +89,7 @@ Public Class PrimeCleanDutTests
 
     ''' <summary>Types the next entry on the keypad and presses Enter.</summary>
     Private Sub Answer(ByVal Dialog As Form)
+        Assert.Equal(New Rectangle(0, 0, 800, 480), Dialog.Bounds)
         For Each Key As Char In Entries.Dequeue()
             ProgramHarness.Tap(CType(Dialog.Controls.Find("kbKeypad55x45", True)(0), EvreRex.Keyboard.KeyboardControl), Key)
         Next

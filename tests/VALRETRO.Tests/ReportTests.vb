@@ -83,6 +83,7 @@ Public Class ReportTests
     Private Sub Answer(ByVal Dialog As Form)
         If VALRETRO.My.MyProject.Forms.frmMain.tmrDebounce.Enabled Then Exit Sub
         Dim LoadSave As frmLoadSave_v3 = CType(Dialog, frmLoadSave_v3)
+        Assert.Equal(New Rectangle(0, 0, 800, 480), LoadSave.Bounds)
         If LoadSave.SaveMode Then
             LoadSave.txtFileName.Text = FileName
             LoadSave.FullFilename = FileName

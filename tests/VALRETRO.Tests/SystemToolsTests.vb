@@ -156,6 +156,7 @@ Public Class SystemToolsTests
     Private Sub Answer(ByVal Dialog As Form)
         Dim Clock As frmDateTime = TryCast(Dialog, frmDateTime)
         If Clock IsNot Nothing Then
+            Assert.Equal(New Rectangle(0, 0, 800, 480), Clock.Bounds)
             Clock.cboYear.SelectedIndex = 30
             Clock.cboMonth.SelectedIndex = 6
             Clock.cboDay.SelectedIndex = 3
