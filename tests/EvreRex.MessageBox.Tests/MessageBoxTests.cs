@@ -40,9 +40,11 @@ namespace EvreRex.MessageBox.Tests
                     string text = null, title = null;
                     string[] buttons = null;
                     Size size = Size.Empty;
+                    Rectangle covered = Rectangle.Empty;
                     Color body = Color.Empty, later = Color.Empty;
                     UI.ShowAndClick(() => { box.ShowDialog(parent); return 0; }, 1, panel =>
                     {
+                        covered = panel.Parent.Bounds;
                         text = panel.Text;
                         title = panel.GetTitle();
                         buttons = UI.Buttons(panel);
@@ -59,6 +61,7 @@ namespace EvreRex.MessageBox.Tests
                     Assert.Equal("Prime channel 1", title);
                     Assert.Equal(new[] { "Done", "Later" }, buttons);
                     Assert.Equal(new Size(600, 300), size);
+                    Assert.Equal(Screen.PrimaryScreen.Bounds, covered);
                     Assert.True(UI.Near(Color.SteelBlue, body), body.ToString());
                     Assert.True(UI.Near(Color.LightSteelBlue, later), later.ToString());
                 }

@@ -1070,6 +1070,9 @@ namespace EvreRex.MessageBox
 	/// </summary>
 	public virtual new void ShowDialog()
 	{	
+	    // Mono maximizes no window without a window manager: a maximized box is laid on the whole
+	    // screen before its window is made, so that the capture and the panel's centring see all of it.
+	    if (this.WindowState == FormWindowState.Maximized) { this.StartPosition = FormStartPosition.Manual; this.Bounds = Screen.PrimaryScreen.Bounds; }
 	    Bitmap backGround;
 	    using (Graphics screen = Graphics.FromHwnd(this.Handle)) backGround = ScreenCapture.CaptureScreenBitmap(screen, this.ClientRectangle);
 		  panel.SetCachedBackground(backGround);						

@@ -70,7 +70,9 @@ namespace EvreRex.MessageBox
 
         public MessageBoxPanel()
         {
-            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint | ControlStyles.OptimizedDoubleBuffer, true);
+            // Not double-buffered: under Mono, drawing the screen-sized 24-bit snapshot into the back
+            // buffer leaves the whole panel black.
+            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint, true);
             // An own font, so MessageBoxModal.Font may dispose it without touching the form's.
             Font = new Font(FontFamily.GenericSansSerif, 10f, FontStyle.Regular);
             autoCloseTimer.Tick += (sender, e) => Confirm(selectedIndex);
