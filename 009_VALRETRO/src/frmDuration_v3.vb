@@ -82,7 +82,7 @@ Public Class frmDuration_v3
         txtMinutes.InputType = RoundTextBox.InputType.NumericOnly
         txtSeconds.InputType = RoundTextBox.InputType.NumericOnly
 
-        txtHours.Focus()
+        txtHours.Select()
     End Sub
 #End Region
 
