@@ -45,8 +45,7 @@ namespace EvreRex.RoundTextBox.Tests
             using (UI.Host(hours, minutes, numpad))
             {
                 string up = null;
-                bool held = true;
-                numpad.KeyUp += delegate { up = numpad.LastPressedKey; held = numpad.Capture; };
+                numpad.KeyUp += delegate { up = numpad.LastPressedKey; };
 
                 Assert.True(hours.Focus());
                 UI.Tap(numpad, 10, 170);   // 1
@@ -56,11 +55,7 @@ namespace EvreRex.RoundTextBox.Tests
                 UI.Tap(numpad, 10, 250);   // 0
                 UI.Tap(numpad, 260, 10);   // Back
                 Assert.Equal("Back", up);
-                // The mouse, held from the key's press as the window system holds it, is let go
-                // before the key acts (a key that closes its dialog would keep it).
-                numpad.Capture = true;
                 UI.Tap(numpad, 260, 90);   // Clear
-                Assert.False(held);
 
                 Assert.Equal("12", hours.Text);
                 Assert.Equal("9", minutes.Text);

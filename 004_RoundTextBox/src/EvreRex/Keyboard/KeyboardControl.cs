@@ -145,9 +145,6 @@ namespace EvreRex.Keyboard
             RedrawForeground();
             if (key != null && key.Bounds.Contains(e.Location))
             {
-                // The mouse is let go first: a key that closes the dialog would otherwise keep it,
-                // and the next tap on the form beneath would be lost.
-                Capture = false;
                 Press(key);
             }
         }
