@@ -289,6 +289,10 @@ Public Class frmLoadSave_v3
 
 
         nfilename = frmMain.ShowKeyboard(CurrentLanguage.strEnterAFilename, fname(0), False)
+        ' The keyboard opened inside this tap's mouse-down, and under Mono the box takes the mouse
+        ' when that mouse-down ends, after the keyboard has closed, and holds it to the next tap;
+        ' it is let go once the mouse-down is over, so the next tap reaches the control it hits.
+        BeginInvoke(Sub() txtFileName.Capture = False)
 
 
         If nfilename <> "" Then

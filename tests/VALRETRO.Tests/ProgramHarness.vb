@@ -156,6 +156,25 @@ Public NotInheritable Class ProgramHarness
         CallProtected(Target, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, Where.X, Where.Y, 0))
     End Sub
 
+    ''' <summary>
+    ''' Taps the middle of a control through the window system as a finger does (xdotool on the
+    ''' test's screen; on the UI thread, which takes the tap once it is idle again).
+    ''' </summary>
+    Public Shared Sub Touch(ByVal Target As Control)
+        Dim Middle As Point = Target.PointToScreen(New Point(Target.Width \ 2, Target.Height \ 2))
+        XDoTool("mousemove " & Middle.X & " " & Middle.Y & " click 1")
+    End Sub
+
+    Private Shared Sub XDoTool(ByVal Arguments As String)
+        Dim Info As New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False}
+        Info.EnvironmentVariables.Remove("LD_PRELOAD")
+        Using Tool As Process = Process.Start(Info)
+            Tool.WaitForExit()
+        End Using
+        ' The window system has queued the input for the program before its UI thread is idle again.
+        Thread.Sleep(100)
+    End Sub
+
     ''' <summary>Taps the key of an on-screen keyboard that types Value (on the UI thread).</summary>
     Public Shared Sub Tap(ByVal Pad As EvreRex.Keyboard.KeyboardControl, ByVal Value As String)
         Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic

@@ -16,6 +16,8 @@ Public Class TemplatesSequencesTests
     Private ReadOnly Entries As New Queue(Of String)
     ''' <summary>The file the next load/save dialog picks (load) or is given (save, typed without its type).</summary>
     Private FileName As String
+    ''' <summary>The taps given to the load/save dialog's OK.</summary>
+    Private OkTaps As Integer
 
     <Fact>
     Public Sub SaveSetup_WritesTheTemplate_LoadTestTemplateReadsItIntoAnotherChannel()
@@ -26,6 +28,8 @@ Public Class TemplatesSequencesTests
             FileName = "tpl17"
             p.Click(p.Main.cmdFlowSaveTest)
             p.WaitUntil(Function() File.Exists(Disk & "/Configuration/tpl17.tst"))
+            ' One tap on OK saves, right after the keypad that took the name has closed.
+            Assert.Equal(1, OkTaps)
             Assert.Equal("tpl17", p.Run(Function() p.Main.Channels(0).FlowTestTemplateFilename))
 
             p.SelectTab(1)
@@ -156,8 +160,9 @@ Public Class TemplatesSequencesTests
 
     ''' <summary>
     ''' Answers the dialog on top, one step each time the program is idle once the tap debounce
-    ''' has passed: the load/save dialog gets FileName (typed through its keypad when saving,
-    ''' picked in its list when loading) and OK; the keypad, numpad and duration dialogs get the
+    ''' has passed: the load/save dialog gets FileName (its name box tapped and the name typed on
+    ''' the keypad that opens when saving, picked in its list when loading) and a tap on OK, both
+    ''' taps through the window system; the keypad, numpad and duration dialogs get the
     ''' next entry (cleared, typed key by key as a finger does: Mono's SoundPlayer crashes when one
     ''' sound is started again while it plays) and then Enter.
     ''' </summary>
@@ -178,17 +183,16 @@ Public Class TemplatesSequencesTests
             Next
         ElseIf Application.OpenForms.OfType(Of frmKeypad_55x45_v2)().Any(Function(f) f.Visible) Then
         ElseIf LoadSave.SaveMode AndAlso LoadSave.txtFileName.Text = "" Then
-            ' A tap on the list first, as the name box may still hold the focus from the last save.
             If Entries.Count = 0 Then Entries.Enqueue(FileName)
-            LoadSave.ListView1.Focus()
-            LoadSave.txtFileName.Focus()
+            ProgramHarness.Touch(LoadSave.txtFileName)
         Else
             If Not LoadSave.SaveMode Then
                 Dim Item As ListViewItem = LoadSave.ListView1.FindItemWithText(FileName)
                 Item.Focused = True
                 Item.Selected = True
             End If
-            ProgramHarness.Press(LoadSave.cmdOk, New Point(LoadSave.cmdOk.Width \ 2, LoadSave.cmdOk.Height \ 2))
+            OkTaps += 1
+            ProgramHarness.Touch(LoadSave.cmdOk)
         End If
     End Sub
 
