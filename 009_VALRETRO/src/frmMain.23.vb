@@ -187,6 +187,10 @@ Partial Public Class frmMain
     End Sub
     Private Sub ReCreateTouchLIstRows_AsResults(ByVal ChannelIndex As Integer)
         If lstAsResults1.Rows IsNot Nothing Then lstAsResults1.Rows.Clear()
+        AsResultsCompleteItemStyle.Text = CurrentLanguage.strComplete
+        AsResultsIncompleteItemStyle.Text = CurrentLanguage.strIncomplete
+        AsResultsPassedItemStyle.Text = CurrentLanguage.strPassed
+        AsResultsFailedItemStyle.Text = CurrentLanguage.strFailed
 
         Dim TempRow As Row
         For Each TempStep As AutoSequenceStep In Channels(ChannelIndex).CurrentSequence

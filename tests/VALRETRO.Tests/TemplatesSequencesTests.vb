@@ -115,6 +115,9 @@ Public Class TemplatesSequencesTests
             p.Click(p.Main.cmdFlowNextStep)
             p.WaitUntil(Function() p.Main.pnlASResults.Visible)
             Assert.Equal(2, p.Run(Function() p.Main.lstAsResults1.Rows.Count))
+            ' Each row's status item shows the step's verdict in its colour.
+            Dim Status = p.Run(Function() p.Main.lstAsResults1.Rows.Cast(Of EvreRex.TouchList.Row).Select(Function(r) CType(p.Main.lstAsResults1.RowStyles(r.NormalRowStyle).ItemStyles(2), EvreRex.TouchList.ItemStyleLabel)).Select(Function(l) l.Text & " " & l.ForeColor.Name).ToArray())
+            Assert.Equal({Texts.strPassed & " Lime", Texts.strFailed & " Red"}, Status)
 
             ' Next DUT keeps the unsaved results and asks for the next device's information.
             Dim AutoSave As String = Disk & "/Data/_AutoSave/Ch2AutoSave.dat"
