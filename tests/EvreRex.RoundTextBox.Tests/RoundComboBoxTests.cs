@@ -60,6 +60,33 @@ namespace EvreRex.RoundTextBox.Tests
         }
 
         [Fact]
+        public void ADropDownBoxTakesTypedCharactersAndBackspaceWhileADropDownListBoxOnlyChooses()
+        {
+            List<string> days;
+            RoundComboBox.RoundComboBox dayBox = DayBox(out days);
+            RoundComboBox.RoundComboBox commandBox = new RoundComboBox.RoundComboBox();
+            commandBox.Location = new Point(12, 107);
+            commandBox.Size = new Size(271, 32);
+            using (UI.Host(dayBox, commandBox))
+            {
+                UI.Tap(commandBox, 40, 15);
+                Assert.True(commandBox.Focused);
+                UI.Type(commandBox, "SYS:SN?x\b");
+                Assert.Equal("SYS:SN?", commandBox.Text);
+
+                commandBox.Items = new string[] { "SYS:VER?" };
+                commandBox.SelectedIndex = 0;
+                UI.Type(commandBox, "\b");
+                Assert.Equal(-1, commandBox.SelectedIndex);
+                Assert.Equal("SYS:VER", commandBox.Text);
+
+                dayBox.DataSource = days;
+                UI.Type(dayBox, "7\b");
+                Assert.Equal("01", dayBox.Text);
+            }
+        }
+
+        [Fact]
         public void BindingSelectsTheFirstItemItemsClearItAndInitHoldsTheEventBack()
         {
             List<string> days;

@@ -165,6 +165,11 @@ Public NotInheritable Class ProgramHarness
         XDoTool("mousemove " & Middle.X & " " & Middle.Y & " click 1")
     End Sub
 
+    ''' <summary>Types Text on the keyboard plugged into the device, as Touch taps.</summary>
+    Public Shared Sub TypeKeys(ByVal Text As String)
+        XDoTool("type " & Text)
+    End Sub
+
     Private Shared Sub XDoTool(ByVal Arguments As String)
         Dim Info As New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False}
         Info.EnvironmentVariables.Remove("LD_PRELOAD")

@@ -99,8 +99,11 @@ Public Class SystemToolsTests
             p.Run(Sub()
                       p.Main.chkDebugTerminal.Checked = True
                       p.Main.cboComPort.SelectedIndex = 1
-                      p.Main.cboSendCommand.Text = "SYS:VER?"
+                      ProgramHarness.Touch(p.Main.cboSendCommand)
                   End Sub)
+            p.WaitUntil(Function() p.Main.cboSendCommand.Focused)
+            ProgramHarness.TypeKeys("SYS:VER?")
+            p.WaitUntil(Function() p.Main.cboSendCommand.Text = "SYS:VER?")
             p.Click(p.Main.cmdSendDropDown)
 
             p.WaitUntil(Function() p.Main.txtComInput.Text.Contains("DT7319222"))

@@ -133,7 +133,8 @@ namespace EvreRex.RoundComboBox
         }
 
         /// <summary>
-        /// Kept for the designer; the box always chooses from its list.
+        /// DropDown (the default) also takes the characters typed on the keyboard into Text;
+        /// DropDownList only chooses from the list.
         /// </summary>
         public ComboBoxStyle DropDownStyle
         {
@@ -202,7 +203,29 @@ namespace EvreRex.RoundComboBox
         {
             // Read before the list, losing the focus, closes itself.
             closeOnClick = list != null;
+            if (dropDownStyle == ComboBoxStyle.DropDown)
+            {
+                Focus();
+            }
             base.OnMouseDown(e);
+        }
+
+        /// <summary>
+        /// In DropDown style a typed character is added to Text and Backspace removes the last
+        /// one; the text typed stands for no item of the list.
+        /// </summary>
+        protected override void OnKeyPress(KeyPressEventArgs e)
+        {
+            base.OnKeyPress(e);
+            if (e.Handled || dropDownStyle != ComboBoxStyle.DropDown || (char.IsControl(e.KeyChar) && e.KeyChar != '\b'))
+            {
+                return;
+            }
+            string typed = e.KeyChar == '\b' ? Text.Substring(0, Math.Max(0, Text.Length - 1)) : Text + e.KeyChar;
+            SetSelectedIndex(-1);
+            Text = typed;
+            RedrawForeground();
+            e.Handled = true;
         }
 
         /// <summary>
