@@ -32,7 +32,7 @@ namespace EvreRex.Common.AlphaImage
     /// <param name="pixelFormat">Specifies the pixel format of the data returned.</param>
     /// <param name="lockedBitmapData">Specifies a BitmapData structure that is used to return information about the locked image region.</param>
     /// <returns>If the method succeeds, it returns Ok. If it fails, it returns an error code.</returns>
-    int LockBits(NativeRect rect, uint flags, PixelFormat pixelFormat, ref BitmapDataInfo lockedBitmapData);
+    int LockBits(in NativeRect rect, uint flags, PixelFormat pixelFormat, ref BitmapDataInfo lockedBitmapData);
 
     /// <summary>Unlocks a portion of this object that was previously locked by using the LockBits.</summary>
     /// <param name="lockedBitmapData">Specifies a BitmapData buffer that was passed to the LockBits</param>
