@@ -117,8 +117,12 @@ namespace EvreRex.Common.Drawing
                 }
                 catch (MissingMethodException)
                 {
-                    DrawAlphaByDLL(graphics, image, transparency, x, y);
+                    imageGraphics.ReleaseHdc(srcDC);
+                    srcDC = IntPtr.Zero;
+                    graphics.ReleaseHdc(destDC);
+                    destDC = IntPtr.Zero;
                     hasAlphaBlend = true;
+                    DrawAlphaByDLL(graphics, image, transparency, x, y);
                 }
                 finally
                 {
