@@ -136,7 +136,7 @@ namespace EvreRex.Common.Drawing
     {
       if (mbDisableGdiplus || GdiplusLoader.GetFeatureCheck() == FeatureCheck.NotPresent)
       {
-        Pen mPen = new Pen(aColor);
+        Pen mPen = new Pen(aColor, aPenWidth);
         try
         {
           gr.DrawPolygon(mPen, aPoints);
@@ -735,7 +735,7 @@ namespace EvreRex.Common.Drawing
     private void rrFillLowerTB(Graphics gr, Rectangle aRect, float aRadius, InkColor aGradientTemplate, Color aBorderColor, float aPenWidth, GradientFillDirection aFillDirection)
     {
       Rectangle srcRect = new Rectangle(aRect.X, aRect.Y, aRect.Width, aRect.Height);
-      RoundedShapes.FillRoundedGradientCore(gr, srcRect, (int)aRadius, RoundedShapes.CornerFlags.Lower, aGradientTemplate, aBorderColor,1, aFillDirection);
+      RoundedShapes.FillRoundedGradientCore(gr, srcRect, (int)aRadius, RoundedShapes.CornerFlags.Lower, aGradientTemplate, aBorderColor, aPenWidth, aFillDirection);
       
     }
 
@@ -774,7 +774,7 @@ namespace EvreRex.Common.Drawing
     private void rrFillUpperTB(Graphics gr, Rectangle aRect, float aRadius, InkColor aGradientTemplate, Color aBorderColor, float aPenWidth, GradientFillDirection aFillDirection)
     {
       Rectangle srcRect = new Rectangle(aRect.X, aRect.Y, aRect.Width, aRect.Height);
-      RoundedShapes.FillRoundedGradientCore(gr, srcRect, (int)aRadius, RoundedShapes.CornerFlags.Upper, aGradientTemplate, aBorderColor,1,aFillDirection);
+      RoundedShapes.FillRoundedGradientCore(gr, srcRect, (int)aRadius, RoundedShapes.CornerFlags.Upper, aGradientTemplate, aBorderColor, aPenWidth, aFillDirection);
     }
 
     // Called to fill a Rounded Rectangle rounded at the top using GdiPlus
