@@ -268,14 +268,13 @@ namespace EvreRex.Common.Layout
 
 		public virtual object Clone()
 		{
-			// The getters return scaled values, so the copy stores scaled numbers and will be
-			// scaled again when read; at a factor of 2, a side of 5 reads 10 here but 20 on the
-			// copy.
+			// The fields hold unscaled values, so the copy takes them as they are and is scaled
+			// once when read, just like the original.
 			Margins margins = new Margins(this.defaultLeft, this.defaultTop, this.defaultRight, this.defaultBottom);
-			margins.Left = this.Left;
-			margins.Right = this.Right;
-			margins.Top = this.Top;
-			margins.Bottom = this.Bottom;
+			margins.Left = this.left;
+			margins.Right = this.right;
+			margins.Top = this.top;
+			margins.Bottom = this.bottom;
 			return margins;
 		}
 	}
