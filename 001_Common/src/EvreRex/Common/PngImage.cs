@@ -307,7 +307,10 @@ namespace EvreRex.Common
         protected virtual void ResetImageFromResx()
         {
 
-            this.ImageFromResx = string.Empty;
+            this.ReleaseCurrentImageResources();
+            this.ResetImageSources();
+            this.imageFromResxResourceName = string.Empty;
+            this.OnPropertyChanged(new PropertyChangedEventArgs("ImageFromResx"));
         }
 		
         public string ImageFromFile
@@ -342,7 +345,11 @@ namespace EvreRex.Common
         protected virtual void ResetImageFromFile()
         {
 
-            this.ImageFromFile = string.Empty;
+            this.ReleaseCurrentImageResources();
+            this.ResetImageSources();
+            this.imageFromResxResourceName = string.Empty;
+            this.imageFromFileFileName = string.Empty;
+            this.OnPropertyChanged(new PropertyChangedEventArgs("ImageFromFile"));
         }
 
         /// <summary>
@@ -1020,10 +1027,10 @@ namespace EvreRex.Common
                 throw new Exception("Unsupported PNG decoder type.");
             }
 
-            // With DecodeOnDrawing, the decoded pixels are freed after every draw and only the
-            // compressed source is kept, so each Draw decodes again. This trades CPU time for
-            // memory.
-            if (this.DecodeOnDrawing)
+            // With DecodeOnDrawing and no zoom, the decoded pixels are freed after every draw and
+            // only the compressed source is kept, so each Draw decodes again. This trades CPU time
+            // for memory.
+            if (this.DecodeOnDrawing && this.zoomFactor == 1f)
             {
                 this.ReleaseUnscaledImageBufferResources();
             }
