@@ -79,8 +79,8 @@ namespace EvreRex.Common
 			{
                 if (index >= 0 && index < List.Count)
                 {
-                    // Replacing through the indexer runs CollectionBase's set hooks, which this
-                    // class does not override, so no subscription or disposal happens here.
+                    // Replacing through the indexer runs OnSetComplete, which moves the subscription
+                    // to the new image and disposes the replaced one.
                     List[index] = value;
                 }
                 else
@@ -90,7 +90,7 @@ namespace EvreRex.Common
 			}
 		}
 
-		protected override void OnClearComplete()
+		protected override void OnClear()
 		{
 			base.OnClear();
 
@@ -105,6 +105,10 @@ namespace EvreRex.Common
                 }
 			}
 
+		}
+
+		protected override void OnClearComplete()
+		{
             // Raised once per Clear, after the base list has been emptied.
             PropertyChangedEventArgs e = new PropertyChangedEventArgs("PngImageCollection_OnCleared");
             OnPropertyChanged(e);
@@ -125,6 +129,26 @@ namespace EvreRex.Common
             }
             
 			base.OnInsertComplete(index, value);
+		}
+
+		protected override void OnSetComplete(int index, object oldValue, object newValue)
+		{
+            PngImage oldPng = oldValue as PngImage;
+            PngImage newPng = newValue as PngImage;
+            if (!Object.ReferenceEquals(oldPng, newPng))
+            {
+                if (oldPng != null)
+                {
+                    oldPng.PropertyChanged -= new PropertyChangedEventHandler(png_PropertyChanged);
+                    oldPng.Dispose();
+                }
+                if (newPng != null)
+                {
+                    newPng.PropertyChanged += new PropertyChangedEventHandler(png_PropertyChanged);
+                }
+            }
+
+			base.OnSetComplete(index, oldValue, newValue);
 		}
 
 		protected override void OnRemoveComplete(int index, object value)
