@@ -51,7 +51,8 @@ namespace EvreRex.Common.ScrollBar
 		/// </summary>
 		private void DrawAndUpdate(Graphics gr, Point trackOffset)
 		{
-		    if (!this.Visible || this.ScrollBarConfiguration.Width <= 0 || this.Opacity == 0)
+		    if (!this.Visible || this.ScrollBarConfiguration.Width <= 0 || this.Opacity == 0 ||
+		        this.Parent.ViewDimension.Width <= this.ScrollBarConfiguration.Width)
 			{
 				return;
 			}
