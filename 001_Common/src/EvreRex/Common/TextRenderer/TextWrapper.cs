@@ -70,7 +70,18 @@ namespace EvreRex.Common.TextRenderer
 			string[] lines = WrapText(gr, aFont, sText, aMaxSize.Width, breakingStrings);
 			if(lines.Length > 0) 
 			{
-				float fStrHeight = gr.MeasureString(lines[0], aFont).Height;
+				float fStrHeight;
+				try
+				{
+					fStrHeight = gr.MeasureString(lines[0], aFont).Height;
+				}
+				catch (ArgumentException)
+				{
+					using (Font tempFont = new Font(aFont.Name, aFont.Size, aFont.Style))
+					{
+						fStrHeight = gr.MeasureString(lines[0], tempFont).Height;
+					}
+				}
 				// The line height comes from the first line only and is used for every line. For
 				// example, a 50 px height with a 14.5 px line gives Floor(3.44) = 3 lines kept.
 				int capacity = Math.Min((int)Math.Floor(aMaxSize.Height / fStrHeight), lines.Length);
@@ -99,7 +110,26 @@ namespace EvreRex.Common.TextRenderer
 			}
             string[] arrs = WrapText(gr, aFont, sText, aBounds.Width, BremSeperatingStrings);
 
-			return CollectionHelpers.ToSize(MeasureStrings(gr, aBounds, arrs, aFont));
+            Font tempFont = null;
+            try
+            {
+                gr.MeasureString("", aFont);
+            }
+            catch (ArgumentException)
+            {
+                tempFont = new Font(aFont.Name, aFont.Size, aFont.Style);
+            }
+            try
+            {
+                return CollectionHelpers.ToSize(MeasureStrings(gr, aBounds, arrs, tempFont ?? aFont));
+            }
+            finally
+            {
+                if (tempFont != null)
+                {
+                    tempFont.Dispose();
+                }
+            }
         }
 
         public static void DrawText(Graphics gr, Rectangle aBounds, string sText, Font aFont,
@@ -396,8 +426,7 @@ namespace EvreRex.Common.TextRenderer
                             {
                                 // The accumulated line is too wide by itself, so it is cut
                                 // character by character. The leftover becomes the new
-                                // accumulator, and the current piece sWord is not appended in this
-                                // branch.
+                                // accumulator, and the current piece sWord is then appended to it.
                                 strTestCombination = RecursivelyCreateWordFromChars(gr, aFont, nMaxWidth, aLines, strTestCombination);
                                 if (strTestCombination == null)
                                 {
@@ -406,6 +435,7 @@ namespace EvreRex.Common.TextRenderer
                                     // than partial lines.
                                     return new string[0]; // fail!
                                 }
+                                strTestCombination += sWord;
                                 continue;
                             }
                         }
