@@ -1053,11 +1053,11 @@ namespace EvreRex.Common.TouchInput
 					returnPoint = CalculateAverage(filterCopy);
 
 					// What is the delta: between our new point and our last one
-					if(newAverage.X != lastPoint.X && Math.Abs((returnPoint.X - lastPoint.X) / (newAverage.X - lastPoint.X)) * 100 > MouseMoveLeaveOutPercentage)
+					if(newAverage.X != lastPoint.X && Math.Abs((double)(returnPoint.X - lastPoint.X) / (newAverage.X - lastPoint.X)) * 100 > MouseMoveLeaveOutPercentage)
 						returnPoint.X = (int)Math.Round(lastPoint.X + (newAverage.X - lastPoint.X) * MouseMoveLeaveOutPercentage / 100);
 
 					// what is the delta of our average return and the last point?
-					if(newAverage.Y != lastPoint.Y && Math.Abs((returnPoint.Y - lastPoint.Y) / (lastPoint.Y - newAverage.Y)) * 100 > MouseMoveLeaveOutPercentage)
+					if(newAverage.Y != lastPoint.Y && Math.Abs((double)(returnPoint.Y - lastPoint.Y) / (lastPoint.Y - newAverage.Y)) * 100 > MouseMoveLeaveOutPercentage)
 						returnPoint.Y = (int)Math.Round(lastPoint.Y + (newAverage.Y - lastPoint.Y) * MouseMoveLeaveOutPercentage / 100);
 				}
 			}
