@@ -309,7 +309,7 @@ namespace EvreRex.Common.Xml
 					ThrowXmlException(reader);
 				}
 
-				Color aColor = Color.FromArgb(System.Convert.ToInt32(rgba[1]), System.Convert.ToInt32(rgba[2]), System.Convert.ToInt32(rgba[3]));
+				Color aColor = Color.FromArgb(System.Convert.ToInt32(rgba[0]), System.Convert.ToInt32(rgba[1]), System.Convert.ToInt32(rgba[2]), System.Convert.ToInt32(rgba[3]));
 				selectedProperty.SetValue(target, aColor, null);
 			}
 			else
@@ -323,7 +323,7 @@ namespace EvreRex.Common.Xml
 				}
 				else
 				{
-					selectedProperty.SetValue(target, System.Convert.ChangeType(value, selectedProperty.PropertyType, CultureInfo.CurrentCulture), null);
+					selectedProperty.SetValue(target, System.Convert.ChangeType(value, selectedProperty.PropertyType, CultureInfo.InvariantCulture), null);
 				}
 			}
 		}
@@ -408,7 +408,7 @@ namespace EvreRex.Common.Xml
 			}
 
 			reader.Read();
-			float size = (float)System.Convert.ToDecimal(reader.Value);
+			float size = (float)System.Convert.ToDecimal(reader.Value, CultureInfo.InvariantCulture);
 
 			reader.Read();
 			reader.Read();
@@ -474,8 +474,8 @@ namespace EvreRex.Common.Xml
 			reader.Read();
 			reader.Read();
 
-			float width = float.Parse(widthText);
-			float height = float.Parse(heightText);
+			float width = float.Parse(widthText, CultureInfo.InvariantCulture);
+			float height = float.Parse(heightText, CultureInfo.InvariantCulture);
 
 			SizeF aSize = new SizeF(width, height);
 			selectedProperty.SetValue(target, aSize, null);
