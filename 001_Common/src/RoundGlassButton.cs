@@ -136,7 +136,7 @@ internal sealed class VignetteRenderer
 
     public static void ApplyVignette(Bitmap Bitmap, Color toCenterColor, Color withToEdgeColor)
     {
-        BitmapData data = Bitmap.LockBits(new Rectangle(0, 0, Bitmap.Width, Bitmap.Height), ImageLockMode.WriteOnly, PixelFormat.Format24bppRgb);
+        BitmapData data = Bitmap.LockBits(new Rectangle(0, 0, Bitmap.Width, Bitmap.Height), ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb);
 
         IntPtr Scan0 = data.Scan0;
         // Rows can be padded, so the buffer size and the indexing use Stride, not Width * 3.
