@@ -117,8 +117,8 @@ internal static partial class RoundedShapes
         int patternWidth = fillDirection == GradientFillDirection.TopToBottom ? 1 : rect.Width;
         int patternHeight = fillDirection == GradientFillDirection.LeftToRight ? 1 : rect.Height;
         // The corner size is clamped so two corners never overlap along a side. Example: radius 20
-        // on a 30-pixel-high rect gives size 40 > 30, so arcSize becomes 15. The width check runs
-        // second and wins when both sides are too small.
+        // on a 30-pixel-high rect gives size 40 > 30, so arcSize becomes 15. When both sides are
+        // too small, the smaller of the two halves is kept.
         int size = radius * 2;
         int arcSize = radius;
         if (size > rect.Height)
@@ -127,7 +127,7 @@ internal static partial class RoundedShapes
         }
         if (size > rect.Width)
         {
-            arcSize = rect.Width / 2;
+            arcSize = Math.Min(arcSize, rect.Width / 2);
         }
 
         // build pattern
@@ -829,7 +829,7 @@ internal static partial class RoundedShapes
         points.RemoveAt(points.Count - 1);
         linePoints = points.ToArray();
 
-        if (Color.Transparent.Equals(borderColor) == false)
+        if (Color.Transparent.Equals(borderColor) == false && linePoints.Length > 1)
         {
             using (Pen pen = new Pen(borderColor, penWidth))
             {
@@ -935,7 +935,7 @@ internal static partial class RoundedShapes
         // top edge.
         linePoints[linePoints.Length - 1].X = linePoints[linePoints.Length - 1].X - 1;
 
-        if (Color.Transparent.Equals(borderColor) == false)
+        if (Color.Transparent.Equals(borderColor) == false && linePoints.Length > 1)
         {
             using (Pen pen = new Pen(borderColor, penWidth))
             {
@@ -1041,7 +1041,7 @@ internal static partial class RoundedShapes
         points.RemoveAt(points.Count - 1);
         linePoints = points.ToArray();
 
-        if (Color.Transparent.Equals(borderColor) == false)
+        if (Color.Transparent.Equals(borderColor) == false && linePoints.Length > 1)
         {
             using (Pen pen = new Pen(borderColor, penWidth))
             {
@@ -1142,7 +1142,7 @@ internal static partial class RoundedShapes
         points.RemoveAt(points.Count - 1);
         linePoints = points.ToArray();
 
-        if (Color.Transparent.Equals(borderColor) == false)
+        if (Color.Transparent.Equals(borderColor) == false && linePoints.Length > 1)
         {
             using (Pen pen = new Pen(borderColor, penWidth))
             {
