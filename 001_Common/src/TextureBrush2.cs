@@ -27,11 +27,11 @@ internal sealed class TextureBrush2 : BrushPlus
         GpRectF rect;
         Unit pageUnit;
 
-        // Takes the whole image bounds as the source rectangle; wrapMode is not passed to the
+        // Takes the whole image bounds as the source rectangle; wrapMode is passed to the
         // native call here.
         texture.GetBounds(out rect, out pageUnit);
-        // An empty GpImageAttributes is passed so the image is used without colour adjustments.
-        lastResult = GdiPlusNative.GdipCreateTextureIA(texture.nativeImage, new GpImageAttributes(), rect.X, rect.Y, rect.Width, rect.Height, out texture2);
+        // No image attributes are passed, so the image is used without colour adjustments.
+        lastResult = GdiPlusNative.GdipCreateTexture2(texture.nativeImage, wrapMode, rect.X, rect.Y, rect.Width, rect.Height, out texture2);
         SetNativeBrush(texture2);
     }
 
