@@ -33,11 +33,11 @@ namespace EvreRex.LineChart
             set
             {
                 // A negative index is ignored, but an index at or past Count reaches the list and
-                // throws. The lock object is null until a LineChart is attached, and lock on null
-                // throws.
+                // throws. The lock object is null until a LineChart is attached, and the list's own
+                // sync root is locked instead.
                 if ((index >= 0) && (base.List[index] != value))
                 {
-                    lock (this.m_DrawingExclusiveLock)
+                    lock (this.m_DrawingExclusiveLock ?? base.List.SyncRoot)
                     {
                         // The outgoing series is unhooked before the new one is stored, so it no
                         // longer raises this collection's events or points at the chart.
@@ -197,9 +197,11 @@ namespace EvreRex.LineChart
             }
             base.OnInsertComplete(index, value);
             this.OnPropertyChanged("Count");
-            // This runs with no null check, so inserting before a chart is attached throws here,
-            // and the lock is still held when it does.
-            this.currentChart.UpdateVisibleItemsCache();
+            // The visible items cache is refreshed only while a chart is attached.
+            if (this.currentChart != null)
+            {
+                this.currentChart.UpdateVisibleItemsCache();
+            }
             if (this.m_DrawingExclusiveLock != null)
             {
                 System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
