@@ -38,12 +38,14 @@ namespace EvreRex.LineChart
         }
 
         /// <summary>
-        /// Color and text go onto the child shapes only. The Color and Text fields stay at their
-        /// defaults.
+        /// Color and text go onto the child shapes and are also stored in the Color and Text
+        /// fields.
         /// </summary>
         public LegendItemShape(Color aColor, string aText)
             : this()
         {
+            this.color = aColor;
+            this.text = aText;
             this.Bullet.ShapeColor = aColor;
             this.TextShape.Text = aText;
         }
@@ -201,11 +203,11 @@ namespace EvreRex.LineChart
             }
             set
             {
-                // Only the field changes; the drawn TextShape keeps its own text, so this does not
-                // alter what Draw shows.
+                // The field and the drawn TextShape both take the new text, so Draw shows it.
                 if (value != this.text)
                 {
                     this.text = value;
+                    this.TextShape.Text = value;
                     this.OnPropertyChanged(new PropertyChangedEventArgs("Text"));
                 }
             }
