@@ -43,17 +43,25 @@ namespace EvreRex.LineChart
             {
                 if (this.labelForegroundColor != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    // The lock is read once, so Exit releases what Enter took even if the line
+                    // leaves its chart meanwhile, and the finally releases it when a
+                    // PropertyChanged handler throws. The other setters do the same.
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        // Enter and Exit are not in a try/finally, so a throwing PropertyChanged
-                        // handler leaves the chart lock held.
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    this.labelForegroundColor = value;
-                    this.OnPropertyChanged("LabelForegroundColor");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        this.labelForegroundColor = value;
+                        this.OnPropertyChanged("LabelForegroundColor");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
@@ -79,15 +87,22 @@ namespace EvreRex.LineChart
             {
                 if (this.labelBackgroundColor != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    this.labelBackgroundColor = value;
-                    this.OnPropertyChanged("LabelBackgroundColor");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        this.labelBackgroundColor = value;
+                        this.OnPropertyChanged("LabelBackgroundColor");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
@@ -115,15 +130,22 @@ namespace EvreRex.LineChart
             {
                 if (this.color != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    this.color = value;
-                    this.OnPropertyChanged("Color");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        this.color = value;
+                        this.OnPropertyChanged("Color");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
@@ -150,15 +172,22 @@ namespace EvreRex.LineChart
             {
                 if (this.width != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    this.width = value;
-                    this.OnPropertyChanged("Width");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        this.width = value;
+                        this.OnPropertyChanged("Width");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
@@ -216,15 +245,22 @@ namespace EvreRex.LineChart
             {
                 if (this.displayLabel != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    this.displayLabel = value;
-                    this.OnPropertyChanged("DisplayLabel");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        this.displayLabel = value;
+                        this.OnPropertyChanged("DisplayLabel");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
