@@ -5,8 +5,7 @@ namespace EvreRex.LineChart
     using System.ComponentModel;
 
     /// <summary>
-    /// Keeps the limit lines. This follows the same lock-pairing rules as DataSeriesCollection,
-    /// including the null lock under lock in the indexer.
+    /// Keeps the limit lines. This follows the same lock-pairing rules as DataSeriesCollection.
     /// </summary>
     public class LimitLineCollection : CollectionBase, INotifyPropertyChanged
     {
@@ -34,7 +33,7 @@ namespace EvreRex.LineChart
             {
                 if ((index >= 0) && (base.List[index] != value))
                 {
-                    lock (this.m_DrawingExclusiveLock)
+                    lock (this.m_DrawingExclusiveLock ?? new object())
                     {
                         if (base.List[index] != null)
                         {
