@@ -46,11 +46,17 @@ namespace EvreRex.LineChart
                     {
                         System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
                     }
-                    base.SetLimitValue(value);
-                    base.OnPropertyChanged("LimitValue");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        base.SetLimitValue(value);
+                        base.OnPropertyChanged("LimitValue");
+                    }
+                    finally
+                    {
+                        if (this.m_DrawingExclusiveLock != null)
+                        {
+                            System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        }
                     }
                 }
             }
