@@ -42,9 +42,10 @@ namespace EvreRex.LineChart
                 // again.
                 if (this.LimitValue != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
                     try
                     {
@@ -53,9 +54,9 @@ namespace EvreRex.LineChart
                     }
                     finally
                     {
-                        if (this.m_DrawingExclusiveLock != null)
+                        if (drawingLock != null)
                         {
-                            System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                            System.Threading.Monitor.Exit(drawingLock);
                         }
                     }
                 }

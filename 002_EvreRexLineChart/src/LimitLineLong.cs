@@ -42,15 +42,22 @@ namespace EvreRex.LineChart
             {
                 if (this.LimitValue != value)
                 {
-                    if (this.m_DrawingExclusiveLock != null)
+                    object drawingLock = this.m_DrawingExclusiveLock;
+                    if (drawingLock != null)
                     {
-                        System.Threading.Monitor.Enter(this.m_DrawingExclusiveLock);
+                        System.Threading.Monitor.Enter(drawingLock);
                     }
-                    base.SetLimitValue(value);
-                    base.OnPropertyChanged("LimitValue");
-                    if (this.m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                        base.SetLimitValue(value);
+                        base.OnPropertyChanged("LimitValue");
+                    }
+                    finally
+                    {
+                        if (drawingLock != null)
+                        {
+                            System.Threading.Monitor.Exit(drawingLock);
+                        }
                     }
                 }
             }
