@@ -109,15 +109,19 @@ namespace EvreRex.LineChart
             set 
             {
                 // The lock is optional. When present, it serialises changes to the range against
-                // drawing. Without a try/finally, an exception from Convert.ToDateTime leaves it
-                // held.
+                // drawing. The try/finally releases it even when Convert.ToDateTime throws.
                 if (m_DrawingExclusiveLock != null)
                     Monitor.Enter(m_DrawingExclusiveLock);
 
-                DispMinValue = Convert.ToDateTime(value);
-
-                if (m_DrawingExclusiveLock != null)
-                    Monitor.Exit(m_DrawingExclusiveLock);
+                try
+                {
+                    DispMinValue = Convert.ToDateTime(value);
+                }
+                finally
+                {
+                    if (m_DrawingExclusiveLock != null)
+                        Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -141,10 +145,15 @@ namespace EvreRex.LineChart
                 if (m_DrawingExclusiveLock != null)
                     Monitor.Enter(m_DrawingExclusiveLock);
                 
-                DispMaxValue = Convert.ToDateTime(value);
-
-                if (m_DrawingExclusiveLock != null)
-                    Monitor.Exit(m_DrawingExclusiveLock);
+                try
+                {
+                    DispMaxValue = Convert.ToDateTime(value);
+                }
+                finally
+                {
+                    if (m_DrawingExclusiveLock != null)
+                        Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -547,10 +556,10 @@ namespace EvreRex.LineChart
                 return;
 
             // The order of the two assignments matters, because each setter rejects a value that
-            // would cross the other bound. When the new range lies wholly before the current
+            // would cross the other bound. When the new range ends at or before the current
             // minimum, the minimum must move first, otherwise the new maximum would not exceed it
             // and would be dropped. In every other case the maximum moves first.
-            if (dtMax.CompareTo(DispMinValue) < 0)
+            if (dtMax.CompareTo(DispMinValue) <= 0)
             {
                 //Need to shift the datapoints (avoiding one exception for less interval than
                 //0)
