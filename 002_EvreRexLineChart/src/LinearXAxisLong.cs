@@ -252,8 +252,8 @@ namespace EvreRex.LineChart
             if (lMin == lMax)
                 return;
             // Each setter rejects a value crossing the other bound, so the order depends on the
-            // direction of the move.
-            if (lMax < m_nDispMinValue)
+            // direction of the move; a range ending at the current minimum moves the minimum first.
+            if (lMax <= m_nDispMinValue)
             {
                 SetDispMinValue(lMin);
                 SetDispMaxValue(lMax);

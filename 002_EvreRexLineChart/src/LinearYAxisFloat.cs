@@ -129,15 +129,20 @@ namespace EvreRex.LineChart
                 if (this.m_DrawingExclusiveLock != null)
                     Monitor.Enter(this.m_DrawingExclusiveLock);
 
-                // A string is parsed through double, so designer or text input such as "3.5" is
-                // accepted; any other type must unbox as float or the cast throws.
-                if (value is string)
-                    SetMinValue((float)Convert.ToDouble(value));
-                else
-                    SetMinValue((float)value);
-
-                if (this.m_DrawingExclusiveLock != null)
-                    Monitor.Exit(this.m_DrawingExclusiveLock);
+                try
+                {
+                    // A string is parsed through double, so designer or text input such as "3.5" is
+                    // accepted; any other type must unbox as float or the cast throws.
+                    if (value is string)
+                        SetMinValue((float)Convert.ToDouble(value));
+                    else
+                        SetMinValue((float)value);
+                }
+                finally
+                {
+                    if (this.m_DrawingExclusiveLock != null)
+                        Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -173,14 +178,19 @@ namespace EvreRex.LineChart
                 if (this.m_DrawingExclusiveLock != null)
                     Monitor.Enter(this.m_DrawingExclusiveLock);
 
-                // Same parsing rule as MinValue.
-                if (value is string)
-                    SetMaxValue((float)Convert.ToDouble(value));
-                else
-                    SetMaxValue((float)value);
-
-                if (this.m_DrawingExclusiveLock != null)
-                    Monitor.Exit(this.m_DrawingExclusiveLock);
+                try
+                {
+                    // Same parsing rule as MinValue.
+                    if (value is string)
+                        SetMaxValue((float)Convert.ToDouble(value));
+                    else
+                        SetMaxValue((float)value);
+                }
+                finally
+                {
+                    if (this.m_DrawingExclusiveLock != null)
+                        Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -476,9 +486,9 @@ namespace EvreRex.LineChart
                 return;
 
             // Order matters because each setter rejects values that cross the other bound. When
-            // moving down below the current minimum, min is lowered first so the new max is
-            // accepted; otherwise max is raised first.
-            if (v2 < GetMinValue())
+            // the new range ends at or below the current minimum, min is lowered first so the new
+            // max is accepted; otherwise max is raised first.
+            if (v2 <= GetMinValue())
             {
                 SetMinValue(v1);
                 SetMaxValue(v2);

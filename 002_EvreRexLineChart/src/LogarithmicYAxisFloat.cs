@@ -536,9 +536,9 @@ namespace EvreRex.LineChart
                 return;
 
             // The order matters because each setter rejects a value that crosses the other bound.
-            // Moving below the current range sets the minimum first; otherwise the maximum is
-            // raised first so the new minimum fits under it.
-            if (maxValue < GetDispMinValueAsDouble())
+            // A range ending at or below the current minimum sets the minimum first; otherwise the
+            // maximum is raised first so the new minimum fits under it.
+            if (maxValue <= GetDispMinValueAsDouble())
             {
                 SetDisplayRangeMin(minValue);
                 SetDisplayRangeMax(maxValue);
