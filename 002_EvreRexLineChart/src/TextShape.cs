@@ -139,7 +139,8 @@ namespace EvreRex.LineChart
                 {
                     // The font is disposed, then set to null through the setter, which raises a
                     // Font change notice.
-                    this.Font.Dispose();
+                    if (this.Font != null)
+                        this.Font.Dispose();
                     this.Font = null;
                 }
                 this.disposed = true;
