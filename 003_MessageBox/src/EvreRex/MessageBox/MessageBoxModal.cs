@@ -36,6 +36,7 @@ namespace EvreRex.MessageBox
     internal  static PngImage        iconImage 
 ;
     private static bool s_bAutoSize = true;
+    private static Font s_OwnedFont = null;
     							
     private bool isDisposing = false;
 
@@ -239,8 +240,9 @@ namespace EvreRex.MessageBox
 	}
 	
 	/// <summary>
-	/// The setter loads the value with ImageFromFile, the same path as ImageFileIcon. The getter
-	/// dereferences iconImage without checking it for null.
+	/// The setter loads the value as a resource of the static Assembly, or else of the assembly
+	/// that calls the setter, as SoundResx does. The getter returns an empty string when no icon
+	/// has been set.
 	/// </summary>
 	public static string ImageResxIcon
 	{
@@ -253,12 +255,16 @@ namespace EvreRex.MessageBox
       if(string.IsNullOrEmpty(value)==false)
 			{
 				iconImage = new PngImage();
- 		    iconImage.ImageFromFile = value;
+ 		    iconImage.SetImageFromResx(resourceAssembly != null ? resourceAssembly : Assembly.GetCallingAssembly(), value);
 			}
 		}
 		get 
 		{
-      return iconImage.ImageFromResx;
+      if(iconImage != null)
+      {
+        return iconImage.ImageFromResx;
+      }
+      return string.Empty;
 		}
 	}
 	
@@ -386,12 +392,13 @@ namespace EvreRex.MessageBox
 			    || s_Current.panel.Font.Size != value.Size 
 			    || s_Current.panel.Font.Style != value.Style )
 			 {
-				 if(s_Current.panel.Font!=null)
+				 if(s_Current.panel.Font!=null && object.ReferenceEquals(s_Current.panel.Font, s_OwnedFont))
 				 {	
 			      s_Current.panel.Font.Dispose();
 		 	      s_Current.panel.Font=null;
 		 	   }				
-				 s_Current.panel.Font= value.Clone() as Font;
+				 s_OwnedFont = value.Clone() as Font;
+				 s_Current.panel.Font= s_OwnedFont;
 			 }
 		}
       get 
@@ -711,9 +718,9 @@ namespace EvreRex.MessageBox
   }
 
   /// <summary>
-  /// The calling assembly is given to the panel, but SoundResx reads the static resourceAssembly
-  /// and falls back to the assembly that called the SoundResx setter. A null aCallingAssembly
-  /// therefore does not choose the caller's assembly here.
+  /// The calling assembly is given to the panel and, when not null, to the static resourceAssembly
+  /// that SoundResx reads. A null aCallingAssembly keeps resourceAssembly, and SoundResx then falls
+  /// back to the assembly that called the SoundResx setter.
   /// </summary>
   public static int Show(Control aParent, string aText, string aTitle, string[] aButtons, 
   											 System.Windows.Forms.MessageBoxDefaultButton aDefaultButton, float aRadius, byte anOpacity, 
@@ -740,6 +747,10 @@ namespace EvreRex.MessageBox
     s_Current.panel.BackColor = aBackColor;
     s_Current.panel.Font=aFont;
     s_Current.panel.resourceAssembly = aCallingAssembly ;
+    if(aCallingAssembly != null)
+    {
+      resourceAssembly = aCallingAssembly ;
+    }
     // Must come before the stream is copied to the panel, because this setter replaces
     // soundStream. On platforms other than WinCE it only records the name and leaves soundStream
     // as it was.
@@ -774,6 +785,10 @@ namespace EvreRex.MessageBox
 	    }			    
 	    s_Current.panel.BackColor = aBackColor;	s_Current.panel.Font=aFont;
 	    s_Current.panel.resourceAssembly = aCallingAssembly ;
+	    if(aCallingAssembly != null)
+	    {
+	      resourceAssembly = aCallingAssembly ;
+	    }
 	    SoundResx = aSoundResx ;  
 	    s_Current.panel.resourceStream = soundStream;				
 	  s_Current.panel.resourceBytes = soundData;      
@@ -807,6 +822,10 @@ namespace EvreRex.MessageBox
       s_Current.panel.BackColor = aBackColor;
       s_Current.panel.Font=aFont;
       s_Current.panel.resourceAssembly = aCallingAssembly ;
+      if(aCallingAssembly != null)
+      {
+        resourceAssembly = aCallingAssembly ;
+      }
       SoundResx = aSoundResx ;     
       s_Current.panel.resourceStream = soundStream;							
 	  s_Current.panel.resourceBytes = soundData;      
@@ -815,7 +834,10 @@ namespace EvreRex.MessageBox
       // replaces the file one. Each setter disposes the current icon even when its own argument is
       // empty.
       ImageFileIcon = anImageFileIcon ;
-      ImageResxIcon = anImageResxIcon ;
+      if(string.IsNullOrEmpty(anImageResxIcon)==false)
+      {
+        ImageResxIcon = anImageResxIcon ;
+      }
       s_Current.panel.SetAutoSize(anAutoSize);
       s_Current.ShowDialog();
       return s_Current.ClickedButtonIndex ;
@@ -846,12 +868,19 @@ namespace EvreRex.MessageBox
       s_Current.panel.BackColor = aBackColor;
       s_Current.panel.Font=aFont;
       s_Current.panel.resourceAssembly = aCallingAssembly ;
+      if(aCallingAssembly != null)
+      {
+        resourceAssembly = aCallingAssembly ;
+      }
       SoundResx = aSoundResx ;     
       s_Current.panel.resourceStream = soundStream;							
 	  s_Current.panel.resourceBytes = soundData;      
       s_Current.panel.SetTimeout(anAutoCloseDelay);
       ImageFileIcon = anImageFileIcon ;
-      ImageResxIcon = anImageResxIcon ;
+      if(string.IsNullOrEmpty(anImageResxIcon)==false)
+      {
+        ImageResxIcon = anImageResxIcon ;
+      }
       s_Current.panel.SetTextAlignment(aTextAlignment);
 		  s_Current.panel.SetAutoSize(anAutoSize);      
       s_Current.ShowDialog();
@@ -883,12 +912,19 @@ namespace EvreRex.MessageBox
       s_Current.panel.BackColor = aBackColor;
       s_Current.panel.Font=aFont;
       s_Current.panel.resourceAssembly = aCallingAssembly ;
+      if(aCallingAssembly != null)
+      {
+        resourceAssembly = aCallingAssembly ;
+      }
       SoundResx = aSoundResx ;
       s_Current.panel.resourceStream = soundStream;							
 	  s_Current.panel.resourceBytes = soundData;   
       s_Current.panel.SetTimeout(anAutoCloseDelay);
       ImageFileIcon = anImageFileIcon ;
-      ImageResxIcon = anImageResxIcon ;
+      if(string.IsNullOrEmpty(anImageResxIcon)==false)
+      {
+        ImageResxIcon = anImageResxIcon ;
+      }
       s_Current.panel.SetTextAlignment(aTextAlignment);
       s_Current.panel.SetTheme(aTheme);
 
@@ -932,8 +968,8 @@ namespace EvreRex.MessageBox
 	  }
 	  /// <summary>
 	  /// Rebuilds the shared form if it was disposed. If only the panel was disposed, it is
-	  /// replaced by a bare MessageBoxPanel that gets none of the settings made in
-	  /// InitializeComponent and is not added to Controls.
+	  /// replaced by a bare MessageBoxPanel that gets none of the other settings made in
+	  /// InitializeComponent; it is added to Controls and wired to the dismissed event.
 	  /// </summary>
 	  internal static void RecreateIfDisposed()
 	  {
@@ -946,6 +982,13 @@ namespace EvreRex.MessageBox
 		      if( s_Current.panel.IsDisposed )
 		      {
 		        s_Current.panel = new MessageBoxPanel() ;
+		        MessageBoxModal form = s_Current ;
+		        s_Current.panel.AddDismissed(new System.EventHandler((object sender, EventArgs e) =>
+		        {
+		          form.mAllowClosing = true ;
+		          form.Close();
+		        } ));
+		        s_Current.Controls.Add(s_Current.panel);
 		      }
 		   }
 	  }

@@ -73,7 +73,8 @@ namespace EvreRex.MessageBox
             // Not double-buffered: under Mono, drawing the screen-sized 24-bit snapshot into the back
             // buffer leaves the whole panel black.
             SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint, true);
-            // An own font, so MessageBoxModal.Font may dispose it without touching the form's.
+            // An own font, so the text does not follow the form's. MessageBoxModal.Font replaces it
+            // without disposing it, as it disposes only the clones it made itself.
             Font = new Font(FontFamily.GenericSansSerif, 10f, FontStyle.Regular);
             autoCloseTimer.Tick += (sender, e) => Confirm(selectedIndex);
         }
