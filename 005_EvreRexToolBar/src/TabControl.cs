@@ -41,6 +41,10 @@ namespace EvreRex.ToolBar
                 new TabPageCollectionChangedEventHandler(
                     delegate(object sender, TabPageCollectionEventArgs e)
                     {
+                        // The page has already left TabPages, but its tool is still in the tab
+                        // bar; the page that follows a removed first page is selected only once
+                        // its tool has moved up to index 0.
+                        bool selectFirst = e.Index == 0 && e.Index == SelectedTabIndex;
                         if (e.Index == SelectedTabIndex)
                         {
                             SelectedTabIndex = e.Index - 1;
@@ -48,6 +52,10 @@ namespace EvreRex.ToolBar
 
                         _ToolBar.Tools.Remove(e.TabPage.Tool);
                         Controls.Remove(e.TabPage);
+                        if (selectFirst && TabPages_IsNotEmpty())
+                        {
+                            SelectedTabIndex = 0;
+                        }
                     });
 
             this._TabBarPosition = TabBarPositions.Bottom;
@@ -149,7 +157,8 @@ namespace EvreRex.ToolBar
             }
             set
             {
-                if (StaticBackgroundBmp != null)
+                // Assigning the same bitmap again keeps it without disposing it.
+                if (StaticBackgroundBmp != null && StaticBackgroundBmp != value)
                 {
                     StaticBackgroundBmp.Dispose();
                 }
