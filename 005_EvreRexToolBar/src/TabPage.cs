@@ -622,9 +622,8 @@ namespace EvreRex.ToolBar
             set
             {
                 // The previous bitmap is disposed before replacement, so callers must not keep
-                // using it. Assigning the same instance again disposes the image that is then
-                // kept.
-                if (this.m_backgroundImage != null)
+                // using it. Assigning the same instance again keeps it without disposing it.
+                if (this.m_backgroundImage != null && this.m_backgroundImage != value)
                 {
                     this.m_backgroundImage.Dispose();
                 }
