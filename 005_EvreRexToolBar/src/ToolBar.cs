@@ -82,6 +82,7 @@ namespace EvreRex.ToolBar
             _cursor.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
             _tools = new ToolCollection();
             _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
+            _tools.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(Tools_PropertyChanged);
             _images = new PngImageCollection();
             _images.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(OnRedrawCollectionItem);
 
@@ -989,7 +990,7 @@ namespace EvreRex.ToolBar
                 // positive value means the finger moved left or up and the next page is shown.
                 // With a scale factor of 1 and MinMouseMove at 50, a release more than 50 pixels
                 // from the press slides a page, and a shorter one counts as a tap.
-                if (Math.Abs(tmp) > MinMouseMove * Common.Layout.Margins.ScaleFactor.Height)
+                if (Math.Abs(tmp) > MinMouseMove)
                 {
                     int dim;
                     if (Orientation == Orientation.Horizontal)
@@ -2017,7 +2018,9 @@ namespace EvreRex.ToolBar
 			{
 				if (_drawingHelper != null) { _drawingHelper.Dispose(); _drawingHelper = null; }
 				if (_images != null) { _images.Dispose(); _images = null; }
-				if (_tools != null) { _tools.Dispose(); _tools = null; }
+				// The selection is not validated while the tools are cleared here, so disposal
+				// raises no SelectedToolIndexChanged.
+				if (_tools != null) { _tools.PropertyChanged -= new System.ComponentModel.PropertyChangedEventHandler(Tools_PropertyChanged); _tools.Dispose(); _tools = null; }
 				}
 			_disposed = true;
 			}
@@ -2025,10 +2028,10 @@ namespace EvreRex.ToolBar
 		/// <summary>
 		/// Tells if the Dock property should be serialized.
 		/// </summary>
-		/// <returns>True if Dock isn't Bottom.</returns>
+		/// <returns>True if Dock isn't None.</returns>
 		protected virtual bool ShouldSerializeDock()
 		{
-			return !(this.Dock == DockStyle.Bottom);
+			return !(this.Dock == DockStyle.None);
 			}
 	}
 }
