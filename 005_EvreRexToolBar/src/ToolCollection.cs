@@ -197,10 +197,13 @@ namespace EvreRex.ToolBar
                 // The appropriate item is set in the List object.
                 if ((index >= 0) && (index < List.Count))
                 {
+                    ((Tool)List[index]).PropertyChanged -= new PropertyChangedEventHandler(this.OnItemPropertyChanged);
                     ((Tool)List[index]).Dispose();
                     // The old tool has already been disposed at this point, so callers must not
                     // keep using the tool they replaced.
                     List[index] = value;
+                    value.PropertyChanged += new PropertyChangedEventHandler(this.OnItemPropertyChanged);
+                    this.OnPropertyChanged(new PropertyChangedEventArgs(CustomConstants.TOOLCOLLECTION_CHANGED));
                 }
                 else
                 {
