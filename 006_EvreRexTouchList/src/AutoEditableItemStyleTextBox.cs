@@ -347,8 +347,8 @@ namespace EvreRex.TouchList
     }
 
     /// <summary>
-    /// Empty means no format. A non-empty value is applied once while the data is converted and
-    /// again to the resulting text in Draw.
+    /// Empty means no format. A non-empty value is applied once in Draw: to the data, or to the
+    /// text when the data is a string or goes through the Converter.
     /// </summary>
     private string m_sFormatString = string.Empty;
 
@@ -553,6 +553,7 @@ namespace EvreRex.TouchList
 
       // With no row or no data, the style's Name is shown.
       string sText = this.Name;
+      bool bFormatted = false;
 
       if (rowItem != null && rowItem.Data != null)
       {
@@ -571,11 +572,13 @@ namespace EvreRex.TouchList
             // The data serves as its own format provider, so a type that implements
             // IFormatProvider can control how it is formatted.
             sText = string.Format((IFormatProvider)(rowItem.Data), FormatString, rowItem.Data);
+            bFormatted = true;
           }
           // Third: apply the format string
           else if (FormatString != null && FormatString != string.Empty)
           {
             sText = string.Format(FormatString, rowItem.Data);
+            bFormatted = true;
           }
           // Otherwise pass as is
           else
@@ -585,10 +588,8 @@ namespace EvreRex.TouchList
         }
       }
 
-      // The text is formatted a second time here. A format like "{0:N2}" leaves a string unchanged
-      // because strings ignore the spec, but a literal brace the first pass produced can make this
-      // pass throw.
-      if (!(string.Empty.Equals(FormatString)))
+      // Applies the format string when the data was not already formatted above.
+      if (!bFormatted && !string.IsNullOrEmpty(FormatString))
         try
         {
           sText = string.Format(FormatString, sText);

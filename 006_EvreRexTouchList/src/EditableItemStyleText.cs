@@ -251,6 +251,7 @@ namespace EvreRex.TouchList
       FillItemBackground(gr, offset);
 
       string sText = this.Name;
+      bool bFormatted = false;
 
       if (rowItem != null && rowItem.Data != null)
       {
@@ -267,11 +268,13 @@ namespace EvreRex.TouchList
           else if (rowItem.Data is IFormatProvider && FormatString != null && FormatString != string.Empty)
           {
             sText = string.Format((IFormatProvider)(rowItem.Data), FormatString, rowItem.Data);
+            bFormatted = true;
           }
           // Third: apply the format string
           else if (FormatString != null && FormatString != string.Empty)
           {
             sText = string.Format(FormatString, rowItem.Data);
+            bFormatted = true;
           }
           // Otherwise pass as is
           else
@@ -281,9 +284,8 @@ namespace EvreRex.TouchList
         }
       }
 
-      // Formats the text a second time; a literal brace left by the first pass can make this pass
-      // throw.
-      if (!(string.Empty.Equals(FormatString)))
+      // Applies the format string when the data was not already formatted above.
+      if (!bFormatted && !string.IsNullOrEmpty(FormatString))
         try
         {
           sText = string.Format(FormatString, sText);
