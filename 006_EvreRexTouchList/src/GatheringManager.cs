@@ -92,11 +92,18 @@ namespace EvreRex.TouchList
         return item;
       }
 
-      // A non-numeric index makes Convert throw a FormatException; an empty part does the same.
-      item.LeftImageIndex = Convert.ToInt32(parts[0]);
+      // A non-numeric or empty index makes Convert throw a FormatException; the item stays empty.
+      try
+      {
+        item.LeftImageIndex = Convert.ToInt32(parts[0]);
+        item.RightImageIndex = Convert.ToInt32(parts[3]);
+      }
+      catch (FormatException)
+      {
+        return item;
+      }
       item.Text1 = parts[1];
       item.Text2 = parts[2];
-      item.RightImageIndex = Convert.ToInt32(parts[3]);
       item.IsEmpty = false;
 
       return item;
