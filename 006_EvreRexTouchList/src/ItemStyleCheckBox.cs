@@ -228,10 +228,9 @@ namespace EvreRex.TouchList {
          if (index < 0 || this.ImageList == null || index >= this.ImageList.Images.Count || this.ImageList.Images[index] == null) {
             img = EvreRex.TouchList.Properties.Resources._02checked;
             Rectangle rect = this.GetImageDestRect(new Rectangle(this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, this.Bounds.Width, this.Bounds.Height), img.Size.Width, img.Size.Height);
-            // The computed rectangle is passed as the source area of the bitmap, and the item's
-            // top-left is the drawing point, so alignment takes effect by choosing which part of
-            // the bitmap is shown.
-            gr.DrawImage(img, this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, rect, GraphicsUnit.Pixel);
+            // The computed rectangle is the destination area, and the whole bitmap is the source,
+            // so alignment takes effect by where the bitmap is placed.
+            gr.DrawImage(img, rect, new Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel);
             return;
          }
 
