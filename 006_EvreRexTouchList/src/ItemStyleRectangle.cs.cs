@@ -105,6 +105,7 @@ namespace EvreRex.TouchList
             this.GradientBackground = new Common.Drawing.InkColor(original.GradientBackground.Color1, original.GradientBackground.Color2, original.GradientBackground.Color3, original.GradientBackground.Color4);
             this.Radius = original.Radius;
             this.UseGradient = original.UseGradient;
+            this._drawingHelper = new Common.Drawing.DrawingHelper();
         }
 
         #endregion
@@ -215,10 +216,9 @@ namespace EvreRex.TouchList
         {
             get
             {
-                // The getter returns the stored value multiplied by the display scale, but the
-                // setter stores its input unscaled. Reading and writing it back therefore
-                // compounds the scale on displays where the factor is not 1.
-                return _radius * HardwareParameters.ScaleFactor.ScaleDimensions.Height;
+                // The getter returns the stored, unscaled value; the display scale is applied
+                // when drawing.
+                return _radius;
             }
             set
             {
@@ -234,7 +234,7 @@ namespace EvreRex.TouchList
         /// <returns></returns>
         protected virtual bool ShouldSerializeRadius()
         {
-            // The default of 6 is compared against the scaled value, while the field initializer
+            // The default of 6 is compared against the stored value, while the field initializer
             // is 0, so a new instance may still be serialized.
             return Radius != 6;
         }
@@ -390,10 +390,10 @@ namespace EvreRex.TouchList
         /// <param name="anOffset">Row item's offset position</param>
         private void DrawRectangle(Graphics gr, Point anOffset)
         {
-            // The gradient path ignores FillColor and uses the scaled Radius as its corner size.
+            // The gradient path ignores FillColor and uses the scaled radius as its corner size.
             if (this._useGradient)
             {
-                DrawRoundedRect(gr, new System.Drawing.Rectangle(this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, this.Bounds.Width, this.Bounds.Height), GradientBackground, RectangleBorderColor, Radius);
+                DrawRoundedRect(gr, new System.Drawing.Rectangle(this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, this.Bounds.Width, this.Bounds.Height), GradientBackground, RectangleBorderColor, _radius * HardwareParameters.ScaleFactor.ScaleDimensions.Height);
                 return;
             }
             // The branch tests the stored _radius, unscaled. With a radius of zero, a transparent
