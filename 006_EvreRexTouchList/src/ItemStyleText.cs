@@ -248,7 +248,7 @@ namespace EvreRex.TouchList
 
 			// Subtracts the row item's own Offset so the text is positioned relative to the item
 			// rather than shifted twice.
-			Point offsetPoint = new Point(offset.X - rowItem.Offset.X, offset.Y - rowItem.Offset.Y);
+			Point offsetPoint = rowItem != null ? new Point(offset.X - rowItem.Offset.X, offset.Y - rowItem.Offset.Y) : offset;
 			DrawText(gr, text, offsetPoint);
 			RestoreClipping(gr);
 
