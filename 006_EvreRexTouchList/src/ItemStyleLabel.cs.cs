@@ -432,15 +432,8 @@ namespace EvreRex.TouchList
         /// </summary>        
         internal string[] SubWrapText(Graphics gr, Font font, string src, int width)
         {
-            List<string> strList = new List<string>();
-            // The text is split on separatorSpace, and each piece is wrapped by Wrap on its own.
-            string[] srcList = SplitText(src, separatorSpace);
-            foreach (string source in srcList)
-            {
-                string[] wstr = this.Wrap(gr, font, source, width);
-                strList.AddRange(wstr);
-            }
-            return strList.ToArray();
+            // The whole piece is passed to Wrap, which joins words onto lines as width allows.
+            return this.Wrap(gr, font, src, width);
         }
 
         /// <summary>

@@ -30,9 +30,8 @@ namespace EvreRex.TouchList
 			{
 				if (fDisplayFont != value)
 				{
-					// Unlike ItemStyleText, this disposes the old font no matter what DisposeFont
-					// says.
-					if (fDisplayFont != null)
+					// Disposes the old font only when DisposeFont allows it.
+					if (fDisplayFont != null && fDisposeFont)
 					{
 						fDisplayFont.Dispose();
 					}
@@ -321,15 +320,8 @@ namespace EvreRex.TouchList
 
 		internal string[] SubWrapText(Graphics g, Font font, string text, int lineWidth)
 		{
-			List<string> lines = new List<string>();
-			// Every space-separated word becomes a call to Wrap and so at least one line of its
-			// own, which puts each word on its own line.
-			foreach (string txt in SplitText(text, " "))
-			{
-				string[] wrappedText = Wrap(g, font, txt, lineWidth);
-				lines.AddRange(wrappedText);
-			}
-			return lines.ToArray();
+			// The whole piece is passed to Wrap, which joins words onto lines as width allows.
+			return Wrap(g, font, text, lineWidth);
 		}
 		internal string[] Wrap(Graphics g, Font font, string text, int lineWidth)
 		{
