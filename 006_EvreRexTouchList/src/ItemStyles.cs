@@ -87,7 +87,12 @@ namespace EvreRex.TouchList
             {
                 // Unlike the getter, the setter does not check the range; an out-of-range index
                 // throws from the base list.
+                ItemStyle oldStyle = base.List[index] as ItemStyle;
                 base.List[index] = value;
+                if (oldStyle != null)
+                    oldStyle.PropertyChanged -= new System.ComponentModel.PropertyChangedEventHandler(anItemStyle_PropertyChanged);
+                if (value != null)
+                    value.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler(anItemStyle_PropertyChanged);
             }
         }
         #endregion
@@ -147,12 +152,12 @@ namespace EvreRex.TouchList
         }
 
         /// <summary>
-        /// Handles parent actions after all items have been removed.
+        /// Handles parent actions before all items are removed.
         /// </summary>
-        protected override void OnClearComplete()
+        protected override void OnClear()
         {
             // Remove event sink on each ItemStyle
-            base.OnClearComplete();
+            base.OnClear();
             ItemStyle anItemStyle;
             foreach (object value in base.List)
             {
@@ -166,6 +171,14 @@ namespace EvreRex.TouchList
                     }
                 }
             }
+        }
+
+        /// <summary>
+        /// Handles parent actions after all items have been removed.
+        /// </summary>
+        protected override void OnClearComplete()
+        {
+            base.OnClearComplete();
             // Clearing raises one AllItemStylesRemoved notice rather than one OnRemoveComplete per
             // style, because the base class's Clear bypasses the single-item remove hooks.
             OnPropertyChanged(new ItemStyleChangedEventArgs("ItemStyles", ItemChangeType.AllItemStylesRemoved));
