@@ -94,11 +94,11 @@ namespace EvreRex.TouchList
         #endregion
 
         #region protected 
-        protected override void OnClearComplete()
+        protected override void OnClear()
         {
             // here we need to decouple the RowStyles from the collection
 
-            base.OnClearComplete();
+            base.OnClear();
             RowStyle RoStyle;
             foreach (object o in this.List)
             {
@@ -106,10 +106,13 @@ namespace EvreRex.TouchList
                 if (RoStyle != null)
                 {
                     RoStyle.PropertyChanged -= new PropertyChangedEventHandler(this.MRowStyle_PropertyChanged);
-                    RoStyle.Clear();
                 }
             }
+        }
 
+        protected override void OnClearComplete()
+        {
+            base.OnClearComplete();
             this.OnPropertyChanged(new ItemStyleChangedEventArgs("None", ItemChangeType.AllItemStylesRemoved));
 
         }
