@@ -138,11 +138,11 @@ namespace EvreRex.TouchList
             List.Remove(anItem);
         }
 
-        protected override void OnClearComplete()
+        protected override void OnClear()
         {
-            base.OnClearComplete();
+            base.OnClear();
 
-            // Runs after Clear, so the list is already empty and this loop finds no rows.
+            // Runs before Clear, so the list still holds the rows.
             foreach (object o in List)
             {
                 Row row = o as Row;
@@ -152,6 +152,11 @@ namespace EvreRex.TouchList
                     Parent.DisableEventHandlers(row);
                 }
             }
+        }
+
+        protected override void OnClearComplete()
+        {
+            base.OnClearComplete();
 
             if (parent != null)
             {
@@ -174,7 +179,7 @@ namespace EvreRex.TouchList
 
 			// Never drops below zero; this also runs for Remove, which does not touch the count
 			// itself.
-			if (parent.m_nAllRowsCount > 0)
+			if (parent != null && parent.m_nAllRowsCount > 0)
 				--parent.m_nAllRowsCount;
 
             base.OnRemoveComplete(index, value);
