@@ -56,6 +56,11 @@ namespace EvreRex.TransparentControls
             SetDefaults();
             // Dispose calls DeInitialize on this helper.
             draw_ = new DrawingHelper();
+            Disposed += new EventHandler(TPanelVista_Disposed);
+        }
+
+        private void TPanelVista_Disposed(object sender, EventArgs e) {
+            Dispose();
         }
         #endregion
 
@@ -121,7 +126,11 @@ namespace EvreRex.TransparentControls
                 return gradientBackground_;
             }
             set {
+                if (gradientBackground_ != null)
+                    gradientBackground_.PropertyChanged -= gradBack_PropertyChangedEvent;
                 gradientBackground_ = value;
+                if (gradientBackground_ != null)
+                    gradientBackground_.PropertyChanged += gradBack_PropertyChangedEvent;
                 DiscardSurface();
                 Invalidate();
                 OnPropertyChanged(new PropertyChangedEventArgs("GradientBackground"));
@@ -276,8 +285,8 @@ namespace EvreRex.TransparentControls
 
         #region IDispose Members
         /// <summary>
-        /// new hides Control.Dispose(), so a call made through a Control or IDisposable reference
-        /// does not reach this method.
+        /// new hides Control.Dispose(); a call made through a Control or IDisposable reference
+        /// reaches this method through the Disposed event.
         /// </summary>
         public new void Dispose() {
             Dispose(true);
@@ -290,6 +299,13 @@ namespace EvreRex.TransparentControls
                     if (draw_ != null)
                         draw_.DeInitialize();
                     gradientBackground_.PropertyChanged -= gradBack_PropertyChangedEvent;
+                    if (parent_ != null) {
+                        if (parent_ is IControlBitmap)
+                            (parent_ as IControlBitmap).GraphicsChanged -= new GraphicsChangedEventHandler(Parent_GraphicsChanged);
+                        if (parent_ is INotifyPropertyChanged)
+                            (parent_ as INotifyPropertyChanged).PropertyChanged -= new PropertyChangedEventHandler(Parent_PropertyChanged);
+                        parent_ = null;
+                    }
                     DiscardSurface();
                 }
                 isDisposed_ = true;
