@@ -48,8 +48,8 @@ namespace GARSALIX.Components.PDF4NET
 					// Continue reading the next byte
 					int readvalue = br.BaseStream.ReadByte();
 					
-					// Only this path reports end of stream. The spanning path uses
-					// BinaryReader.ReadByte, which throws at end of stream.
+					// End of stream is reported here and at the end of a spanning read. Mid-code
+					// reads in the spanning path use BinaryReader.ReadByte, which throws at end of stream.
 					if ( readvalue >= 0 )
 					{
 						sourceByte = (byte) readvalue;
@@ -92,7 +92,13 @@ namespace GARSALIX.Components.PDF4NET
 					if ( bitCount == 0)
 					{
 						if (sourceBitIndex == 8 )
-							sourceByte = (byte) br.ReadByte();
+						{
+							int nextvalue = br.BaseStream.ReadByte();
+							if ( nextvalue >= 0 )
+								sourceByte = (byte) nextvalue;
+							else
+								hasNext = false;
+						}
 						break;
 					}
 
