@@ -35,6 +35,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
             // at startPos + pattern.Length, and matching runs right to left.
             position = j + startPos;
 
+            if (position > textLength)
+                return -1;
+
             do
             {
                 byte s = text[position - 1];
