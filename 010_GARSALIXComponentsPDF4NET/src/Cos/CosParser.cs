@@ -49,9 +49,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
             // cnvt byte to string
             String str = Encoding.ASCII.GetString(data, 0, data.Length);
 
-            // Splitting on brackets and spaces leaves empty entries, which are skipped below. Tabs
-            // and newlines are not separators, so such tokens reach Parse with them inside.
-            String[] numbers = str.Split('[', ' ', ']');
+            // Splitting on brackets and PDF white space leaves empty entries, which are skipped
+            // below.
+            String[] numbers = str.Split('[', ' ', ']', '\t', '\n', '\r', '\f', '\0');
 
             List<float> fArray = new List<float>();
 
@@ -77,7 +77,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
 
             // Same splitting rules as ParseRealArray. Tokens with a decimal point fail
             // Int32.Parse.
-            String[] numbers = str.Split('[', ' ', ']');
+            String[] numbers = str.Split('[', ' ', ']', '\t', '\n', '\r', '\f', '\0');
 
             List<int> iArray = new List<int>();
 
