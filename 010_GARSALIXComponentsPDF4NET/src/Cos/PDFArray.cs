@@ -170,8 +170,8 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 }
 
                 this.items[index] = value;
-                // Only this setter marks the array modified; Add, Insert, Remove, RemoveAt and
-                // Clear leave the flag as it is.
+                // This setter, like Add, Insert, Remove, RemoveAt and Clear, marks the array
+                // modified.
                 modified = true;
             }
         }
@@ -184,6 +184,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             if (item == null) { throw new ArgumentNullException("item", "item cannot be null."); }
             this.items.Add(item);
+            modified = true;
         }
 
         /// <summary>
@@ -197,6 +198,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             // Collection<T> throws ArgumentOutOfRangeException for an index outside 0..Length; an
             // index equal to Length appends.
             this.items.Insert(index, item);
+            modified = true;
         }
 
         /// <summary>
@@ -205,6 +207,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         public void Clear()
         {
             this.items.Clear();
+            modified = true;
         }
 
         /// <summary>
@@ -219,6 +222,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             }
 
             this.items.RemoveAt(index);
+            modified = true;
         }
 
         /// <summary>
@@ -229,7 +233,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
         {
             // An item that is not in the array is ignored without error; matching uses the items'
             // Equals.
-            this.items.Remove(obj);
+            if (this.items.Remove(obj)) { modified = true; }
         }
 
         /// <summary>
