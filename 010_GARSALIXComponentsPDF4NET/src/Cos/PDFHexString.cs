@@ -95,8 +95,6 @@ namespace GARSALIX.Components.PDF4NET.Cos
         /// <returns>Cloned PDFHexString, not added in PDFDocument</returns>
         protected internal override PDFObject CloneObject(System.Collections.Hashtable cloningCache)
         {
-            // Value is assigned after BinaryValue, and the Value setter clears the byte array, so
-            // the copied bytes do not survive on the clone.
             PDFHexString str = new PDFHexString();
             if (BinaryValue != null)
             {
@@ -104,7 +102,8 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 Array.Copy(BinaryValue, binaryValue, binaryValue.Length);
                 str.BinaryValue = binaryValue;
             }
-            str.Value = Value;
+            // The string value is set on the field directly, so the copied bytes are kept.
+            str.fsValue = fsValue;
             return str;
         }
     }

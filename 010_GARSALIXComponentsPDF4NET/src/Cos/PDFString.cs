@@ -145,9 +145,8 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 Array.Copy(BinaryValue, binaryValue, binaryValue.Length);
                 str.BinaryValue = binaryValue;
             }
-            // The Value setter clears BinaryValue, so the copied bytes are discarded and the clone
-            // keeps only the string value.
-            str.Value = Value;
+            // The string value is set on the field directly, so the copied bytes are kept.
+            str.fsValue = fsValue;
             return str;
         }
 
@@ -165,7 +164,9 @@ namespace GARSALIX.Components.PDF4NET.Cos
 
         internal override PDFObject Duplicate()
         {
-            return new PDFString(fsValue);
+            PDFString str = new PDFString(fsValue);
+            str.byteValue = byteValue;
+            return str;
         }
     }
 }
