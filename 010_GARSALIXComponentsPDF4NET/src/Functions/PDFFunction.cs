@@ -223,7 +223,15 @@ namespace GARSALIX.Components.PDF4NET.Functions
         /// <param name="newItem"></param>
         protected override void SetItem(int index, PDFFunction newItem)
         {
+            PDFFunction oldItem = this[index];
             base.SetItem(index, newItem);
+            // The old raw entry is replaced in place so the underlying array stays in step.
+            int rawIndex = (oldItem != null) ? functionsArray.IndexOf(oldItem.RawFunction) : -1;
+            if (rawIndex != -1)
+            {
+                functionsArray.Remove(oldItem.RawFunction);
+                functionsArray.Insert(rawIndex, newItem.RawFunction);
+            }
         }
 
         /// <summary>
