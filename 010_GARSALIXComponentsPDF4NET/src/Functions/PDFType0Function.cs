@@ -181,6 +181,8 @@ namespace GARSALIX.Components.PDF4NET.Functions
 
             double[] newRgs = new double[outputCount];
             double[] unclippedValues = new double[outputCount];
+            double[] encode = this.Encode;
+            double[] decode = this.Decode;
 
             //Step 1: Limit...
             for (int k = 0; k < inputCount; k++)
@@ -191,8 +193,8 @@ namespace GARSALIX.Components.PDF4NET.Functions
                     Domain[2 * k]), Domain[2 * k + 1]);
                 encodedValues[k] = Interpolate(argumentValues[k],
                     Domain[2 * k],
-                    Domain[2 * k + 1], Encode[2 * k],
-                    Encode[2 * k + 1]);
+                    Domain[2 * k + 1], encode != null ? encode[2 * k] : 0,
+                    encode != null ? encode[2 * k + 1] : this.Size[k] - 1);
 
                 // Encoded values are clamped to valid sample indices, so with Size 10 an encoded
                 // 12.3 becomes 9.
@@ -228,7 +230,8 @@ namespace GARSALIX.Components.PDF4NET.Functions
                 // A raw sample of 0 to 2^bits-1 maps linearly onto its decode pair; with 8 bits,
                 // 255 gives the decode maximum.
                 unclippedValues[j] = Interpolate(unclippedValues[j], 0, (1 << this.BitsPerSample) - 1,
-                    Decode[2 * j], Decode[2 * j + 1]);
+                    decode != null ? decode[2 * j] : Range[2 * j],
+                    decode != null ? decode[2 * j + 1] : Range[2 * j + 1]);
 
                 newRgs[j] = Math.Min(Math.Max(unclippedValues[j], Range[2 * j]), Range[2 * j + 1]);
             }
