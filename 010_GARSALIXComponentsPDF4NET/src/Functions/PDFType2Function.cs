@@ -139,7 +139,7 @@ namespace GARSALIX.Components.PDF4NET.Functions
             {
                 // Linear for exponent 1: with c0 0, c1 1 and input 0.25, output is 0.25. The input
                 // is not clamped to the domain here.
-                newRgs[j] = c0[j] + Math.Pow(arguments[0], exp) * (c1[j] - c0[j]);
+                newRgs[j] = (c0 != null ? c0[j] : 0) + Math.Pow(arguments[0], exp) * ((c1 != null ? c1[j] : 1) - (c0 != null ? c0[j] : 0));
             }
 
             return newRgs;
