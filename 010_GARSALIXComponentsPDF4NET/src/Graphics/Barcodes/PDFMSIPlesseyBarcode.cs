@@ -34,7 +34,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 		}
 		/// <summary>
 		/// Weights run 2,3,...,7 and then wrap back to 2, starting from the rightmost digit. A
-		/// remainder of 1 would make 11-1=10, and 48+10 is ':', which is not a digit.
+		/// remainder of 1 makes 11-1=10, which is written as the two digits "10".
 		/// </summary>
 		internal protected override char[] GetCheckSumSymbols()
 		{
@@ -54,6 +54,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 				}
 				if(checkSum%11==0)
 					symbol[0]='0';
+				else if(checkSum%11==1)
+					return new char[]{'1','0'};
 				else
 					symbol[0]=(char)(48+(11-checkSum%11));
 				return symbol;
