@@ -53,10 +53,10 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
         protected override string GetBarcodeText()
         {
             // The text is grouped with the check digit already appended: 4-digit groups when the
-            // data starts with "91" (22 characters), or 3,5,4... groups for the 30-character form.
+            // data starts with "91" or is shorter than 30 characters, or 3,5,4... groups for the 30-character form.
             string dataWithChecksum = this.GetDataForChecksum();
             
-            if (dataWithChecksum.StartsWith("91"))
+            if (dataWithChecksum.StartsWith("91") || dataWithChecksum.Length < 30)
             {
                 return dataWithChecksum.Substring(0, 4) + " " +
                     dataWithChecksum.Substring(4, 4) + " " +
