@@ -168,7 +168,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 double[] rgbComponents = new double[3];
 
                 rgbComponents[0] = (X * 3.2410 - Y * 1.5374 - Z * 0.4986);
-                rgbComponents[1] = (-X * 0.9692 + Y * 1.8760 - Z * 0.0416);
+                rgbComponents[1] = (-X * 0.9692 + Y * 1.8760 + Z * 0.0416);
                 rgbComponents[2] = (X * 0.0556 - Y * 0.2040 + Z * 1.0570);
 
                 for (int i = 0; i < 3; i++)
