@@ -174,10 +174,10 @@ namespace GARSALIX.Components.PDF4NET.Graphics
         /// </summary>
         public override object Clone()
         {
-            // The setter checks the new array's length against the colorant count. Values are then
+            // The new array is stored directly with this color's length. Values are then
             // copied into it, so the clone does not share the array.
             PDFDeviceNColor c=new PDFDeviceNColor(ColorSpace as PDFDeviceNColorSpace);
-            c.ColorComponents=new double[this.ColorComponents.Length];
+            c.colorComponents=new double[this.ColorComponents.Length];
             for (int i=0;i<this.ColorComponents.Length;i++)
             {
                 c.ColorComponents[i] = this.ColorComponents[i];
