@@ -1430,11 +1430,17 @@ namespace GARSALIX.Components.PDF4NET
 		/// </summary>
 		public void Dispose()
 		{
-			// Dispose does not check for null, so attachments or javaScripts left null by loading
-			// cause a NullReferenceException here.
+			// Loading may leave attachments or javaScripts null, so they are cleared only when
+			// present.
 			pages.Clear();
-			attachments.Clear();
-			javaScripts.Clear();
+			if (attachments != null)
+			{
+				attachments.Clear();
+			}
+			if (javaScripts != null)
+			{
+				javaScripts.Clear();
+			}
 
 			openAction = null;
 			beforeCloseAction = null;
