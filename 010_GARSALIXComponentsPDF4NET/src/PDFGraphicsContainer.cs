@@ -95,8 +95,9 @@ namespace GARSALIX.Components.PDF4NET
 			if (xr != null)
 			{
 				PDFDictionary fonts = xr.GetDictionary("/Font", null);
-				// The font resources must have a /Font dictionary; the result of this lookup is
-				// not checked for null.
+				// When the resources have no /Font dictionary there is no font to reuse.
+				if (fonts == null)
+					return result;
 				var keys = fonts.Keys;
 
 				foreach (string k in keys)
