@@ -39,6 +39,9 @@ namespace GARSALIX.Components.PDF4NET
             {
                 PDFCosObject jsObject = m_jsArray.GetCosObject(start + 1);
                 PDFJavaScript javaScript = new PDFJavaScript(jsObject);
+                // The loaded action keeps its other entries and takes the wrapper's /JS, so edits
+                // to Script reach the document.
+                jsObject.Dictionary.SetObject("/JS", javaScript.JavaScriptObject.Dictionary.GetObject("/JS"));
                 // Base insert is used so loaded entries do not get a second generated name.
                 base.InsertItem(start / 2, javaScript);
             }
