@@ -437,7 +437,7 @@ namespace GARSALIX.Components.PDF4NET
 			set
 			{
 				this.pageSize = value;
-				if (this.pageSize == PDFPageSize.User)
+				if (this.pageSize == PDFPageSize.A0)
 				{
 					this.Width = 2380.0;
 					this.Height = 3368.0;
