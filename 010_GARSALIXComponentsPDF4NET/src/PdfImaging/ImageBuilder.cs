@@ -60,9 +60,10 @@ namespace PdfImaging {
                     if (data[i] != 0)
                         data[i] = alpha;
                 }
-                // The stream is re-encoded without reading the old /Filter back, so the mask's
-                // /Filter entry must already name the encoding this call produces.
+                // The stream is re-encoded, so the mask's /Filter entry is set to name the
+                // encoding this call produces.
                 softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(data);
+                softMask.Dictionary.SetName("/Filter", "/FlateDecode");
                 // /Length must match the re-encoded stream, otherwise readers misread the object.
                 softMask.Dictionary.SetInteger("/Length", softMask.Stream.Length);
             }
