@@ -255,6 +255,11 @@ namespace GARSALIX.Components.PDF4NET.Security
         {
             _md5 = new MD5CryptoServiceProvider();
 
+            // Plain metadata needs revision 4, which CreateEncryptionDictionary writes with a
+            // 128-bit key, so the key is derived at that size too
+            if (algorithm == EncryptionAlgorithm.RC4 && !encryptMetadata)
+                key = EncryptionKeySize.Use128BitKey;
+
             BuildPaddedPasswords();
 
             ComputeOwnerKey(existingOwnerKey);
