@@ -223,10 +223,13 @@ namespace TrueTypeFonts
 
 				pos = pos + 2;
 
-				// Components are added to usedGlyphs but not walked in turn here, so nested
-				// composites add only their first level.
+				// Components are added to usedGlyphs and walked in turn here, so nested
+				// composites add every level.
 				if (!usedGlyphs.ContainsKey(ix))
+				{
 					usedGlyphs.Add(ix, ' ');
+					CheckGlyphComponents(ix, glyfTable, locaOffsets);
+				}
 
 				if ((flags & MORE_COMPONENTS) == 0)
 					return;
@@ -286,6 +289,9 @@ namespace TrueTypeFonts
 			while (i < newLocaOffsets.Length)
 			{
 				newLocaOffsets[i] = length;
+
+				while (j < glyphsUsed.Length && glyphsUsed[j] < i)
+					++j;
 
 				if (j < glyphsUsed.Length && glyphsUsed[j] == i)
 				{
