@@ -344,7 +344,7 @@ namespace GARSALIX.Components.PDF4NET
                     {
                         if (colors == 1)
                         {
-                            result[y * columns + x] = data[y * columns + x];
+                            result[y * columns + x] = (byte)((data[y * columns + x] + result[y * columns + x - 1]) & 255);
                         }
                         if (colors > 1)
                         {
@@ -476,43 +476,55 @@ namespace GARSALIX.Components.PDF4NET
                     int rows = data.Length / bytesPerPixel;
                     result = new byte[height * columns * colors];
                     int destIdx = 0;
+                    int filterBpp = (colors * 4 + 7) / 8;
+                    byte[] prior = new byte[bytesPerPixel];
                     for (int r = 0; r < rows; r++)
                     {
                         byte ftype = data[r * bytesPerPixel];
                         int idx = 0;
+                        byte[] cur = new byte[bytesPerPixel];
                         for (int idx2 = 1; idx2 < bytesPerPixel; idx2++)
                         {
                             byte val = data[r * bytesPerPixel + idx2];
+                            byte leftVal = idx2 > filterBpp ? cur[idx2 - filterBpp] : (byte)0;
+                            byte upVal = prior[idx2];
+                            byte upLeftVal = idx2 > filterBpp ? prior[idx2 - filterBpp] : (byte)0;
                             switch (ftype)
                             {
                                 case 0: //none
                                     break;
                                 case 1: //sub
-                                    continue;
+                                    val = (byte)((val + leftVal) & 0xff);
+                                    break;
                                 case 2: //up
-                                    continue;
+                                    val = (byte)((val + upVal) & 0xff);
+                                    break;
                                 case 3: //average
-                                    continue;
+                                    val = (byte)((val + (leftVal + upVal) / 2) & 0xff);
+                                    break;
                                 case 4: //paeth
-                                    continue;
+                                    val = (byte)((val + PaethPredictor(leftVal, upVal, upLeftVal)) & 0xff);
+                                    break;
                                 default:
                                     continue;
                             }
+                            cur[idx2] = val;
                             byte a = (byte)((val >> 4) & 0xf);
-                            if (idx < columns && destIdx < result.Length)
+                            if (idx < columns * colors && destIdx < result.Length)
                             {
                                 result[destIdx] = a;
                                 destIdx++;
                                 idx++;
                             }
                             byte b = (byte)(val & 0xf);
-                            if (idx < columns && destIdx < result.Length)
+                            if (idx < columns * colors && destIdx < result.Length)
                             {
                                 result[destIdx] = b;
                                 destIdx++;
                                 idx++;
                             }
                         }
+                        prior = cur;
                     }
                 }
                 if (flatDecode == 8)
@@ -562,7 +574,7 @@ namespace GARSALIX.Components.PDF4NET
                                     }
                                     else
                                     {
-                                        b = gval;
+                                        b = gval + (leftAvg + aboveAvg) / 2;
                                     }
                                     bval = (byte)(b & 0xff);
                                     result[gy * bytesPerRow + x] = bval;
