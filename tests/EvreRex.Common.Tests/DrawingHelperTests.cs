@@ -73,6 +73,27 @@ namespace EvreRex.Common.Tests
 		}
 	
 		[Fact]
+		public void WithoutGdiPlusASquareCorneredFillTakesItsBorder()
+		{
+			EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = true;
+			try
+			{
+				using (var bmp = new Bitmap(100, 60))
+				using (var g = Graphics.FromImage(bmp))
+				using (var dh = new DrawingHelper())
+				{
+					g.Clear(Color.White);
+					dh.FillRoundedRect(g, new Rectangle(0, 0, 100, 60), 0, new InkColor(Color.White, Color.Empty, Color.Empty, Color.White), Color.Black, 1, GradientFillDirection.TopToBottom);
+					Assert.True(bmp.GetPixel(50, 0).R < 128);
+				}
+			}
+			finally
+			{
+				EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = false;
+			}
+		}
+
+		[Fact]
 		public void WithoutGdiPlusTheManagedShapesDrawTheSame()
 		{
 			EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = true;

@@ -60,6 +60,18 @@ namespace EvreRex.Common.Tests
 		}
 
 		[Fact]
+		public void TextAfterAnOverWidePieceIsKept()
+		{
+			using (var bmp = new Bitmap(1, 1))
+			using (var g = Graphics.FromImage(bmp))
+			{
+				// "ab," fits, the alphabet piece does not and is carried over, then cut by characters.
+				string text = "ab,cdefghijklmnopqrstuvwxyz,xy";
+				Assert.Equal(text, string.Concat(TextWrapper.WrapText(g, font, text, 60, new[] { "," })));
+			}
+		}
+
+		[Fact]
 		public void AlignsTextInTheRectangle()
 		{
 			using (var topLeft = Draw("Hello", Alignment.TopLeft, TextWrappingModes.Auto))

@@ -119,6 +119,27 @@ namespace EvreRex.LineChart.Tests
         }
 
         [Fact]
+        public void PanningByOneWholeSpan_MovesBothBounds()
+        {
+            // A drag across the whole plot: the new range ends at the current minimum.
+            LinearXAxisLong x = Place(new LinearXAxisLong { MaxValue = 100 }, 0, 0, 100);
+            x.ScaleAxis(-100);
+            Assert.Equal(-100L, x.MinValue);
+            Assert.Equal(0L, x.MaxValue);
+
+            LinearYAxisFloat y = Place(new LinearYAxisFloat { MaxValue = 10f }, 0, 100, 100);
+            y.SetRange(-10f, 0f);
+            Assert.Equal(-10f, y.MinValue);
+            Assert.Equal(0f, y.MaxValue);
+
+            DateTime start = new DateTime(2000, 1, 1);
+            LinearXAxisDateTime t = Place(new LinearXAxisDateTime(), 0, 100, 240);   // 1 .. 2 January
+            t.SetRange(start.AddDays(-1), start);
+            Assert.Equal(start.AddDays(-1), t.MinValue);
+            Assert.Equal(start, t.MaxValue);
+        }
+
+        [Fact]
         public void SeriesLines_AreClippedToThePlotArea()
         {
             LinearXAxisLong x; LinearYAxisFloat y;

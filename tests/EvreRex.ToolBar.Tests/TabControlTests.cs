@@ -137,6 +137,25 @@ namespace EvreRex.ToolBar.Tests
         }
 
         [Fact]
+        public void RemovingTheSelectedFirstPageSelectsThePageAfterIt()
+        {
+            TabControl tabs = MainTabs(3);
+            using (UI.Host(tabs))
+            {
+                ToolBar bar = UI.TabBar(tabs);
+                TabPage next = tabs.TabPages[1];
+
+                tabs.TabPages.RemoveAt(0);
+
+                Assert.Equal(0, tabs.SelectedTabIndex);
+                Assert.Same(next, tabs.SelectedTabPage);
+                Assert.True(next.Visible);
+                Assert.False(tabs.TabPages[1].Visible);
+                Assert.Equal(2, bar.Tools.Count);
+            }
+        }
+
+        [Fact]
         public void AddingAPageFitsItBesideTheTabBarWithoutMovingItsControls()
         {
             TabPage page = new TabPage();

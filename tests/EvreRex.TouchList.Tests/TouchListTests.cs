@@ -456,5 +456,80 @@ namespace EvreRex.TouchList.Tests
                 Assert.Equal("Flow", clicked.RowItem.Data);
             }
         }
+
+        [Fact]
+        public void AnEditableItemAppliesItsFormatStringOnce()
+        {
+            object[] data = { 5, "5 mL" };
+            string[] formats = { "{0} mL", "" };
+            Bitmap[] shown = new Bitmap[2];
+            for (int i = 0; i < 2; i++)
+            {
+                TouchList list = new TouchList();
+                list.Size = new Size(200, 150);
+                EditableItemStyleText text = new EditableItemStyleText();
+                text.ForeColor = Color.Red;
+                text.Font = new Font(FontFamily.GenericSansSerif, 20, FontStyle.Bold);
+                text.FormatString = formats[i];
+                list.RowStyles.Add(Style("Normal", 40, text, "Editable"));
+                list.Rows.Add(new Row(0, 0));
+                object value = data[i];
+                list.GatheringItemEvent += delegate(object sender, GatheringItemEventArgs args)
+                {
+                    args.Item = new RowItem();
+                    args.Item.Data = value;
+                };
+                using (UI.Host(list))
+                    shown[i] = UI.Paint(list);
+            }
+
+            // 5 through "{0} mL" shows "5 mL", as the plain text does, not "5 mL mL".
+            Assert.True(UI.RedPixels(shown[1], new Rectangle(0, 0, 150, 39)) > 20);
+            for (int x = 0; x < 150; x++)
+                for (int y = 0; y < 39; y++)
+                    Assert.Equal(shown[1].GetPixel(x, y).ToArgb(), shown[0].GetPixel(x, y).ToArgb());
+        }
+
+        [Fact]
+        public void AToStringItemKeepsWordsThatFitOnOneLine()
+        {
+            TouchList list = new TouchList();
+            list.Size = new Size(200, 150);
+            list.UseGradientBackground = false;
+            list.BackColor = Color.White;
+            ItemStyleToString text = new ItemStyleToString();
+            text.ForeColor = Color.Red;
+            text.Font = new Font(FontFamily.GenericSansSerif, 14, FontStyle.Bold);
+            text.Alignment = EvreRex.Common.Layout.Alignment.TopLeft;
+            list.RowStyles.Add(Style("Normal", 80, text, "ToString"));
+            list.Rows.Add(new Row(0, 0));
+            list.GatheringItemEvent += delegate(object sender, GatheringItemEventArgs args)
+            {
+                args.Item = new RowItem();
+                args.Item.Data = "Flow rate";
+            };
+            using (UI.Host(list))
+            {
+                Bitmap shown = UI.Paint(list);
+                Assert.True(UI.RedPixels(shown, new Rectangle(0, 0, 150, 25)) > 20);
+                // "rate" stays beside "Flow" rather than dropping to a line of its own.
+                Assert.Equal(0, UI.RedPixels(shown, new Rectangle(0, 30, 150, 49)));
+            }
+        }
+
+        [Fact]
+        public void ACopiedRectangleItemDrawsItsGradient()
+        {
+            TouchList list = new TouchList();
+            list.Size = new Size(200, 150);
+            ItemStyleRectangle original = new ItemStyleRectangle();
+            original.Radius = 6;
+            original.UseGradient = true;
+            original.GradientBackground = new EvreRex.Common.Drawing.InkColor(Color.Red, Color.Red, Color.Red, Color.Red);
+            list.RowStyles.Add(Style("Normal", 40, (ItemStyle)original.Clone(), "Box"));
+            list.Rows.Add(new Row(0, 0));
+            using (UI.Host(list))
+                Assert.True(UI.RedPixels(UI.Paint(list), new Rectangle(0, 0, 150, 39)) > 1000);
+        }
     }
 }

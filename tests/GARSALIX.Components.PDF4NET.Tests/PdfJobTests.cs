@@ -35,6 +35,21 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void PageSizeSetOnAPageIsKept()
+		{
+			PDFDocument document = new PDFDocument();
+			document.AddPage().Size = PDFPageSize.A0;
+			PDFPage user = document.AddPage();
+			user.Width = 500;
+			user.Height = 700;
+			user.Size = PDFPageSize.User;
+			string info = Poppler.Run("pdfinfo", "-f 1 -l 2 \"" + Poppler.Save(document) + "\"");
+
+			Assert.Matches(@"Page\s+1 size:\s+2380 x 3368", info);
+			Assert.Matches(@"Page\s+2 size:\s+500 x 700", info);
+		}
+
+		[Fact]
 		public void ShapesAreDrawnWhereTheyWereDrawn()
 		{
 			PDFDocument document = new PDFDocument();

@@ -43,6 +43,7 @@ namespace GARSALIX.Components.PDF4NET.Tests
 				Tuple.Create(EncryptionAlgorithm.RC4, EncryptionKeySize.Use40BitKey, true, "/Length 40\n/O", "/V 1\n/R 2"),
 				Tuple.Create(EncryptionAlgorithm.RC4, EncryptionKeySize.Use128BitKey, true, "/Length 128\n/O", "/V 2\n/R 3"),
 				Tuple.Create(EncryptionAlgorithm.RC4, EncryptionKeySize.Use128BitKey, false, "/CFM /V2", "/V 4\n/R 4"),
+				Tuple.Create(EncryptionAlgorithm.RC4, EncryptionKeySize.Use40BitKey, false, "/CFM /V2", "/V 4\n/R 4"),
 				Tuple.Create(EncryptionAlgorithm.Aes, EncryptionKeySize.Use40BitKey, true, "/CFM /AESV2", "/V 4\n/R 4"),
 			};
 			foreach (var c in cases)
