@@ -1522,12 +1522,12 @@ namespace EvreRex.LineChart
 
       private void UpdateOriginalFont()
         {
-            // On Windows CE the original font is a new object from f.ac, built from the current
-            // name, Font.Size + 3 (10 for the default 7) and 90. Elsewhere it is the Font instance
-            // itself, so both fields then refer to one object.
+            // On Windows CE the original font is a new object from FontHelper.CreateRotatedFont,
+            // built from the current name, Font.Size + 3 (10 for the default 7) and 90. Elsewhere it
+            // is the Font instance itself, so both fields then refer to one object.
             if (Environment.OSVersion.Platform == PlatformID.WinCE)
             {
-                SetOriginalFont(f.ac(Font.Name, Font.Size + 3f, 90));
+                SetOriginalFont(FontHelper.CreateRotatedFont(Font.Name, Font.Size + 3f, 90));
             }
             else
             {

@@ -5,12 +5,12 @@ namespace EvreRex.Common.PlatformHelper
     /// <summary>
     /// Font helper of the Windows CE path, where axis labels are turned by a rotated font.
     /// </summary>
-    internal static class f
+    internal static class FontHelper
     {
         /// <summary>
         /// Builds the label font with the given escapement in degrees, through a LOGFONT.
         /// </summary>
-        internal static Font ac(string name, float size, int angle = 90)
+        internal static Font CreateRotatedFont(string name, float size, int angle = 90)
         {
             using (Font font = new Font(name, size, FontStyle.Regular))
             {
