@@ -415,9 +415,9 @@ namespace EvreRex.LineChart
     /// </summary>
     protected virtual bool ShouldSerializeColor()
     {
-      // m.bj is also the field initializer and the value used in ResetColor. Keep all three in
-      // step.
-      return Color != m.bj;
+      // AxisAppearanceDefaults.Color is also the field initializer and the value used in
+      // ResetColor. Keep all three in step.
+      return Color != AxisAppearanceDefaults.Color;
     }
 
     /// <summary>
@@ -425,7 +425,7 @@ namespace EvreRex.LineChart
     /// </summary>
     protected virtual void ResetColor()
     {
-      Color = m.bj;
+      Color = AxisAppearanceDefaults.Color;
     }
 
     /// <summary>
@@ -462,9 +462,9 @@ namespace EvreRex.LineChart
     /// </summary>
     protected virtual bool ShouldSerializeGridColor()
     {
-      // m.bk is also the field initializer and the value used in ResetGridColor. Keep all three in
-      // step.
-      return GridColor != m.bk;
+      // AxisAppearanceDefaults.GridColor is also the field initializer and the value used in
+      // ResetGridColor. Keep all three in step.
+      return GridColor != AxisAppearanceDefaults.GridColor;
     }
 
     /// <summary>
@@ -472,7 +472,7 @@ namespace EvreRex.LineChart
     /// </summary>
     protected virtual void ResetGridColor()
     {
-      GridColor = m.bk;
+      GridColor = AxisAppearanceDefaults.GridColor;
     }
 
     /// <summary>
@@ -1696,7 +1696,7 @@ namespace EvreRex.LineChart
     /// <summary>
     /// The location of the axis.
     /// </summary>
-    private Point m_pLocation = m.bi;
+    private Point m_pLocation = AxisAppearanceDefaults.Location;
     /// <summary>
     /// The axis' cached size.
     /// </summary>
@@ -1712,11 +1712,11 @@ namespace EvreRex.LineChart
     /// <summary>
     /// The axis' color.
     /// </summary>
-    private Color m_clrColor = m.bj;
+    private Color m_clrColor = AxisAppearanceDefaults.Color;
     /// <summary>
     /// The axis' grid color.
     /// </summary>
-    private Color m_clrGridColor = m.bk;
+    private Color m_clrGridColor = AxisAppearanceDefaults.GridColor;
     /// <summary>
     /// Whether to show grid lines.
     /// </summary>
