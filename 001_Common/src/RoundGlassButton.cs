@@ -195,12 +195,12 @@ internal sealed class VignetteRenderer
 
     /// <summary>
     /// Divides the y offset by height/width, which turns the ellipse into a circle of radius x2.
-    /// For a 100x50 image, asd is 0.5, so a vertical offset of 25 counts as 50.
+    /// For a 100x50 image, aspectRatio is 0.5, so a vertical offset of 25 counts as 50.
     /// </summary>
     private static double FindLength(int x1, int y1, int x2, int y2)
     {
-        double asd = (float)y2 / (float)x2;
-        return Math.Sqrt((x1 - x2) * (x1 - x2) + (y1 - y2) / asd * ((y1 - y2) / asd));
+        double aspectRatio = (float)y2 / (float)x2;
+        return Math.Sqrt((x1 - x2) * (x1 - x2) + (y1 - y2) / aspectRatio * ((y1 - y2) / aspectRatio));
     }
 
     /// <summary>
