@@ -815,8 +815,7 @@ internal static partial class ImageCodecs
             {
                 text = errorCode.ToString( "X8" );
             }
-            var msg = "Error: " + text;
-            return msg;
+            return "Error: " + text;
         }
     }
 

@@ -146,8 +146,7 @@ namespace EvreRex.LineChart
             {
                 // The public minimum is the stored exponent raised back to a value; an exponent of
                 // -1 reads back as 0.1.
-                float min = (float)Math.Pow(10, GetDispMinValueAsDouble());
-                return min;
+                return (float)Math.Pow(10, GetDispMinValueAsDouble());
             }
             set
             {
@@ -200,8 +199,7 @@ namespace EvreRex.LineChart
         {
             get
             {
-                float max = (float)Math.Pow(10, GetDispMaxValueAsDouble());
-                return max;
+                return (float)Math.Pow(10, GetDispMaxValueAsDouble());
             }
             set
             {
@@ -455,8 +453,7 @@ namespace EvreRex.LineChart
             // Linear interpolation in exponent space: a position halfway up a -1 to 3 range gives
             // exponent 1, returned as 10.
             float result = (float)GetDispMinValueAsDouble() + ((float)GetDispMaxValueAsDouble() - (float)GetDispMinValueAsDouble()) * ((float)(GetLocation().Y - yPos) / (float)GetLength());
-            float ret = (float)Math.Pow(10, result);
-            return ret;
+            return (float)Math.Pow(10, result);
         }
 
         /// <summary>

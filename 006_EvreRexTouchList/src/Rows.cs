@@ -96,8 +96,7 @@ namespace EvreRex.TouchList
 
         internal int AddEmptyRow(Row anItem)
         {
-            int result = List.Add(anItem);
-            return result;
+            return List.Add(anItem);
         }
 
         public virtual bool Contains(Row anItem)
