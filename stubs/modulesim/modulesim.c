@@ -1,8 +1,8 @@
 /*
  * Stand-in for the analyser's hardware: the four measuring modules (part 7319, one per
  * channel) and the backplane (part 7316), each on its own serial line. Not the real
- * firmware: a plain simulator that answers the command set the program sends (see
- * shared/gaps/009-valretro.md, "The device"), so the program runs without the hardware.
+ * firmware: a plain simulator that answers the command set the program sends, so the
+ * program runs without the hardware.
  *
  * One process serves five lines: the device ends of socat pseudo-terminal pairs
  * (-d DIR serves DIR/ch1.dev..DIR/ch4.dev and DIR/bp.dev, or five paths are given).
