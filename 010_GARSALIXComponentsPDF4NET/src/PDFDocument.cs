@@ -323,7 +323,7 @@ namespace GARSALIX.Components.PDF4NET
 			this.UpdateMetadata();
 
 			// Saving
-			int writerParameter = pdf4net_symbol04.pdf4net_symbol00();
+			int writerParameter = PDFHelper.NextRandom();
 
 			// Every save builds a new writer with a fresh visited-object map, so objects marked on
 			// one save do not suppress output on the next.
@@ -416,7 +416,7 @@ namespace GARSALIX.Components.PDF4NET
 								{
 									if (!keepMarkers)
 									{
-										pdf4net_symbol04.pdf4net_symbol00(contentStream.InternalStream, "Q\n");
+										PDFHelper.WriteAscii(contentStream.InternalStream, "Q\n");
 									}
 								}
 							}
@@ -429,7 +429,7 @@ namespace GARSALIX.Components.PDF4NET
 								{
 									if (!keepMarkers)
 									{
-										pdf4net_symbol04.pdf4net_symbol00(contentStream.InternalStream, "Q\n");
+										PDFHelper.WriteAscii(contentStream.InternalStream, "Q\n");
 									}
 								}
 							}
@@ -457,7 +457,7 @@ namespace GARSALIX.Components.PDF4NET
 								if (streamType != "/PageEnvelope")
 								{
 									contentStream.Dictionary.SetName("/Filter", "/FlateDecode");
-									contentStream.Stream = pdf4net_symbol04.pdf4net_symbol05(contentStream.Stream);
+									contentStream.Stream = PDFHelper.EncodeFlate(contentStream.Stream);
 								}
 							}
 						}
@@ -468,11 +468,11 @@ namespace GARSALIX.Components.PDF4NET
 			// has been scanned.
 			if (envelopeStream != null)
 			{
-				pdf4net_symbol04.pdf4net_symbol00(envelopeStream.InternalStream, "Q\n");
+				PDFHelper.WriteAscii(envelopeStream.InternalStream, "Q\n");
 			}
 			if (endLayerStream != null)
 			{
-				pdf4net_symbol04.pdf4net_symbol00(endLayerStream.InternalStream, "Q\n");
+				PDFHelper.WriteAscii(endLayerStream.InternalStream, "Q\n");
 			}
 		}
 		private void WriteAttachments()

@@ -56,7 +56,7 @@ namespace GARSALIX.Components.PDF4NET
                 }
                 // Data is always stored Flate-compressed; /DL and /Params /Size both record the
                 // uncompressed length, e.g. 1000 for a 1000-byte input.
-                m_efObject.Stream = pdf4net_symbol04.pdf4net_symbol05(value);
+                m_efObject.Stream = PDFHelper.EncodeFlate(value);
                 m_efObject.Dictionary.SetName("/Filter", "/FlateDecode");
                 m_efObject.Dictionary.SetInteger("/DL", value.Length);
                 PDFDictionary pdfParamsDict = m_efObject.Dictionary.GetDictionary("/Params", null);

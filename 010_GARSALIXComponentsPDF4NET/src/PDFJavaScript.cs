@@ -103,7 +103,7 @@ namespace GARSALIX.Components.PDF4NET
                 PDFCosObject jsItem = m_jsObject.Dictionary.GetCosObject("/JS", null);
                 if (jsBytes.Length > 32)
                 {
-                    jsBytes = pdf4net_symbol04.pdf4net_symbol05(jsBytes);
+                    jsBytes = PDFHelper.EncodeFlate(jsBytes);
                     // A shorter script written after a longer one keeps the /Filter set earlier
                     // while its stream is uncompressed.
                     jsItem.Dictionary.SetName("/Filter", "/FlateDecode");

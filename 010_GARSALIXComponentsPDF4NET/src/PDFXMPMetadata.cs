@@ -80,14 +80,14 @@ namespace GARSALIX.Components.PDF4NET
         {
             // The packet header, the Dublin Core block, then each schema's content must be written
             // in this order so every rdf:Description stays inside rdf:RDF before the closing tags.
-            pdf4net_symbol04.pdf4net_symbol00(stream, "<?xpacket begin=\"\" id=\"W5M0MpCehiHzreSzNTczkc9d\"?>\r\n<x:xmpmeta xmlns:x=\"adobe:ns:meta/\" x:xmptk=\"Adobe XMP Core 4.2.1-c041\">\r\n<rdf:RDF xmlns:rdf=\"http://www.w3.org/1999/02/22-rdf-syntax-ns#\" >\r\n");            
+            PDFHelper.WriteAscii(stream, "<?xpacket begin=\"\" id=\"W5M0MpCehiHzreSzNTczkc9d\"?>\r\n<x:xmpmeta xmlns:x=\"adobe:ns:meta/\" x:xmptk=\"Adobe XMP Core 4.2.1-c041\">\r\n<rdf:RDF xmlns:rdf=\"http://www.w3.org/1999/02/22-rdf-syntax-ns#\" >\r\n");            
             ApplyDublinCoreChanges(stream, doc);
-            pdf4net_symbol04.pdf4net_symbol00(stream, "\r\n");
+            PDFHelper.WriteAscii(stream, "\r\n");
             for (int i = 0; i < schemas.Count; i++)
             {
                 schemas[i].SaveAsXMLMetadata(stream);
             }
-            pdf4net_symbol04.pdf4net_symbol00(stream, "</rdf:RDF>\r\n</x:xmpmeta>\r\n<?xpacket end=\"w\"?>\r\n");
+            PDFHelper.WriteAscii(stream, "</rdf:RDF>\r\n</x:xmpmeta>\r\n<?xpacket end=\"w\"?>\r\n");
         }
 
         internal void ApplyChanges(PDFDocumentInformation info)

@@ -199,7 +199,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                 // With no /Filter the empty string is passed, and the stream is decoded with that
                 // filter.
                 string filter = this.dictionary.GetString("/Filter", "");
-                return pdf4net_symbol04.pdf4net_symbol00(this.Stream, filter);
+                return PDFHelper.DecodeFilters(this.Stream, filter);
             }
         }
 
@@ -515,7 +515,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
                     // 0, so IDs must be assigned before saving.
                     // The metadata stream stays plain when the security manager says so.
                     bool plainMetadata = securityManager != null && !securityManager.EncryptMetadata && this.dictionary.GetString("/Type", "") == "/Metadata";
-                    data = pdf4net_symbol04.pdf4net_symbol00(plainMetadata ? null : securityManager, (int)this.cosObjectID, 0, diskData);
+                    data = PDFHelper.EncryptStreamData(plainMetadata ? null : securityManager, (int)this.cosObjectID, 0, diskData);
                     // /Length is set to the encrypted size before the dictionary is written, since
                     // encryption can change the length.
                     this.dictionary.SetInteger("/Length", data.Length);
@@ -841,7 +841,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
 
             // Object IDs are ignored; two objects match when their dictionaries and stream bytes
             // are equal.
-            return pdf4net_symbol04.pdf4net_symbol00(this.Stream, cosObjectToMatch.Stream);
+            return PDFHelper.ArraysEqual(this.Stream, cosObjectToMatch.Stream);
         }
     }
 }

@@ -69,7 +69,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             // The bytes go through the security call with the object number and generation 0
             // before hex encoding, so hex strings get the same per-object treatment as literal
             // strings.
-            data = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol01(securityManager, (int)objId, 0, data);
+            data = GARSALIX.Components.PDF4NET.PDFHelper.EncryptStringData(securityManager, (int)objId, 0, data);
 
             byte[] chars = new byte[]
             {

@@ -76,7 +76,7 @@ namespace GARSALIX.Components.PDF4NET.Cos
             if (byteValue != null)
                 data = byteValue;
 
-            data = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol01(securityManager, (int)objId, 0, data);
+            data = GARSALIX.Components.PDF4NET.PDFHelper.EncryptStringData(securityManager, (int)objId, 0, data);
 
             sessions.DestinationStream.WriteByte((byte)'(');
             for (int i = 0; i < data.Length; ++i)

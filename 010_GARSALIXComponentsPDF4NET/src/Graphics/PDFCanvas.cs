@@ -150,8 +150,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			PreparePattern(color);
 			container.GetColorSpace(color.ColorSpace, out csName);
 			string space = csName ?? color.ColorSpace.Name;
-			GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol00(stream, space + (stroke ? " CS\n" : " cs\n"));
-			GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol00(stream, (stroke ? color.ToStrokeColorString() : color.ToFillColorString()) + "\n");
+			GARSALIX.Components.PDF4NET.PDFHelper.WriteAscii(stream, space + (stroke ? " CS\n" : " cs\n"));
+			GARSALIX.Components.PDF4NET.PDFHelper.WriteAscii(stream, (stroke ? color.ToStrokeColorString() : color.ToFillColorString()) + "\n");
 		}
 
 		private void WritePen(MemoryStream stream, PDFPen pen)
@@ -379,7 +379,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Shading
 		/// </summary>
 		internal static byte[] Create(byte[] data)
 		{
-			return pdf4net_symbol04.pdf4net_symbol05(data);
+			return PDFHelper.EncodeFlate(data);
 		}
 	}
 }

@@ -23,7 +23,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics
 			layerObject.Dictionary.SetString("/Name", name);
 			canvas = new PDFBasicCanvas(page);
 			canvas.RawStream.InternalStream = new MemoryStream();
-			pdf4net_symbol04.pdf4net_symbol00(canvas.RawStream.InternalStream, "/OC " + id + " BDC\n");
+			PDFHelper.WriteAscii(canvas.RawStream.InternalStream, "/OC " + id + " BDC\n");
 			endMarker.Stream = System.Text.Encoding.ASCII.GetBytes("EMC\n");
 		}
 

@@ -143,7 +143,7 @@ namespace GARSALIX.Components.PDF4NET.IO
 namespace GARSALIX.Components.PDF4NET
 {
 	/// <summary>
-	/// Script of a text, as found by pdf4net_symbol04.bqy.
+	/// Script of a text, as found by PDFHelper.DetectLanguage.
 	/// </summary>
 	internal enum Languages
 	{

@@ -84,7 +84,7 @@ namespace GARSALIX.Components.PDF4NET.PDFFile
 			// Determine the output version
 			bool append_xref_table = false;
 			string version = this.documentCatalog.Dictionary.GetString("/Version", "/1.4").Substring(1);
-			byte[] ver = pdf4net_symbol04.pdf4net_symbol00(version);
+			byte[] ver = PDFHelper.GetPdfHeader(version);
 			writer.DestinationStream.Write(ver, 0, ver.Length);
 			if (append_xref_table)
 				writer.Xref = new Dictionary<long, long>();

@@ -41,7 +41,7 @@ namespace PdfImaging {
                 softMask.Dictionary.SetName("/Filter", "/FlateDecode");
                 softMask.Dictionary.SetName("/Subtype", "/Image");
                 softMask.Dictionary.SetName("/ColorSpace", "/DeviceGray");
-                softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(maskData);
+                softMask.Stream = PDFHelper.EncodeFlate(maskData);
                 softMask.Dictionary.SetInteger("/Length", softMask.Stream.Length);
 
                 // Add the Soft Mask
@@ -50,7 +50,7 @@ namespace PdfImaging {
             else
             {
                 String filter = softMask.Dictionary.GetString("/Filter", "");
-                byte[] data = pdf4net_symbol04.pdf4net_symbol00(softMask.Stream, filter);
+                byte[] data = PDFHelper.DecodeFilters(softMask.Stream, filter);
                 // Change the transparency
                 byte alpha = (byte)(255.0 * opacity + 0.5);
                 for (int i = 0; i < data.Length; i++)
@@ -62,7 +62,7 @@ namespace PdfImaging {
                 }
                 // The stream is re-encoded, so the mask's /Filter entry is set to name the
                 // encoding this call produces.
-                softMask.Stream = pdf4net_symbol04.pdf4net_symbol05(data);
+                softMask.Stream = PDFHelper.EncodeFlate(data);
                 softMask.Dictionary.SetName("/Filter", "/FlateDecode");
                 // /Length must match the re-encoded stream, otherwise readers misread the object.
                 softMask.Dictionary.SetInteger("/Length", softMask.Stream.Length);
@@ -127,7 +127,7 @@ namespace PdfImaging {
             image.Dictionary.SetName("/Subtype", "/Image");
             image.Dictionary.SetName("/ColorSpace", "/DeviceGray");
             image.Dictionary.SetName("/Filter", "/FlateDecode");
-            image.Stream = pdf4net_symbol04.pdf4net_symbol05(samples);
+            image.Stream = PDFHelper.EncodeFlate(samples);
             image.Dictionary.SetInteger("/Length", image.Stream.Length);
             return image;
         }

@@ -431,7 +431,7 @@ namespace PdfLayout
                             {
                                 fontDescriptor.SetName("/FontName", baseFont);
                                 PDFCosObject fontFile = new PDFCosObject();
-                                fontFile.Stream = pdf4net_symbol04.pdf4net_symbol05(fontData);
+                                fontFile.Stream = PDFHelper.EncodeFlate(fontData);
                                 fontFile.Dictionary.SetName("/Filter", "/FlateDecode");
                                 // /Length1 is the uncompressed font size that FontFile2 requires,
                                 // not the length of the compressed stream.
@@ -442,7 +442,7 @@ namespace PdfLayout
                                 if (fontDescriptor["/CIDSet"] != null)
                                 {
                                     PDFCosObject cidSetStream = new PDFCosObject();
-                                    cidSetStream.Stream = pdf4net_symbol04.pdf4net_symbol05(cidSet);
+                                    cidSetStream.Stream = PDFHelper.EncodeFlate(cidSet);
                                     cidSetStream.Dictionary.SetName("/Filter", "/FlateDecode");
                                     fontDescriptor["/CIDSet"] = cidSetStream;
                                 }

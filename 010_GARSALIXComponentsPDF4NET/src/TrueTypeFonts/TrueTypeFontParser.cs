@@ -404,7 +404,7 @@ namespace TrueTypeFonts
 			}
 			sb.Append("endcmap\nCMapName currentdict /CMap defineresource pop\nend\nend\n");
 			PDFCosObject map = new PDFCosObject();
-			map.Stream = pdf4net_symbol04.pdf4net_symbol05(Encoding.ASCII.GetBytes(sb.ToString()));
+			map.Stream = PDFHelper.EncodeFlate(Encoding.ASCII.GetBytes(sb.ToString()));
 			map.Dictionary.SetName("/Filter", "/FlateDecode");
 			return map;
 		}

@@ -141,7 +141,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 
 			// This branch returns no data. The table then holds only the set A start and stop
 			// symbols and the '\0' symbol.
-			if (pdf4net_symbol04.bqw(originalData))
+			if (PDFHelper.IsNullOrEmpty(originalData))
 			{
 				startSymbol = barcodeA.StartSymbol;
 

@@ -122,7 +122,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 // The stored name begins with "/", which is dropped before decoding. The setter
                 // encodes the value and adds the "/" back.
                 string colorantName = RawSeparationColorSpace.GetString(1).Substring(1);
-                return pdf4net_symbol04.pdf4net_symbol02(colorantName);
+                return PDFHelper.DecodeName(colorantName);
             }
             set
             {
@@ -130,7 +130,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.ColorSpaces
                 {
                     throw new ArgumentException("Colorant name cannot be null or empty", "Colorant");
                 }
-                RawSeparationColorSpace[1] = new PDFName("/" + pdf4net_symbol04.pdf4net_symbol01(value));
+                RawSeparationColorSpace[1] = new PDFName("/" + PDFHelper.EncodeName(value));
             }
         }
         #endregion

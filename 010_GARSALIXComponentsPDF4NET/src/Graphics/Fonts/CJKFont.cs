@@ -151,7 +151,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 			PDFDictionary fontDescriptor = descendantFont.GetDictionary(
 				"/FontDescriptor", (PDFDictionary) null);
 
-			string name = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol02(fontDescriptor.GetString(
+			string name = GARSALIX.Components.PDF4NET.PDFHelper.DecodeName(fontDescriptor.GetString(
 			                                       	"/FontName", "/").Substring(1));
 			string boundingBox = fontDescriptor.GetString(
 				"/FontBBox", "[0 0 0 0]");
@@ -316,7 +316,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 			while (index < textLength)
 			{
-				Languages lang = GARSALIX.Components.PDF4NET.pdf4net_symbol04.bqy(
+				Languages lang = GARSALIX.Components.PDF4NET.PDFHelper.DetectLanguage(
 					text[index].ToString());
 
 				if ((lang == Languages.WesternAnsi || lang == Languages.WesternUnicode) ||

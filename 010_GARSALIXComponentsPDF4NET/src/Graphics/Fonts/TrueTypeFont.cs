@@ -123,7 +123,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
             if (fontDescriptor != null)
             {
                 // The leading slash of the name object is removed before the name is decoded.
-                string name = GARSALIX.Components.PDF4NET.pdf4net_symbol04.pdf4net_symbol02(fontDescriptor.GetString("/FontName", "/").Substring(1));
+                string name = GARSALIX.Components.PDF4NET.PDFHelper.DecodeName(fontDescriptor.GetString("/FontName", "/").Substring(1));
                 string boundingBox = fontDescriptor.GetString("/FontBBox", "[0 0 0 0]");
                 double ascent = fontDescriptor.GetNumber("/Ascent", 0d);
                 double descent = fontDescriptor.GetNumber("/Descent", 0d);

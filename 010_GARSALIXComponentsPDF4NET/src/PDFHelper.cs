@@ -5,18 +5,18 @@ using System.Globalization;
 
 namespace GARSALIX.Components.PDF4NET
 {
-    internal class pdf4net_symbol04
+    internal class PDFHelper
     {
-        internal pdf4net_symbol04()
+        internal PDFHelper()
         {
         }
         private static System.Random random = new System.Random();
-        static internal int pdf4net_symbol00()
+        static internal int NextRandom()
         {
             return random.Next();
         }
 
-        internal static byte[] pdf4net_symbol00(string pdfVersion)
+        internal static byte[] GetPdfHeader(string pdfVersion)
         {
             System.Reflection.Assembly executingAssembly = System.Reflection.Assembly.GetExecutingAssembly();
             System.Version version = executingAssembly.GetName().Version;
@@ -41,18 +41,18 @@ namespace GARSALIX.Components.PDF4NET
             return header;
         }
 
-        internal static void pdf4net_symbol00(Stream str, string s)
+        internal static void WriteAscii(Stream str, string s)
         {
             byte[] b = Encoding.ASCII.GetBytes(s);
             str.Write(b, 0, b.Length);
         }
 
-        internal static bool bqw(string s)
+        internal static bool IsNullOrEmpty(string s)
         {
             return s == null || s.Length == 0;
         }
 
-        internal static int pdf4net_symbol00(byte[] data, int offset, int length)
+        internal static int ReadBigEndian(byte[] data, int offset, int length)
         {
             int n = 0;
             int shift = 1;
@@ -64,7 +64,7 @@ namespace GARSALIX.Components.PDF4NET
             return n;
         }
 
-        internal static void pdf4net_symbol00(MemoryStream stm, long source, int count)
+        internal static void WriteHighBytes(MemoryStream stm, long source, int count)
         {
             switch (count)
             {
@@ -92,7 +92,7 @@ namespace GARSALIX.Components.PDF4NET
             }
         }
 
-        internal static byte[] pdf4net_symbol00(byte[] data)
+        internal static byte[] DecodeAscii85(byte[] data)
         {
             if (data == null)
             {
@@ -129,7 +129,7 @@ namespace GARSALIX.Components.PDF4NET
                             {
                                 szGroup--;
                                 groupValue += ascii85powers[szGroup];
-                                pdf4net_symbol00(result, groupValue, szGroup);
+                                WriteHighBytes(result, groupValue, szGroup);
                             }
                             blnLoop = true;
                         }
@@ -143,7 +143,7 @@ namespace GARSALIX.Components.PDF4NET
                         {
                             throw new PDFParserException("z inside ASCII85 5bytes packet");
                         }
-                        pdf4net_symbol00(result, 0, 4);
+                        WriteHighBytes(result, 0, 4);
                         break;
                     default:
                         if (b < '!' || b > 'u')
@@ -155,7 +155,7 @@ namespace GARSALIX.Components.PDF4NET
 
                         if (szGroup == 5)
                         {
-                            pdf4net_symbol00(result, groupValue, 4);
+                            WriteHighBytes(result, groupValue, 4);
                             szGroup = 0; groupValue = 0;
                         }
 
@@ -172,7 +172,7 @@ namespace GARSALIX.Components.PDF4NET
             return result.ToArray();
         }
 
-        internal static byte[] pdf4net_symbol01(byte[] data)
+        internal static byte[] DecodeRunLength(byte[] data)
         {
             if (data == null)
             {
@@ -216,7 +216,7 @@ namespace GARSALIX.Components.PDF4NET
             return stm.ToArray();
         }
 
-        internal static byte[] pdf4net_symbol02(byte[] data)
+        internal static byte[] DecodeAsciiHex(byte[] data)
         {
             if (data == null)
             {
@@ -251,7 +251,7 @@ namespace GARSALIX.Components.PDF4NET
             return value;
         }
 
-        internal static byte[] pdf4net_symbol03(byte[] data)
+        internal static byte[] DecodeFlate(byte[] data)
         {
             if (data == null)
             {
@@ -283,7 +283,7 @@ namespace GARSALIX.Components.PDF4NET
             }
         }
 
-        internal static byte[] yn(byte[] data)
+        internal static byte[] DecodeLzw(byte[] data)
         {
             if (data == null)
             {
@@ -294,7 +294,7 @@ namespace GARSALIX.Components.PDF4NET
             return decoder.Decode(data);
         }
 
-        internal static byte[] pdf4net_symbol00(byte[] data, string filter)
+        internal static byte[] DecodeFilters(byte[] data, string filter)
         {
             if (data == null)
             {
@@ -306,24 +306,24 @@ namespace GARSALIX.Components.PDF4NET
             {
                 if (filters[i].Trim().ToLower() == "ascii85decode")
                 {
-                    data = pdf4net_symbol00(data);
+                    data = DecodeAscii85(data);
                 }
 
                 if (filters[i].Trim().ToLower() == "flatedecode")
                 {
-                    data = pdf4net_symbol03(data);
+                    data = DecodeFlate(data);
                 }
 
                 if (filters[i].Trim().ToLower() == "lzwdecode")
                 {
-                    data = yn(data);
+                    data = DecodeLzw(data);
                 }
             }
 
             return data;
         }
 
-        internal static byte[] pdf4net_symbol00(byte[] data, int predictor, int flatDecode, int columns, int height, int colors)
+        internal static byte[] DecodeImagePredictor(byte[] data, int predictor, int bitsPerComponent, int columns, int height, int colors)
         {
             byte[] result = data;
             if (predictor == 2)
@@ -364,7 +364,7 @@ namespace GARSALIX.Components.PDF4NET
             }
             if (predictor >= 10)
             {
-                if (flatDecode == 1)
+                if (bitsPerComponent == 1)
                 {
                     byte ftype = 0;
                     int rowlength = columns * colors + 8;
@@ -470,7 +470,7 @@ namespace GARSALIX.Components.PDF4NET
                         }
                     }
                 }
-                if (flatDecode == 4)
+                if (bitsPerComponent == 4)
                 {
                     int bytesPerPixel = (int)((double)(columns * colors) / 2.0 + .5) + 1;
                     int rows = data.Length / bytesPerPixel;
@@ -527,7 +527,7 @@ namespace GARSALIX.Components.PDF4NET
                         prior = cur;
                     }
                 }
-                if (flatDecode == 8)
+                if (bitsPerComponent == 8)
                 {
                     int bytesPerPixel = (columns * colors) + 1;
                     int bytesPerRow = (columns * colors);
@@ -626,7 +626,7 @@ namespace GARSALIX.Components.PDF4NET
             return c;
         }
 
-        internal static byte[] bqz(byte[] data, int predictor, int n)
+        internal static byte[] DecodePredictor(byte[] data, int predictor, int n)
         {
             byte[] result = data;
             if (predictor == 2 && data.Length > 0)
@@ -663,7 +663,7 @@ namespace GARSALIX.Components.PDF4NET
             return result;
         }
 
-        internal static byte[] pdf4net_symbol05(byte[] data)
+        internal static byte[] EncodeFlate(byte[] data)
         {
             if (data == null)
             {
@@ -684,7 +684,7 @@ namespace GARSALIX.Components.PDF4NET
             return array;
         }
 
-        internal static byte[] pdf4net_symbol00(Security.PDFSecurityManager securityManager, int index, int offset, byte[] b)
+        internal static byte[] EncryptStreamData(Security.PDFSecurityManager securityManager, int index, int offset, byte[] b)
         {
             if (securityManager == null || b == null)
             {
@@ -694,7 +694,7 @@ namespace GARSALIX.Components.PDF4NET
             return securityManager.EncryptData(b, index, offset);
         }
 
-        internal static byte[] pdf4net_symbol01(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
+        internal static byte[] EncryptStringData(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
             if (securityManager == null || cosString == null)
             {
@@ -706,7 +706,7 @@ namespace GARSALIX.Components.PDF4NET
             return securityManager.EncryptData(cosString, index, offset);
         }
 
-        internal static byte[] pdf4net_symbol02(Security.PDFSecurityManager securityManager, int arrayIndex, int arrayOffset, byte[] arrayElement)
+        internal static byte[] DecryptData(Security.PDFSecurityManager securityManager, int arrayIndex, int arrayOffset, byte[] arrayElement)
         {
             if (securityManager == null || arrayElement == null)
             {
@@ -726,28 +726,28 @@ namespace GARSALIX.Components.PDF4NET
         /// <param name="offset">Object generation.</param>
         /// <param name="cosString">Encrypted string.</param>
         /// <returns>Decrypted string.</returns>
-        internal static string bra(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
+        internal static string EncryptStreamDataAsString(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
-            byte[] data = pdf4net_symbol00(securityManager, index, offset, cosString);
+            byte[] data = EncryptStreamData(securityManager, index, offset, cosString);
 
             return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
-        internal static string brb(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
+        internal static string EncryptStringDataAsString(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
-            byte[] data = pdf4net_symbol01(securityManager, index, offset, cosString);
+            byte[] data = EncryptStringData(securityManager, index, offset, cosString);
 
             return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
-        internal static string brc(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
+        internal static string DecryptDataAsString(Security.PDFSecurityManager securityManager, int index, int offset, byte[] cosString)
         {
-            byte[] data = pdf4net_symbol02(securityManager, index, offset, cosString);
+            byte[] data = DecryptData(securityManager, index, offset, cosString);
 
             return GARSALIX.Components.PDF4NET.CommonMethods.ToRawString(data);
         }
 
-        internal static string bqx(string text)
+        internal static string ConvertHtmlEntitiesToXml(string text)
         {
             string[] mappingTable = new string[]
             {
@@ -908,7 +908,7 @@ namespace GARSALIX.Components.PDF4NET
             return sbFinal.ToString();
         }
 
-        internal static string pdf4net_symbol01(string name)
+        internal static string EncodeName(string name)
         {
             StringBuilder sb = new StringBuilder();
             for (int i = 0; i < name.Length; i++)
@@ -928,7 +928,7 @@ namespace GARSALIX.Components.PDF4NET
             return sb.ToString();
         }
 
-        internal static string pdf4net_symbol02(string str)
+        internal static string DecodeName(string str)
         {
             if (str == null)
             {
@@ -954,7 +954,7 @@ namespace GARSALIX.Components.PDF4NET
             return sb.ToString();
         }
 
-        internal static bool pdf4net_symbol00(Array a, Array b)
+        internal static bool ArraysEqual(Array a, Array b)
         {
             if (a == null && b == null)
             {
@@ -982,7 +982,7 @@ namespace GARSALIX.Components.PDF4NET
             return true;
         }
 
-        internal static Languages bqy(string text)
+        internal static Languages DetectLanguage(string text)
         {
             // Default encoding
             Languages encoding = Languages.WesternAnsi;
