@@ -143,7 +143,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
         /// dictionary. If no parser exists, one is built from the embedded FontFile2 data and
         /// stored on this font too.
         /// </summary>
-        internal TrueTypeFont bpi()
+        internal TrueTypeFont CreateEmbeddedUnicodeCopy()
         {
             // Passing false keeps the constructor from building a second parser; the one from this
             // font is assigned below.
