@@ -1,5 +1,4 @@
 using System;
-using pdf4net_symbol02;
 
 namespace GARSALIX.Components.PDF4NET.IO
 {
@@ -115,7 +114,7 @@ namespace GARSALIX.Components.PDF4NET.IO
 		/// <summary>
 		/// Copies stored bytes from the inflater's source into the window.
 		/// </summary>
-		public int CopyStored(pdf4net_symbol03 input, int length)
+		public int CopyStored(InflaterInput input, int length)
 		{
 			length = Math.Min (Math.Min (length, WindowSize - windowFilled), input.AvailableBytes);
 			int readBytes, len = WindowSize - windowEnd;
@@ -123,12 +122,12 @@ namespace GARSALIX.Components.PDF4NET.IO
 			// first came back full.
 			if (length > len)
 			{
-				readBytes = input.pdf4net_symbol00 (window, windowEnd, len);
+				readBytes = input.CopyBytes (window, windowEnd, len);
 				if (readBytes == len)
-					readBytes += input.pdf4net_symbol00 (window, 0, length - len);
+					readBytes += input.CopyBytes (window, 0, length - len);
 			}
 			else
-				readBytes = input.pdf4net_symbol00 (window, windowEnd, length);
+				readBytes = input.CopyBytes (window, windowEnd, length);
 			windowEnd = windowEnd + readBytes & WindowMask;
 			windowFilled += readBytes;
 			return readBytes;

@@ -155,12 +155,12 @@ namespace GARSALIX.Components.PDF4NET
 	}
 }
 
-namespace pdf4net_symbol02
+namespace GARSALIX.Components.PDF4NET.IO
 {
 	/// <summary>
 	/// Input of the inflater window (InputWindow.CopyStored): bytes waiting to be copied.
 	/// </summary>
-	internal class pdf4net_symbol03
+	internal class InflaterInput
 	{
 		private byte[] buffer = new byte[0];
 		private int start;
@@ -180,7 +180,7 @@ namespace pdf4net_symbol02
 		/// <summary>
 		/// Copies up to length bytes into output and returns how many were copied.
 		/// </summary>
-		internal int pdf4net_symbol00(byte[] output, int offset, int length)
+		internal int CopyBytes(byte[] output, int offset, int length)
 		{
 			int count = Math.Min(length, AvailableBytes);
 			Array.Copy(buffer, start, output, offset, count);
