@@ -6,7 +6,6 @@ using GARSALIX.Components.PDF4NET.Cos;
 using GARSALIX.Components.PDF4NET.Graphics.Fonts;
 using GARSALIX.Components.PDF4NET.Graphics.Shapes;
 using PdfContent;
-using pdf4net_symbol07;
 using Horizontal = GARSALIX.Components.PDF4NET.Graphics.Barcodes.HorizontalDirection;
 using Vertical = GARSALIX.Components.PDF4NET.Graphics.Barcodes.VerticalDirection;
 

@@ -7,7 +7,7 @@ using GARSALIX.Components.PDF4NET.Graphics;
 using GARSALIX.Components.PDF4NET.Graphics.Shapes;
 using GARSALIX.Components.PDF4NET.Graphics.Fonts;
 
-namespace pdf4net_symbol07
+namespace GARSALIX.Components.PDF4NET.Graphics
 {
 	internal class CommonRoutines
 	{
