@@ -86,12 +86,12 @@ namespace GARSALIX.Components.PDF4NET.Codec
 	/// </summary>
 	internal static class PDFClipboardStream
 	{
-		internal static string ConvertMimeTypeStrFromSystemToPDF(string mimeType)
+		internal static string ConvertMimeTypeStrFromPDFToSystem(string mimeType)
 		{
 			return mimeType.Replace("#2F", "/").Replace("#2f", "/");
 		}
 
-		internal static string ConvertMimeTypeStrFromPDFToSystem(string mimeType)
+		internal static string ConvertMimeTypeStrFromSystemToPDF(string mimeType)
 		{
 			return mimeType.Replace("/", "#2F");
 		}

@@ -83,13 +83,13 @@ namespace GARSALIX.Components.PDF4NET
                 {
                     // The stored name keeps its leading slash, which is removed before the type is
                     // converted.
-                    sub = PDFClipboardStream.ConvertMimeTypeStrFromSystemToPDF(sub.Substring(1));
+                    sub = PDFClipboardStream.ConvertMimeTypeStrFromPDFToSystem(sub.Substring(1));
                 }
                 return sub;
             }
             set
             {
-                string mime = PDFClipboardStream.ConvertMimeTypeStrFromPDFToSystem(value);
+                string mime = PDFClipboardStream.ConvertMimeTypeStrFromSystemToPDF(value);
                 // The name is stored with a leading slash after the type is converted.
                 m_efObject.Dictionary.SetName("/Subtype", "/" + mime);
             }
