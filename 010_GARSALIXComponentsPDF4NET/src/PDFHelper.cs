@@ -568,14 +568,7 @@ namespace GARSALIX.Components.PDF4NET
                                     byte leftAvg = x >= colors ? result[gy * bytesPerRow + x - colors] : (byte)0;
                                     byte aboveAvg = gy > 0 ? result[(gy - 1) * bytesPerRow + x] : (byte)0;
                                     gval = data[gy * bytesPerPixel + x + 1];
-                                    if (x > 0 && gy > 0)
-                                    {
-                                        b = gval + (leftAvg + aboveAvg) / 2;
-                                    }
-                                    else
-                                    {
-                                        b = gval + (leftAvg + aboveAvg) / 2;
-                                    }
+                                    b = gval + (leftAvg + aboveAvg) / 2;
                                     bval = (byte)(b & 0xff);
                                     result[gy * bytesPerRow + x] = bval;
                                     break;
