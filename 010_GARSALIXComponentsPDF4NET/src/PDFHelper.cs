@@ -20,7 +20,6 @@ namespace GARSALIX.Components.PDF4NET
         {
             System.Reflection.Assembly executingAssembly = System.Reflection.Assembly.GetExecutingAssembly();
             System.Version version = executingAssembly.GetName().Version;
-            string versionString = string.Format(CultureInfo.InvariantCulture, "{0}.{1}.{2}.{3}", version.Major, version.Minor, version.Build, version.Revision);
 
             byte[] header = new byte[23];
             Encoding.ASCII.GetBytes("%PDF-" + pdfVersion + "\n%", 0, 10, header, 0);
@@ -107,7 +106,7 @@ namespace GARSALIX.Components.PDF4NET
             bool blnLoop = false;
             for (int i = 0; i < data.Length; i++)
             {
-                int b = (int)(byte)data[i];
+                int b = data[i];
 
                 switch (b)
                 {
@@ -123,7 +122,7 @@ namespace GARSALIX.Components.PDF4NET
                     case '~':
                         if (i == data.Length - 1 ||
                             (i + 1 < data.Length)
-                            && (int)(byte)data[i + 1] == '>')
+                            && data[i + 1] == '>')
                         {
                             if (szGroup > 0)
                             {
@@ -443,7 +442,7 @@ namespace GARSALIX.Components.PDF4NET
                                         if (currentRow > 0 && destIdx >= bytesPerPixel)
                                             above = result[destIdx - bytesPerPixel];
                                         short gval = data[idx];
-                                        int b = gval + (int)((left + above) / 2);
+                                        int b = gval + (left + above) / 2;
                                         result[destIdx] = (byte)(b & 0xff);
                                         destIdx++;
                                         break;
@@ -855,38 +854,38 @@ namespace GARSALIX.Components.PDF4NET
             for (int i = 0; i < strEnd.Length; i++)
             {
                 sbFinal.Append(strEnd[i]);
-                if ((char)strEnd[i] == '&')
+                if (strEnd[i] == '&')
                 {
                     blnSymbol = false;
                     if (i + 5 < strEnd.Length)
                     {
-                        if ((char)strEnd[i + 1] == 'q'
-                            && (char)strEnd[i + 2] == 'u'
-                            && (char)strEnd[i + 3] == 'o'
-                            && (char)strEnd[i + 4] == 't'
-                            && (char)strEnd[i + 5] == ';')
+                        if (strEnd[i + 1] == 'q'
+                            && strEnd[i + 2] == 'u'
+                            && strEnd[i + 3] == 'o'
+                            && strEnd[i + 4] == 't'
+                            && strEnd[i + 5] == ';')
                         {
                             blnSymbol = true;
                         }
                     }
                     if (i + 4 < strEnd.Length && blnSymbol == false)
                     {
-                        if ((char)strEnd[i + 1] == 'a'
-                            && (char)strEnd[i + 2] == 'm'
-                            && (char)strEnd[i + 3] == 'p'
-                            && (char)strEnd[i + 4] == ';')
+                        if (strEnd[i + 1] == 'a'
+                            && strEnd[i + 2] == 'm'
+                            && strEnd[i + 3] == 'p'
+                            && strEnd[i + 4] == ';')
                         {
                             blnSymbol = true;
                         }
                     }
                     if (i + 3 < strEnd.Length && blnSymbol == false)
                     {
-                        if ((char)strEnd[i + 1] == 'g'
-                            && (char)strEnd[i + 2] == 't'
-                            && (char)strEnd[i + 3] == ';'
-                            || (char)strEnd[i + 1] == 'l'
-                            && (char)strEnd[i + 2] == 't'
-                            && (char)strEnd[i + 3] == ';')
+                        if (strEnd[i + 1] == 'g'
+                            && strEnd[i + 2] == 't'
+                            && strEnd[i + 3] == ';'
+                            || strEnd[i + 1] == 'l'
+                            && strEnd[i + 2] == 't'
+                            && strEnd[i + 3] == ';')
                         {
                             blnSymbol = true;
                         }
