@@ -124,7 +124,7 @@ namespace EvreRex.RoundTextBox.Tests
         [Fact]
         public void AMultilineBoxShowsAndAppendsLinesInsideItsRoundedFrame()
         {
-            // frmMain.13.vb appends received text to txtComInput.
+            // frmMain.SystemSetup.vb appends received text to txtComInput.
             EvreRex.RoundTextBoxMultiline.RoundTextBoxMultiline terminal = new EvreRex.RoundTextBoxMultiline.RoundTextBoxMultiline();
             terminal.Font = new Font(FontFamily.GenericSansSerif, 9, FontStyle.Regular);
             terminal.OpacityPercent = 80;

@@ -8,7 +8,7 @@ namespace EvreRex.ToolBar.Tests
     public class TabControlTests
     {
         /// <summary>
-        /// A tab control set up as the program's main window sets up its own (frmMain.2.vb).
+        /// A tab control set up as the program's main window sets up its own (frmMain.ViewAllLayout.vb).
         /// </summary>
         private static TabControl MainTabs(int pages)
         {

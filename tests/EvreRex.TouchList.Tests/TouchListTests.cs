@@ -11,9 +11,9 @@ namespace EvreRex.TouchList.Tests
     public class TouchListTests
     {
         /// <summary>
-        /// A 200 by 150 list set up as the program sets up its menus (frmMain.7.vb, frmMain.6.vb):
-        /// style 0 is a 40 pixel row with a red text item, style 1 the 60 pixel selected row; each
-        /// row shows "Row n" from GatheringItemEvent.
+        /// A 200 by 150 list set up as the program sets up its menus (frmMain.TouchListStyles.vb,
+        /// frmMain.ControlStyles.vb): style 0 is a 40 pixel row with a red text item, style 1 the
+        /// 60 pixel selected row; each row shows "Row n" from GatheringItemEvent.
         /// </summary>
         private static TouchList Menu(int rows, List<GatheringItemEventArgs> gathered = null)
         {

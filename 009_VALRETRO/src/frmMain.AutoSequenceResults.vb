@@ -44,7 +44,7 @@ Partial Public Class frmMain
 #End Region
 #Region "AUTO SEQUENCE Panel"
 #Region "Class Variables"
-    ' Declared once, in frmMain.14.vb.
+    ' Declared once, in frmMain.SystemMaintenance.vb.
 '    Public Const HKEY_LOCAL_MACHINE As Int32 = &H80000002
 #End Region
 #Region "Private Methods"
