@@ -184,14 +184,14 @@ Public Class frmFileTransfer
 
         ' Column 1 is Modified and sorts by date. Any other column sorts by name.
         If e.Column = 1 Then
-            Select Case CStr(CType(sender, ListView).Name)
+            Select Case CType(sender, ListView).Name
                 Case ListView1.Name
                     SortByName1 = False
                 Case ListView2.Name
                     SortByName2 = False
             End Select
         Else
-            Select Case CStr(CType(sender, ListView).Name)
+            Select Case CType(sender, ListView).Name
                 Case ListView1.Name
                     SortByName1 = True
                 Case ListView2.Name
@@ -257,7 +257,7 @@ Public Class frmFileTransfer
         ' UpdateFileList. Any change to those indexes must be made here, in ItemActivate, in
         ' delete and in copy as well.
         If CType(sender, ListView).FocusedItem.ImageIndex <> 0 Then
-            Select Case CStr(CType(sender, ListView).Name)
+            Select Case CType(sender, ListView).Name
                 Case ListView1.Name
                     ' The selected-file globals change only when a file is chosen. Selecting a
                     ' folder leaves them as they were.
@@ -280,7 +280,7 @@ Public Class frmFileTransfer
         End If
 
         If CType(sender, ListView).FocusedItem.ImageIndex = 0 Then
-            Select Case CStr(CType(sender, ListView).Name)
+            Select Case CType(sender, ListView).Name
                 Case ListView1.Name
                     ' Opening a folder appends "\name" to the pane's relative path, and
                     ' imgFolderUp strips it off again.
@@ -293,7 +293,7 @@ Public Class frmFileTransfer
                     UpdateFileList(ListView2)
             End Select
         Else
-            Select Case CStr(CType(sender, ListView).Name)
+            Select Case CType(sender, ListView).Name
                 Case ListView1.Name
                     FilePath1 = RootPath1 & lblFilePath1.Text & "\"
                     FullFilename1 = RootPath1 & lblFilePath1.Text & "\" & ListView1.FocusedItem.Text
