@@ -171,6 +171,8 @@ Public Class AutoSequenceStep
         Me.BolusAvgAvgFlow = newstep.BolusAvgAvgFlow
         Me.OccMaxSeconds = newstep.OccMaxSeconds
         Me.OccMaxPressure = newstep.OccMaxPressure
+        Me.DutManuf = newstep.DutManuf
+        Me.DutModel = newstep.DutModel
     End Sub
 
     ''' <summary>
