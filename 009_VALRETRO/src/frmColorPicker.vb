@@ -32,8 +32,12 @@ Public Class frmColorPicker
     End Sub
 
     Private Sub TVistaButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TVistaButton1.Click
-        ' Each box must hold numeric text here. Unlike the preview, this handler does not check
-        ' it.
+        ' Each box must hold numeric text from 0 to 255 here. As with the preview, nothing
+        ' changes otherwise.
+        If IsNumeric(txtR.Text) = False OrElse IsNumeric(txtG.Text) = False OrElse IsNumeric(txtB.Text) = False Then Exit Sub
+        If CType(txtR.Text, Double) < 0 OrElse CType(txtR.Text, Double) > 255 Then Exit Sub
+        If CType(txtG.Text, Double) < 0 OrElse CType(txtG.Text, Double) > 255 Then Exit Sub
+        If CType(txtB.Text, Double) < 0 OrElse CType(txtB.Text, Double) > 255 Then Exit Sub
         frmMain.ColorR = CType(txtR.Text, Integer)
         frmMain.ColorG = CType(txtG.Text, Integer)
         frmMain.ColorB = CType(txtB.Text, Integer)
