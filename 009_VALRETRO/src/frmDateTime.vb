@@ -126,12 +126,11 @@ Public Class frmDateTime
     End Sub
 
     Private Sub cboYear_SelectedItemChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectedItemChanged
-        ' While the debounce timer runs, the whole handler is skipped, including the February
-        ' day-list swap.
-        If frmMain.tmrDebounce.Enabled = True Then
-            Return
+        ' While the debounce timer runs, only the click sound is skipped. The February day list
+        ' is still swapped.
+        If frmMain.tmrDebounce.Enabled = False Then
+            frmMain.tmrDebounce.Enabled = True : sndKeyClick.Play()
         End If
-        frmMain.tmrDebounce.Enabled = True : sndKeyClick.Play()
 
         If cboYear.SelectedIndex Mod 4 = 0 Then
             If cboMonth.SelectedIndex = 1 Then
@@ -147,12 +146,12 @@ Public Class frmDateTime
     Public Sub GetDateTimeInfo()
         Dim dtm As DateTime = DateTimeHelper.LocalTime
 
-        ' Month is set before day so that the month handler has already bound a day list of the
-        ' right length. Each index is the value minus its list's first entry. The year must lie in
-        ' 2000 to 2099.
+        ' Year and month are set before day so that their handlers have already bound a day list
+        ' of the right length. Each index is the value minus its list's first entry. The year must
+        ' lie in 2000 to 2099.
+        cboYear.SelectedIndex = dtm.Year - 2000
         cboMonth.SelectedIndex = dtm.Month - 1
         cboDay.SelectedIndex = dtm.Day - 1
-        cboYear.SelectedIndex = dtm.Year - 2000
 
         If frmMain.FrameProfile.DateFormat = VALRETRO.FrameProfile.DateFormatType.MMDDYYYY Then
             cboDateFormat.SelectedIndex = 0
@@ -251,7 +250,7 @@ Public Class frmDateTime
 
         ' The clock is set before the form hides, so it is updated even if the caller ignores
         ' DialogResult.
-        DateTimeHelper.LocalTime = DateTime.Parse(dtm & " " & tm)
+        DateTimeHelper.LocalTime = DateTime.Parse(dtm & " " & tm, System.Globalization.CultureInfo.InvariantCulture)
         If TimeZoneChanged Then
             frmMain.ShowMessage("Time Zone Changed", "Time Zone Change will require the power to be reset in order to take effect.", VALRETRO.frmMain.MessageBoxType.Ok)
         End If

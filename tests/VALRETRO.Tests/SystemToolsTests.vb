@@ -13,6 +13,8 @@ Public Class SystemToolsTests
     Implements IDisposable
 
     Private ReadOnly Entries As New Queue(Of String)
+    ''' <summary>The day the date dialog showed when it opened, and of how many.</summary>
+    Private Opened As String
     Private ReadOnly SecondLanguage As String = Path.Combine(Globals.LanguagePackDirectory, "Zweite.lng")
 
     ''' <summary>Each test starts from the shipped (default) frame profile.</summary>
@@ -56,8 +58,12 @@ Public Class SystemToolsTests
 
     <Fact>
     Public Sub SetTimeAndDate_TheClockShowsTheDateSet()
+        OpenNETCF.WindowsCE.DateTimeHelper.LocalTime = New Date(2026, 2, 16, 9, 30, 0)
         Using p As ProgramHarness = OpenSetup("-m", "1")
             p.SelectRow(p.Main.lstSystemSetup, 3)
+
+            ' The dialog opened on the clock's date, in a February of 28 days.
+            Assert.Equal("16 of 28", Opened)
 
             ' 4 July 2030, shown day first as chosen.
             p.WaitUntil(Function() p.Main.lblDateTime.Text.EndsWith(" 4/7/2030"))
@@ -160,6 +166,7 @@ Public Class SystemToolsTests
         Dim Clock As frmDateTime = TryCast(Dialog, frmDateTime)
         If Clock IsNot Nothing Then
             Assert.Equal(New Rectangle(0, 0, 800, 480), Clock.Bounds)
+            Opened = Clock.cboDay.Text & " of " & Clock.cboDay.Items.Count
             Clock.cboYear.SelectedIndex = 30
             Clock.cboMonth.SelectedIndex = 6
             Clock.cboDay.SelectedIndex = 3
