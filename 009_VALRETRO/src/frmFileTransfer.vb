@@ -336,20 +336,28 @@ Public Class frmFileTransfer
             Dim FolderName As String = ActiveList.FocusedItem.Text
             ' The True argument makes the delete recursive, so the folder's whole contents are
             ' removed without a further prompt.
-            System.IO.Directory.Delete(RootPath & FilePath & "\" & FolderName, True)
+            Try
+                System.IO.Directory.Delete(RootPath & FilePath & "\" & FolderName, True)
+            Catch ex As Exception
+                ShowMessage(CurrentLanguage.strError, ex.Message, MessageBoxType.Ok)
+            End Try
             UpdateFileList(ActiveList)
         Else
             sndQuestion.Play()
             If ShowMessage(CurrentLanguage.strFileDeletion, CurrentLanguage.strFileDeletionConfirm, MessageBoxType.YesNo) <> 0 Then
                 Exit Sub
             End If
-            FileInfo = New System.IO.FileInfo(RootPath & FilePath & "\" & ActiveList.FocusedItem.Text)
-            ' The read-only bit must be cleared or File.Delete fails. Subtracting the flag is
-            ' correct only because the bit was just tested as set.
-            If (FileInfo.Attributes And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly Then
-                FileInfo.Attributes = FileInfo.Attributes - IO.FileAttributes.ReadOnly
-            End If
-            System.IO.File.Delete(RootPath & FilePath & "\" & ActiveList.FocusedItem.Text)
+            Try
+                FileInfo = New System.IO.FileInfo(RootPath & FilePath & "\" & ActiveList.FocusedItem.Text)
+                ' The read-only bit must be cleared or File.Delete fails. Subtracting the flag is
+                ' correct only because the bit was just tested as set.
+                If (FileInfo.Attributes And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly Then
+                    FileInfo.Attributes = FileInfo.Attributes - IO.FileAttributes.ReadOnly
+                End If
+                System.IO.File.Delete(RootPath & FilePath & "\" & ActiveList.FocusedItem.Text)
+            Catch ex As Exception
+                ShowMessage(CurrentLanguage.strError, ex.Message, MessageBoxType.Ok)
+            End Try
             UpdateFileList(ActiveList)
         End If
     End Sub
@@ -414,6 +422,7 @@ Public Class frmFileTransfer
             Try
                 System.IO.Directory.CreateDirectory(FolderName)
             Catch ex As Exception
+                ShowMessage(CurrentLanguage.strError, ex.Message, MessageBoxType.Ok)
             End Try
             UpdateFileList(ActiveList)
         End If
@@ -520,9 +529,9 @@ Public Class frmFileTransfer
             ' An existing destination file is never overwritten.
             If Not System.IO.File.Exists(DestPath) Then
                 Try
-                    System.IO.File.Copy(FullPath, DestPath)
                     pnlCopyingFiles.Visible = True
                     Application.DoEvents()
+                    System.IO.File.Copy(FullPath, DestPath)
                 Catch ex As Exception
                     pnlCopyingFiles.Visible = False
                     ShowMessage(CurrentLanguage.strCopyError, CurrentLanguage.strUnableToCopyFile, MessageBoxType.Ok)
