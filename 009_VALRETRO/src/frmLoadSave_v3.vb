@@ -391,7 +391,15 @@ Public Class frmLoadSave_v3
 
             Exit Sub
         Catch ex As Exception
-            ' Any other failure leaves the list with only its headers.
+            ' Any other failure is reported, and the view falls back to the internal disk at
+            ' HDStartPath unless it is already there.
+            frmMain.ShowMessage(CurrentLanguage.strError, CurrentLanguage.strUnableToAccessFolder, frmMain.MessageBoxType.Ok)
+            If RootPath <> "\Hard Disk\IPA-3400" OrElse lblPath.Text <> HDStartPath Then
+                RootPath = "\Hard Disk\IPA-3400"
+                lblPath.Text = HDStartPath
+                imgDriveSelect.Text = "C:"
+                UpdateFileList()
+            End If
             Exit Sub
         End Try
 
@@ -449,24 +457,29 @@ Public Class frmLoadSave_v3
                                                             frmMain.MessageBoxType.YesNo)
                 If result = 0 Then
                     ' Deletes recursively, so everything inside the folder goes with it.
-                    Directory.Delete(RootPath & lblPath.Text & "\" & folderToDelete, True)
+                    Try
+                        Directory.Delete(RootPath & lblPath.Text & "\" & folderToDelete, True)
+                    Catch ex As Exception
+                        Call sndError.Play()
+                        frmMain.ShowMessage(CurrentLanguage.strFolderDeletion, ex.Message, frmMain.MessageBoxType.Ok)
+                    End Try
                     UpdateFileList()
                 End If
             Else
                 Call sndQuestion.Play()
+                Dim fileToDelete As String = ListView1.FocusedItem.Text
                 Dim result As Integer = frmMain.ShowMessage(CurrentLanguage.strFileDeletion, _
                                                             CurrentLanguage.strFileDeletionConfirm, _
                                                             frmMain.MessageBoxType.YesNo)
                 If result = 0 Then
-                    ' The name comes from txtFileName, which selecting a file in the list fills
-                    ' in, not from the focused item.
-                    Dim f As New IO.FileInfo(RootPath & lblPath.Text & "\" & txtFileName.Text)
+                    ' The name comes from the focused item, not from txtFileName.
+                    Dim f As New IO.FileInfo(RootPath & lblPath.Text & "\" & fileToDelete)
                     ' The read-only bit is cleared first because File.Delete refuses read-only
                     ' files. The subtraction is correct only because the If proves the bit is set.
                     If (f.Attributes And System.IO.FileAttributes.ReadOnly) = System.IO.FileAttributes.ReadOnly Then
                         f.Attributes -= System.IO.FileAttributes.ReadOnly
                     End If
-                    File.Delete(RootPath & lblPath.Text & "\" & txtFileName.Text)
+                    File.Delete(RootPath & lblPath.Text & "\" & fileToDelete)
                     txtFileName.Text = ""
                     FullFilename = ""
                     UpdateFileList()

@@ -43,6 +43,38 @@ Public Class TemplatesSequencesTests
     End Sub
 
     <Fact>
+    Public Sub DeleteInTheSaveDialog_DeletesTheFilePickedInItsList()
+        Dim Picked As String = Disk & "/Configuration/del17a.tst", Typed As String = Disk & "/Configuration/del17b.tst"
+        File.WriteAllText(Picked, "{}")
+        File.WriteAllText(Typed, "{}")
+        Using p As ProgramHarness = Start("-m", "1")
+            p.SelectRow(p.Main.lstCmd1, 0)
+            ' In the save dialog a file is picked, another name typed, Delete tapped (and Yes), then Cancel.
+            Dim Busy As Boolean
+            p.DialogHandler = Sub(Dialog As Form)
+                                  Dim LoadSave As frmLoadSave_v3 = TryCast(Dialog, frmLoadSave_v3)
+                                  If LoadSave Is Nothing OrElse Busy Then Exit Sub
+                                  Busy = True
+                                  Dim Click As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                  If File.Exists(Picked) AndAlso File.Exists(Typed) Then
+                                      Dim Item As ListViewItem = LoadSave.ListView1.FindItemWithText("del17a.tst")
+                                      Item.Focused = True
+                                      Item.Selected = True
+                                      LoadSave.txtFileName.Text = "del17b.tst"
+                                      Click.Invoke(LoadSave.imgDelete, {EventArgs.Empty})
+                                  Else
+                                      Click.Invoke(LoadSave.cmdCancel, {EventArgs.Empty})
+                                  End If
+                                  Busy = False
+                              End Sub
+            p.Click(p.Main.cmdFlowSaveTest)
+            Assert.False(File.Exists(Picked))
+            Assert.True(File.Exists(Typed))
+        End Using
+        File.Delete(Typed)
+    End Sub
+
+    <Fact>
     Public Sub SaveResults_WritesTheFlowTestsResults_ViewSavedResultsShowsThemOnAnotherChannel()
         File.Delete(Disk & "/Data/res17.dat")
         Using p As ProgramHarness = Start("-m", "1,2", "-c", "1:rate=360")
