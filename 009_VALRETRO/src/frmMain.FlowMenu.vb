@@ -170,8 +170,8 @@ Partial Public Class frmMain
                 tabMain.TabPages(ChannelIndex).Title = CurrentLanguage.strChannel & " " & CStr(ChannelIndex + 1) & " " & CurrentLanguage.strDisabled
             Else
                 ' Any exception here disables the channel and retitles its tab, for example when
-                ' CInt gets a timeout message instead of a number. The tab page's Enabled value
-                ' was already set from the earlier pass.
+                ' CInt gets a timeout message instead of a number. The tab page is disabled as
+                ' well.
                 Try
                     Channels(ChannelIndex).ModuleInfo.FirmwareVersion = Replace(ModuleWrite(ChannelIndex, "sys:ver?" & Chr(13), INFO_DELAY, COMM_TIMEOUT), Chr(13), "")
                     If FrameInfo.Model = "GMCI" Then
@@ -206,6 +206,7 @@ Partial Public Class frmMain
                     sndError.Play()
                     ShowMessage(CurrentLanguage.strErrorReadingFromModule, CurrentLanguage.strErrorReadingFromModuleMsg & " " & ChannelIndex + 1 & ".", MessageBoxType.Ok)
                     Channels(ChannelIndex).Enabled = False
+                    tabMain.TabPages(ChannelIndex).Enabled = False
 
                     tabMain.TabPages(ChannelIndex).Title = CurrentLanguage.strChannel & " " & CStr(ChannelIndex + 1) & " " & CurrentLanguage.strDisabled
                 End Try
@@ -275,7 +276,7 @@ ReWrite:
 
                 Response = Response & ComPorts(ChannelIndex).ReadExisting()
 
-                If (Environment.TickCount And &H7FFFFFFF) - StartTicks > CommTimeout Then
+                If (((Environment.TickCount And &H7FFFFFFF) - StartTicks) And &H7FFFFFFF) > CommTimeout Then
 
                     If WriteResend = False Then
                         WriteResend = True
