@@ -442,7 +442,11 @@ Partial Public Class frmMain
                                     If Not BolusDetected(i) Then lblPcaGraphBasalFlow.Text = Format(objReadings.AvgFlow, FlowFormat)
                                     lblPcaGraphBolusCount.Text = Channels(tabMain.SelectedTabIndex).Bolus.Count
                                     lblPcaGraphBolusFlow.Text = Format(BolusAvgAvgFlow(i), FlowFormat)
-                                    lblPcaGraphBolusVolume.Text = Format(BolusTotalVolume(i) / BolusCount(i), VolumeFormat)
+                                    If BolusCount(i) = 0 Then
+                                        lblPcaGraphBolusVolume.Text = "--"
+                                    Else
+                                        lblPcaGraphBolusVolume.Text = Format(BolusTotalVolume(i) / BolusCount(i), VolumeFormat)
+                                    End If
                                     lblPcaGraphSeconds.Text = Seconds2Time(objReadings.Seconds)
                             End Select
                         End If
