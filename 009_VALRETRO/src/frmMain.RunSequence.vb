@@ -216,11 +216,13 @@ Partial Public Class frmMain
                                 tabMain.TabPages(ChannelIndex).TitleColor = Color.Green
                             End If
                             ' The judged reading is the step's last one. A completed step with no
-                            ' readings gives -1 here, and the index in the comparison below
-                            ' throws.
+                            ' readings gives -1 here and fails without judging.
                             Dim FinalStep As Integer = Channels(ChannelIndex).CurrentSequence(CurrentStep(ChannelIndex)).DataBucket.Count - 1
                             ' A limit parameter not listed here leaves StepPassed with whatever
                             ' value it already had.
+                            If FinalStep < 0 Then
+                                Channels(ChannelIndex).CurrentSequence(SequenceStep).StepPassed = False
+                            Else
                             Select Case Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings.Flow.FlowLimitParameter
                                 Case LimitParameterType.AverageFlow
                                     Select Case Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings.Flow.FlowLimitType
@@ -290,6 +292,7 @@ Partial Public Class frmMain
                                         Channels(ChannelIndex).CurrentSequence(SequenceStep).StepPassed = True
                                     End If
                             End Select
+                            End If
                         Else
                             Channels(ChannelIndex).CurrentSequence(SequenceStep).StepComplete = False
                             If tabMain.SelectedTabIndex <> ChannelIndex Then
@@ -511,6 +514,7 @@ Partial Public Class frmMain
                             BolusAvgAvgFlow(ChannelIndex) = Channels(ChannelIndex).CurrentSequence(SequenceStep).BolusAvgAvgFlow
                             BolusTotalVolume(ChannelIndex) = Channels(ChannelIndex).CurrentSequence(SequenceStep).BolusTotalVolume
                             BolusTotalTime(ChannelIndex) = Channels(ChannelIndex).CurrentSequence(SequenceStep).BolusTotalTime
+                            Channels(ChannelIndex).Settings = New Settings(Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings)
                             ' MaxInstFlow is overwritten by every reading in the loop. After it,
                             ' the value is the last reading's MaxInstFlow, or Single.MinValue when
                             ' there are no readings.
@@ -945,9 +949,9 @@ Partial Public Class frmMain
                             ' The verdict uses MaxPressure of the last reading against
                             ' OccLowerLimit and OccUpperLimit, both inclusive. The comparison is
                             ' in raw reading units, without PressureMultiplier. An empty bucket
-                            ' gives -1 here, and the index throws.
+                            ' gives -1 here and fails without judging.
                             Dim FinalStep As Integer = Channels(ChannelIndex).CurrentSequence(SequenceStep).DataBucket.Count - 1
-                            If Channels(ChannelIndex).CurrentSequence(SequenceStep).DataBucket(FinalStep).MaxPressure > Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings.Occ.OccUpperLimit OrElse _
+                            If FinalStep < 0 OrElse Channels(ChannelIndex).CurrentSequence(SequenceStep).DataBucket(FinalStep).MaxPressure > Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings.Occ.OccUpperLimit OrElse _
                             Channels(ChannelIndex).CurrentSequence(SequenceStep).DataBucket(FinalStep).MaxPressure < Channels(ChannelIndex).CurrentSequence(SequenceStep).Settings.Occ.OccLowerLimit Then
                                 Channels(ChannelIndex).CurrentSequence(SequenceStep).StepPassed = False
                             Else
