@@ -403,7 +403,7 @@ Partial Public Class frmMain
         Dim ValueItems As New List(Of String)
 
         For i As Int32 = 0 To m_ActiveAsEditStepMenu.Count - 1
-            s1 = Split(m_ActiveAsEditStepMenu.Item(i), ",")
+            s1 = Split(m_ActiveAsEditStepMenu.Item(i), ",", 2)
             SenseItems.Add(s1(0))
             ValueItems.Add(s1(1))
         Next

@@ -123,7 +123,7 @@ Partial Public Class frmMain
             Case lstOcc1.Name
                 Dim sep() As String
                 For X = 0 To m_ActiveOccMenu.Count - 1
-                    sep = Split(m_ActiveOccMenu(X), ",")
+                    sep = Split(m_ActiveOccMenu(X), ",", 2)
                     LeftStr.Add(sep(0))
                     RightStr.Add(sep(1))
                 Next

@@ -141,9 +141,9 @@ Partial Public Class frmMain
 
         For vintIndex As Integer = 0 To m_ActivePcaMenu.Count - 1
             ' Each menu entry is "label,value". Text before the first comma fills the Setting
-            ' column and text after it fills the Value column. Anything after a second comma is
-            ' dropped, and an entry with no comma has no element 1 and throws here.
-            vstrValue3 = Split(m_ActivePcaMenu(vintIndex), ",")
+            ' column and text after it fills the Value column. Any later comma stays in the value
+            ' text, and an entry with no comma has no element 1 and throws here.
+            vstrValue3 = Split(m_ActivePcaMenu(vintIndex), ",", 2)
             vstrValue1.Add(vstrValue3(0))
             vstrValue2.Add(vstrValue3(1))
         Next
@@ -392,8 +392,8 @@ Partial Public Class frmMain
                 ' Changing the tolerance type clamps both thresholds to the new maximum. Example:
                 ' with PercentLimit 50, switching to Percent turns an upper threshold of 80 into
                 ' 50.
-                If TempChannel.Settings.Pca.PcaLimitUpperThreshold > vFloatLimitMax Then TempChannel.Settings.Pca.PcaLimitUpperThreshold = vFloatLimitMax
-                If TempChannel.Settings.Pca.PcaLimitLowerThreshold > vFloatLimitMax Then TempChannel.Settings.Pca.PcaLimitLowerThreshold = vFloatLimitMax
+                If (Index = 0 OrElse Index = 1) AndAlso TempChannel.Settings.Pca.PcaLimitUpperThreshold > vFloatLimitMax Then TempChannel.Settings.Pca.PcaLimitUpperThreshold = vFloatLimitMax
+                If (Index = 0 OrElse Index = 1) AndAlso TempChannel.Settings.Pca.PcaLimitLowerThreshold > vFloatLimitMax Then TempChannel.Settings.Pca.PcaLimitLowerThreshold = vFloatLimitMax
 
                 If Index = 0 OrElse Index = 1 OrElse Index = 3 Then
                     Call SwapPcaMenus(sender)
@@ -601,7 +601,7 @@ Partial Public Class frmMain
                 MyLimitThresholdType = "mL/hr"
             Case LimitParameterType.Duration
                 MyLimitParameterType = Globals.CurrentLanguage.strBolusDuration
-                MyLimitThresholdType = "NULL"
+                MyLimitThresholdType = "s"
             Case LimitParameterType.Volume
                 MyLimitParameterType = Globals.CurrentLanguage.strBolusVolume
                 MyLimitThresholdType = "mL"

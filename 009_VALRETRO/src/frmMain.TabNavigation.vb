@@ -338,7 +338,7 @@ Partial Public Class frmMain
         ' Both lists are rebuilt from the whole menu on every call, once for each row and style
         ' gathered.
         For iLoop As Integer = 0 To m_ActiveFlowMenu.Count - 1
-            sMenu = Split(m_ActiveFlowMenu(iLoop), ",")
+            sMenu = Split(m_ActiveFlowMenu(iLoop), ",", 2)
             sSetting.Add(sMenu(0))
             sValue.Add(sMenu(1))
         Next

@@ -72,6 +72,9 @@ Public Class FlowPcaOccTests
             p.SelectRow(p.Main.lstPca1, 1)
             Enter(p, p.Main.lstPca1, 1, "40")
             Enter(p, p.Main.lstPca1, 2, "40")
+            ' Done in the limit type menu keeps the tolerances.
+            p.SelectRow(p.Main.lstPca1, 0)
+            p.SelectRow(p.Main.lstPca1, 3)
             p.SelectRow(p.Main.lstPca1, 4)
             p.SelectRow(p.Main.lstPca1, 4)
 
