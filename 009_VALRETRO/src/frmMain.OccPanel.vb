@@ -25,6 +25,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Member variables "
+    Private ReadOnly mOccStatusFont As New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
 #End Region
 
 #Region " Pca Methods "
@@ -221,9 +222,9 @@ Partial Public Class frmMain
         datPcaInstFlow(ChannelIndex).Visible = True
 
         'Set Y-Axis range and intervals
-        PcaYAxisInstFlow.MaxValue = CSng(MaxInstFlow(ChannelIndex) * 1.1)
+        If MaxInstFlow(ChannelIndex) > 0 Then PcaYAxisInstFlow.MaxValue = CSng(MaxInstFlow(ChannelIndex) * 1.1)
         PcaYAxisInstFlow.MinValue = 0.01F
-        PcaYAxisInstFlow.MajorTickInterval = Math.Floor(CSng(PcaYAxisInstFlow.MaxValue) / 10)
+        PcaYAxisInstFlow.MajorTickInterval = If(Math.Floor(CSng(PcaYAxisInstFlow.MaxValue) / 10) > 0, Math.Floor(CSng(PcaYAxisInstFlow.MaxValue) / 10), CSng(PcaYAxisInstFlow.MaxValue) / 10)
 
         Dim CurrentStepIndex As Integer = CurrentStep(ChannelIndex)
 
@@ -561,28 +562,28 @@ Partial Public Class frmMain
             Case StepStatusType.Completed
                 lblOccStatus.Text = CurrentLanguage.strComplete
                 lblOccStatus.ForeColor = Color.Blue
-                lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                lblOccStatus.Font = mOccStatusFont
             Case StepStatusType.Menu
                 lblOccStatus.Text = CurrentLanguage.strStatusSetup
                 lblOccStatus.ForeColor = Color.Orange
-                lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                lblOccStatus.Font = mOccStatusFont
             Case StepStatusType.Running
                 lblOccStatus.Text = CurrentLanguage.strStatusRunning
                 lblOccStatus.ForeColor = Color.Green
-                lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                lblOccStatus.Font = mOccStatusFont
             Case StepStatusType.Stopped
                 lblOccStatus.Text = CurrentLanguage.strStopped
                 lblOccStatus.ForeColor = Color.Red
-                lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                lblOccStatus.Font = mOccStatusFont
             Case StepStatusType.DoneWait
                 If Channels(ChannelIndex).CurrentSequence(CurrentStepIndex).StepComplete Then
                     lblOccStatus.Text = CurrentLanguage.strComplete
                     lblOccStatus.ForeColor = Color.Blue
-                    lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                    lblOccStatus.Font = mOccStatusFont
                 Else
                     lblOccStatus.Text = CurrentLanguage.strStopped
                     lblOccStatus.ForeColor = Color.Red
-                    lblOccStatus.Font = New Font(FontFamily.GenericSansSerif, 22, FontStyle.Bold)
+                    lblOccStatus.Font = mOccStatusFont
                 End If
         End Select
 
