@@ -615,15 +615,23 @@ Partial Public Class frmMain
 
         '   Serialize out as json objects
         jsonWriter = New JsonSerializer
-        json = JsonConvert.SerializeObject(SaveDataObject, Formatting.Indented)
+        Try
+            json = JsonConvert.SerializeObject(SaveDataObject, Formatting.Indented)
+        Catch ex As Exception
+            SaveCompleteFlag = True
+            Exit Sub
+        End Try
 
-        '   Write settings to file
-        Using sw As StreamWriter = File.CreateText(SaveDataFilename)
-            sw.Write(json)
-        End Using
-
-        '   Set done flag once save is complete
-        SaveCompleteFlag = True
+        Try
+            '   Write settings to file
+            Using sw As StreamWriter = File.CreateText(SaveDataFilename)
+                sw.Write(json)
+            End Using
+        Catch ex As Exception
+        Finally
+            '   Set done flag once save is complete
+            SaveCompleteFlag = True
+        End Try
     End Sub
 
     Private Sub cmdColorPicker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColorPicker.Click
@@ -725,7 +733,7 @@ Partial Public Class frmMain
 
 
                     '   Show loading data on pnlConfiguring
-                    pnlConfiguring.Text = LoadingDataText
+                    lblConfiguringText1.Text = LoadingDataText
                     pnlConfiguring.Visible = True
                     pnlConfiguring.BringToFront()
                     pnlConfiguring.Refresh()
@@ -742,6 +750,8 @@ Partial Public Class frmMain
 
                         End Using
                     Catch ex As Exception
+                        lblConfiguringText1.Text = ConfiguringTestText
+                        pnlConfiguring.Visible = False
                         sndError.Play()
                         ShowMessage(CurrentLanguage.strInvalidTestFile, CurrentLanguage.strErrorOpeningFile, MessageBoxType.Ok)
                         Exit Sub
@@ -777,7 +787,7 @@ Partial Public Class frmMain
                             pnlOccTest.BringToFront()
                     End Select
 
-                    pnlConfiguring.Text = ConfiguringTestText
+                    lblConfiguringText1.Text = ConfiguringTestText
                     pnlConfiguring.Visible = False
 
                 End If
