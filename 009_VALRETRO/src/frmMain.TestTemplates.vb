@@ -171,6 +171,8 @@ Partial Public Class frmMain
 		gMsg = Graphics.FromImage(bmp)
 
 		Message = ResizeStringMsgBox(Message, 500, fntLBP)
+		gMsg.Dispose()
+		bmp.Dispose()
 		MsgArray = Split(Message, Chr(13) & Chr(10))
 		MsgLines = UBound(MsgArray)
 
