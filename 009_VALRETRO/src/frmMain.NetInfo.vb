@@ -18,7 +18,7 @@ Partial Class frmMain
     'Used for Kernel calls, like programatically shutting off device.
     Private Const IOCTRL_HAL_REBOOT As Long = &H101003C
     ' Declared once, in frmMain.vb.
-'    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, ByVal lpInBuf As String, ByVal nInBufSize As Long, ByVal lpOutBuf As String, ByVal lnOutBufferSize As Long, ByVal lpBytesReturned As Long) As Boolean
+'    Public Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Integer, ByVal lpInBuf As String, ByVal nInBufSize As Integer, ByVal lpOutBuf As String, ByVal lnOutBufferSize As Integer, ByVal lpBytesReturned As Integer) As Boolean
     Private Shared ftpConnect As ExFTPConnection
 
     'Variable to store error status of modules
@@ -63,12 +63,12 @@ Partial Class frmMain
                         lblSysUpdatesFtpOs.ForeColor = Color.Green
                         Dim CurOsRev() As String = Split(FrameInfo.OsRevision, ".")
                         For q As Integer = 0 To 2
-                            If OsRev(q) > CurOsRev(q) Then
+                            If Val(OsRev(q)) > Val(CurOsRev(q)) Then
                                 UpdateAvailable = True
                                 lblSysUpdatesFtpOs.ForeColor = Color.Red
                                 Exit For
                             End If
-                            If OsRev(q) < CurOsRev(q) Then
+                            If Val(OsRev(q)) < Val(CurOsRev(q)) Then
                                 Exit For
                             End If
                         Next
@@ -81,12 +81,12 @@ Partial Class frmMain
                         lblSysUpdatesFtpSoftware.ForeColor = Color.Green
                         Dim CurSwRev() As String = Split(FrameInfo.SoftwareVersion, ".")
                         For r As Integer = 0 To 2
-                            If SwRev(r) > CurSwRev(r) Then
+                            If Val(SwRev(r)) > Val(CurSwRev(r)) Then
                                 UpdateAvailable = True
                                 lblSysUpdatesFtpSoftware.ForeColor = Color.Red
                                 Exit For
                             End If
-                            If SwRev(r) < CurSwRev(r) Then
+                            If Val(SwRev(r)) < Val(CurSwRev(r)) Then
                                 Exit For
                             End If
                         Next
@@ -293,11 +293,13 @@ Partial Class frmMain
                 cmdNetInfoRenew.Visible = False
             End If
             lblNetInfoDefaultGateway.Text = GetDhcpGateway()
+            regKey.Close()
 
 
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Ident", True)
 
             lblNetInfoNetworkName.Text = regKey.GetValue("Name", "VALRETRO")
+            regKey.Close()
         Catch ex As Exception
             sndError.Play()
             MsgBox("The following Error Has Ocurred:" & vbCrLf & ex.Message, vbOKOnly, "Gathering Network Information")
@@ -369,8 +371,12 @@ Partial Class frmMain
                 regKey.SetValue("DefaultGateway", TempString, Microsoft.Win32.RegistryValueKind.MultiString)
             End If
 
+            regKey.Flush()
+            regKey.Close()
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Ident", True)    'open registry to the location to set hostname
             regKey.SetValue("Name", lblNetInfoNetworkName.Text, Microsoft.Win32.RegistryValueKind.String)   'set hostname 
+            regKey.Flush()
+            regKey.Close()
             ShowMessage(CurrentLanguage.strSetIpConfiguration, CurrentLanguage.strIpConfigChangesMsg, MessageBoxType.Ok)
         Catch ex As Exception
             sndError.Play()
@@ -484,6 +490,8 @@ Partial Class frmMain
             End If
             TestString = OutputString
         Next
+        gfx.Dispose()
+        bmp.Dispose()
         Return OutputString
     End Function
 
