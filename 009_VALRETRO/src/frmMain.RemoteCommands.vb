@@ -291,8 +291,8 @@ Partial Public Class frmMain
                                                                                             Case LimitParameterType.Volume
                                                                                                 fltValue = VolumeLimit
                                                                                         End Select
-                                                                                        If Channels(X).Settings.Flow.FlowLimitUpper > fltValue Then Channels(X).Settings.Flow.FlowLimitUpper = fltValue
-                                                                                        If Channels(X).Settings.Flow.FlowLimitLower > fltValue Then Channels(X).Settings.Flow.FlowLimitLower = fltValue
+                                                                                        If Channels(X).Settings.Flow.FlowLimitParameter <> LimitParameterType.None AndAlso Channels(X).Settings.Flow.FlowLimitUpper > fltValue Then Channels(X).Settings.Flow.FlowLimitUpper = fltValue
+                                                                                        If Channels(X).Settings.Flow.FlowLimitParameter <> LimitParameterType.None AndAlso Channels(X).Settings.Flow.FlowLimitLower > fltValue Then Channels(X).Settings.Flow.FlowLimitLower = fltValue
                                                                                     Else
                                                                                         GoTo BadCommand
                                                                                     End If
@@ -535,6 +535,8 @@ Partial Public Class frmMain
                                                                                             strValue = "Bolus Flow"
                                                                                         Case LimitParameterType.Volume
                                                                                             strValue = "Bolus Volume"
+                                                                                        Case LimitParameterType.None
+                                                                                            strValue = "None"
                                                                                     End Select
                                                                                 Else
                                                                                     If Channels(X).Active Then GoTo BadCommand
@@ -624,8 +626,8 @@ Partial Public Class frmMain
                                                                                             Case LimitParameterType.Volume
                                                                                                 fltValue = VolumeLimit
                                                                                         End Select
-                                                                                        If Channels(X).Settings.Pca.PcaLimitUpperThreshold > fltValue Then Channels(X).Settings.Pca.PcaLimitUpperThreshold = fltValue
-                                                                                        If Channels(X).Settings.Pca.PcaLimitLowerThreshold > fltValue Then Channels(X).Settings.Pca.PcaLimitLowerThreshold = fltValue
+                                                                                        If Channels(X).Settings.Pca.PcaLimitParameter <> LimitParameterType.None AndAlso Channels(X).Settings.Pca.PcaLimitUpperThreshold > fltValue Then Channels(X).Settings.Pca.PcaLimitUpperThreshold = fltValue
+                                                                                        If Channels(X).Settings.Pca.PcaLimitParameter <> LimitParameterType.None AndAlso Channels(X).Settings.Pca.PcaLimitLowerThreshold > fltValue Then Channels(X).Settings.Pca.PcaLimitLowerThreshold = fltValue
                                                                                     Else
                                                                                         GoTo BadCommand
                                                                                     End If
