@@ -135,10 +135,10 @@ Partial Public Class frmMain
             .Bounds = New Rectangle(0, 0, 490, 50)
             .DisplayMember = ""
             .Font = New Font("Tahoma", 30, FontStyle.Regular)
-            CommandSelectedItemStyleText.ForeColor = Color.Black
+            .ForeColor = Color.Black
             .Name = "SettingsSelectedItemStyleText"
         End With
-        SettingsSelectedRowStyle.ItemStyles.Add(CommandSelectedItemStyleText)
+        SettingsSelectedRowStyle.ItemStyles.Add(SettingsSelectedItemStyleText)
         SettingsSelectedRowStyle.Name = "SelectedSettings"
         SettingsSelectedRowStyle.RowHeight = 55
         ' The settings, auto-sequence and update lists all take the settings styles in this order:
