@@ -260,7 +260,7 @@ Partial Public Class frmMain
                             cmdFlowBack.Enabled = False
                         End If
 
-                        DataBucketIndex = Channels(ChannelIndex).DataBucket.Count - 1
+                        DataBucketIndex = Channels(ChannelIndex).CurrentSequence(BucketIndex).DataBucket.Count - 1
                         lblFlowDoneAvgFlow.Text = Format(Channels(ChannelIndex).CurrentSequence(BucketIndex).DataBucket(DataBucketIndex).AvgFlow, FlowFormat)
                         If Channels(ChannelIndex).CurrentSequence(BucketIndex).DataBucket(DataBucketIndex).Seconds < 10 Then
                             lblFlowDoneMaxInstFlow.Text = "---"
