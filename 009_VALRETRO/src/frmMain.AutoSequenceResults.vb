@@ -467,7 +467,7 @@ Partial Public Class frmMain
                             pnlConfiguring.Visible = False
 
                             If ShowMessage(CurrentLanguage.strSystemUpdates, CurrentLanguage.strSystemUpdateMsg, MessageBoxType.NowLater) = 0 Then
-                                ReturnVal = KernelIoControl(IOCTRL_HAL_REBOOT, "", 0, "", 0, New Long)
+                                ReturnVal = KernelIoControl(IOCTRL_HAL_REBOOT, "", 0, "", 0, New Integer)
                             End If
                         End If
                 End Select
@@ -487,7 +487,7 @@ Partial Public Class frmMain
                             pnlConfiguring.Visible = False
 
                             If ShowMessage(CurrentLanguage.strSystemRestore, CurrentLanguage.strRestoreMsg, MessageBoxType.NowLater) = 0 Then
-                                ReturnVal = KernelIoControl(IOCTRL_HAL_REBOOT, "", 0, "", 0, New Long)
+                                ReturnVal = KernelIoControl(IOCTRL_HAL_REBOOT, "", 0, "", 0, New Integer)
                             End If
                         End If
                 End Select

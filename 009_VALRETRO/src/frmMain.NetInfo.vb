@@ -157,7 +157,7 @@ Partial Class frmMain
 
         sndKeyClick.Play()
         Dim Success As Boolean
-        Dim dwBytes As Long
+        Dim dwBytes As Integer
 
         If Not ftpConnect.IsConnected Then
             sndError.Play()
@@ -440,7 +440,7 @@ Partial Class frmMain
         Dim TempString As String
         Dim regKey As Microsoft.Win32.RegistryKey
         Dim Success As Boolean
-        Dim dwBytes As Long
+        Dim dwBytes As Integer
 
         Me.Focus()
         sndKeyClick.Play()

@@ -232,9 +232,9 @@ Partial Public Class frmMain
     ''' that HAL. With IOCTRL_HAL_REBOOT the call may not return at all, so nothing that must happen
     ''' can be placed after it.
     ''' </summary>
-    Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Long, _
-    ByVal lpInBuf As String, ByVal nInBufSize As Long, ByVal lpOutBuf As String, _
-    ByVal lnOutBufferSize As Long, ByVal lpBytesReturned As Long) As Boolean
+    Declare Function KernelIoControl Lib "coredll" (ByVal dwIoControlCode As Integer, _
+    ByVal lpInBuf As String, ByVal nInBufSize As Integer, ByVal lpOutBuf As String, _
+    ByVal lnOutBufferSize As Integer, ByRef lpBytesReturned As Integer) As Boolean
 
     ''' <summary>
     ''' Opens the system touch-screen calibration screen from coredll.
@@ -284,7 +284,7 @@ Partial Public Class frmMain
         <MarshalAs(UnmanagedType.LPWStr)> ByVal sServerName As String, ByVal nServerPort As Integer, _
         <MarshalAs(UnmanagedType.LPWStr)> ByVal sUserName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal sPassword As String, _
         ByVal lService As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
-    Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByRef hInet As Integer) As Integer
+    Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByVal hInet As Integer) As Integer
 
 
     ''' <summary>

@@ -25,10 +25,11 @@ static void note(const char *call, long long code)
 	fclose(log);
 }
 
-/* The declaration passes every number as a 64-bit Long and returns a BOOL. Only the reboot is
- * a request this stand-in knows; any other code is refused, as a HAL does for a code it lacks. */
-int KernelIoControl(int64_t code, const char *in, int64_t in_size, const char *out,
-		    int64_t out_size, int64_t bytes_returned)
+/* The numbers are 32-bit DWORDs, the byte count is handed by reference, and a BOOL is returned.
+ * Only the reboot is a request this stand-in knows; any other code is refused, as a HAL does for
+ * a code it lacks. */
+int KernelIoControl(uint32_t code, const char *in, uint32_t in_size, const char *out,
+		    uint32_t out_size, uint32_t *bytes_returned)
 {
 	(void)in; (void)in_size; (void)out; (void)out_size; (void)bytes_returned;
 	note("KernelIoControl", (long long)code);

@@ -110,8 +110,7 @@ int InternetConnectW(int session, const wchar *server, int port, const wchar *us
 	return next_handle += 4;
 }
 
-/* The program hands the handle by reference. */
-int InternetCloseHandle(int *handle)
+int InternetCloseHandle(int handle)
 {
-	return handle != NULL && *handle != 0;
+	return handle != 0;
 }
