@@ -606,7 +606,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' This runs on a worker thread and must not touch controls. File.CreateText overwrites an
-    ''' existing file. The flag is set only after the Using block has closed the file.
+    ''' existing file. The flag is set once the Using block has closed the file, or when the save
+    ''' fails.
     ''' </summary>
     Private Sub thrdSaveData()
         '   Save object to file based on global variables SaveDataObject and SaveDataFilename
