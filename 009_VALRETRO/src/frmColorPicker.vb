@@ -19,7 +19,6 @@ Public Class frmColorPicker
                 If CType(txtR.Text, Double) < 0 OrElse CType(txtR.Text, Double) > 255 Then Exit Sub
                 If CType(txtG.Text, Double) < 0 OrElse CType(txtG.Text, Double) > 255 Then Exit Sub
                 If CType(txtB.Text, Double) < 0 OrElse CType(txtB.Text, Double) > 255 Then Exit Sub
-                Dim R As Integer = CType(txtR.Text, Integer)
                 ' All four gradient colours get the same value, so the preview button shows one
                 ' flat colour.
                 TVistaButton1.GradientBackground.Color1 = Drawing.Color.FromArgb(CType(txtR.Text, Integer), CType(txtG.Text, Integer), CType(txtB.Text, Integer))

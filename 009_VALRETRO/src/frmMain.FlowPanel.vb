@@ -38,7 +38,7 @@ Partial Public Class frmMain
     ''' step title. Safe to call repeatedly, since each branch sets the visibility it needs.
     ''' </summary>
     Private Sub ConfigureFlowPanel(ByVal ChannelIndex As Integer)
-        Dim LowLimit As Single, HighLimit As Single, LimitType As String
+        Dim LowLimit As Single, HighLimit As Single
         Dim LimitParameter As String, LimitUnits As String, CurrentParameter As String
         Dim BucketIndex As Integer, DataBucketIndex As Integer
         Dim UpperLimit As String, LowerLimit As String, PassFail As String

@@ -611,11 +611,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub thrdSaveData()
         '   Save object to file based on global variables SaveDataObject and SaveDataFilename
-        Dim jsonWriter As JsonSerializer
         Dim json As String
 
         '   Serialize out as json objects
-        jsonWriter = New JsonSerializer
         Try
             json = JsonConvert.SerializeObject(SaveDataObject, Formatting.Indented)
         Catch ex As Exception
@@ -722,12 +720,10 @@ Partial Public Class frmMain
 
                 If result <> "" Then
                     Dim jsonString As String
-                    Dim jsonReader As JsonSerializer
                     Dim settings As JsonSerializerSettings
                     Dim fileComponents() As String
                     Dim testComponents() As String
 
-                    jsonReader = New JsonSerializer
                     settings = New JsonSerializerSettings
                     Dim JsonTestTemplate As TestTemplate
                     JsonTestTemplate = New TestTemplate

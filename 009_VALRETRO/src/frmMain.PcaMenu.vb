@@ -177,10 +177,8 @@ Partial Public Class frmMain
         Dim m_ActiveMenu As New List(Of String)
 
         'back pressure
-        Dim vFloatValueCurrent As Single
         Dim vFloatValueMax As Single
         Dim vFloatValueMin As Single
-        Dim vIntValueCurrent As Integer
         Dim vNumPadType As NumPadType
 
         Dim vstrValueNew As String = ""
