@@ -616,12 +616,7 @@ Partial Public Class frmMain
         '   Serialize out as json objects
         Try
             json = JsonConvert.SerializeObject(SaveDataObject, Formatting.Indented)
-        Catch ex As Exception
-            SaveCompleteFlag = True
-            Exit Sub
-        End Try
 
-        Try
             '   Write settings to file
             Using sw As StreamWriter = File.CreateText(SaveDataFilename)
                 sw.Write(json)
