@@ -149,7 +149,7 @@ Partial Public Class frmMain
 	End Function
 
 	Public Function ShowMessage(Title As String, Message As String, MessageType As MessageBoxType) As Integer
-		Dim bmp As Bitmap, gMsg As Graphics, fntLBP As Drawing.Font
+		Dim fntLBP As Drawing.Font
 		Dim MsgArray() As String, MsgLines As Integer, strPadding As String
 		Dim msgstr() As String
 
@@ -167,12 +167,8 @@ Partial Public Class frmMain
 		msgError.Title = Title
 
 		fntLBP = New Drawing.Font(FontFamily.GenericSansSerif, 18, FontStyle.Regular)
-		bmp = New Bitmap(600, 280)
-		gMsg = Graphics.FromImage(bmp)
 
 		Message = ResizeStringMsgBox(Message, 500, fntLBP)
-		gMsg.Dispose()
-		bmp.Dispose()
 		MsgArray = Split(Message, Chr(13) & Chr(10))
 		MsgLines = UBound(MsgArray)
 
