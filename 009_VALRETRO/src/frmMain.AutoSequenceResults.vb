@@ -312,8 +312,8 @@ Partial Public Class frmMain
     End Sub
     ''' <summary>
     ''' Runs on the worker thread started by LoadSavedData. The channel is overwritten only after
-    ''' the file parses, so a bad file leaves the previous data in place. LoadCompleteFlag is set on
-    ''' both paths so a waiting caller never stalls.
+    ''' the file parses, so a bad file leaves the previous data in place and clears LoadTestFilename
+    ''' to tell the caller. LoadCompleteFlag is set on both paths so a waiting caller never stalls.
     ''' </summary>
     Private Sub thrdLoadSavedData()
         Dim jsonText As String
@@ -329,6 +329,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             sndError.Play()
             ShowMessage(CurrentLanguage.strInvalidTestFile, CurrentLanguage.strErrorOpeningFile, MessageBoxType.Ok)
+            LoadTestFilename = ""
             LoadCompleteFlag = True
             Exit Sub
         End Try

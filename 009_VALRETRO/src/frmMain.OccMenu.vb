@@ -809,6 +809,8 @@ Partial Public Class frmMain
                     '   Set Text back to configuring
                     lblConfiguringText1.Text = ConfiguringTestText
                     pnlConfiguring.Visible = False
+                    ' A file that failed to load leaves the channel as it was.
+                    If LoadTestFilename = "" Then Exit Sub
 
                     '   Run the sequence just to populate strings in datasource objects
 
