@@ -117,7 +117,7 @@ internal sealed class VignetteRenderer
 
     /// <summary>
     /// Works on a copy of rect, so pixels outside rect are never tinted; the tinted copy is drawn
-    /// at the bitmap origin.
+    /// back over rect.
     /// </summary>
     public static void DrawVignetteRegion(Bitmap bitmap, Rectangle rect, Color toCenterColor, Color withToEdgeColor)
     {
@@ -130,7 +130,7 @@ internal sealed class VignetteRenderer
             }
             ApplyVignette(bitmap1, toCenterColor, withToEdgeColor);
             using (var g = Graphics.FromImage(bitmap))
-                g.DrawImage(bitmap1, 0, 0);
+                g.DrawImage(bitmap1, rect.Left, rect.Top);
         }
     }
 

@@ -73,6 +73,20 @@ namespace EvreRex.Common.Tests
 		}
 	
 		[Fact]
+		public void GradientEllipseIsDrawnIntoItsRectangleOfTheBitmap()
+		{
+			using (var bmp = new Bitmap(100, 60))
+			using (var dh = new DrawingHelper())
+			{
+				using (var g = Graphics.FromImage(bmp))
+					g.Clear(Color.White);
+				dh.FillGradientEllipse(bmp, new Rectangle(50, 10, 40, 40), Color.Red, Color.Red);
+				Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(70, 30).ToArgb());
+				Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(20, 20).ToArgb());
+			}
+		}
+
+		[Fact]
 		public void WithoutGdiPlusASquareCorneredFillTakesItsBorder()
 		{
 			EvreRex.Common.Environment.WinCESettings.DisableGdiPlus = true;
