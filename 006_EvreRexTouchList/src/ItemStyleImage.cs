@@ -182,24 +182,24 @@ namespace EvreRex.TouchList {
       }
 
       public override void Draw(Graphics gr, RowItem rowItem, Point anOffset, bool pressed) {
-         // Numeric data overwrites the ImageIndex property itself, so the last row drawn changes
-         // the style's index for later rows that have non-numeric data. Converting values such as
-         // large ulong or decimal can throw an overflow.
+         // Numeric data chooses the image of this row only; rows with other data keep the style's
+         // ImageIndex. Converting values such as large ulong or decimal can throw an overflow.
+         int tmpImageIndex = this.ImageIndex;
          if (rowItem.Data != null && this.IsNumeric(rowItem.Data))
-            this.ImageIndex = Convert.ToInt32(rowItem.Data);
+            tmpImageIndex = Convert.ToInt32(rowItem.Data);
          // An index of -1 skips drawing altogether, including the background.
-         if (this.ImageIndex == -1) {
+         if (tmpImageIndex == -1) {
             return;
          }
          this.FillItemBackground(gr, anOffset);
          
          // Negative indices other than -1 are not caught here and reach the indexer.
-         if (this.ImageList == null || this.ImageList.IsDisposed || this.ImageIndex >= this.ImageList.Images.Count || this.ImageList.Images[this.ImageIndex] == null)
+         if (this.ImageList == null || this.ImageList.IsDisposed || tmpImageIndex >= this.ImageList.Images.Count || this.ImageList.Images[tmpImageIndex] == null)
             return;
 
-         Rectangle r = this.GetImageDestRect(new Rectangle(this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, this.Bounds.Width, this.Bounds.Height), this.ImageList.Images[this.ImageIndex].Size.Width, this.ImageList.Images[this.ImageIndex].Size.Height);
+         Rectangle r = this.GetImageDestRect(new Rectangle(this.Bounds.X + anOffset.X, this.Bounds.Y + anOffset.Y, this.Bounds.Width, this.Bounds.Height), this.ImageList.Images[tmpImageIndex].Size.Width, this.ImageList.Images[tmpImageIndex].Size.Height);
 
-         this.ImageList.Images[this.ImageIndex].Draw(gr, r);
+         this.ImageList.Images[tmpImageIndex].Draw(gr, r);
    
          // The base item is drawn only when an image was drawn; the early returns above skip it.
          base.Draw(gr, rowItem, anOffset, pressed);

@@ -491,6 +491,41 @@ namespace EvreRex.TouchList.Tests
         }
 
         [Fact]
+        public void ARowWithoutANumberShowsTheStylesImageAfterARowWithOne()
+        {
+            TouchList list = new TouchList();
+            list.Size = new Size(200, 150);
+            ItemStyleImage image = new ItemStyleImage();
+            image.ImageList = new EvreRex.Common.PngImageList();
+            foreach (Color color in new[] { Color.Blue, Color.Red })
+                using (Bitmap bitmap = new Bitmap(10, 20))
+                using (System.IO.MemoryStream stream = new System.IO.MemoryStream())
+                {
+                    using (Graphics g = Graphics.FromImage(bitmap)) g.Clear(color);
+                    bitmap.Save(stream, System.Drawing.Imaging.ImageFormat.Png);
+                    stream.Position = 0;
+                    EvreRex.Common.PngImage png = new EvreRex.Common.PngImage();
+                    png.LoadImageFromStream(stream);
+                    image.ImageList.Images.Add(png);
+                }
+            image.ImageIndex = 1;
+            list.RowStyles.Add(Style("Normal", 40, image, "Image"));
+            list.Rows.Add(new Row(0, 0));
+            list.Rows.Add(new Row(0, 0));
+            list.GatheringItemEvent += delegate(object sender, GatheringItemEventArgs args)
+            {
+                args.Item = new RowItem();
+                args.Item.Data = args.RowIndex == 0 ? (object)0 : "text";
+            };
+            using (UI.Host(list))
+            {
+                Bitmap shown = UI.Paint(list);
+                Assert.Equal(0, UI.RedPixels(shown, new Rectangle(0, 0, 150, 39)));
+                Assert.True(UI.RedPixels(shown, new Rectangle(0, 40, 150, 39)) > 100);
+            }
+        }
+
+        [Fact]
         public void AToStringItemKeepsWordsThatFitOnOneLine()
         {
             TouchList list = new TouchList();
