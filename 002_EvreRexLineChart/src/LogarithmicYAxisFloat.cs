@@ -411,11 +411,11 @@ namespace EvreRex.LineChart
             if (region == null)
                 return false;
 
-            // The width and centre are taken in linear values, then passed as values, which
-            // SetRange converts to exponents.
-            float range = (float)MaxValue - (float)MinValue;
-            float regionCentre = ((float)region.StartValue + (float)region.EndValue) / 2;
-            SetRange(regionCentre - range / 2, regionCentre + range / 2);
+            // The width and centre are taken in exponents, as the axis draws them, then passed as
+            // values, which SetRange converts back to exponents.
+            float range = GetDispMaxValueAsDouble() - GetDispMinValueAsDouble();
+            float regionCentre = ((float)Math.Log10((float)region.StartValue) + (float)Math.Log10((float)region.EndValue)) / 2;
+            SetRange((float)Math.Pow(10, regionCentre - range / 2), (float)Math.Pow(10, regionCentre + range / 2));
             return true;
         }
         #endregion

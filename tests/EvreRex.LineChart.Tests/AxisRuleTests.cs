@@ -80,6 +80,17 @@ namespace EvreRex.LineChart.Tests
         }
 
         [Fact]
+        public void LogarithmicAxis_SelectingARegion_CentresItsDecadesInTheView()
+        {
+            LogarithmicYAxisFloat y = Place(new LogarithmicYAxisFloat(), 0, 400, 400);   // 0.1 .. 1000
+            y.Regions.Add(new RegionFloat("band") { RegionStart = 10f, RegionEnd = 100f });
+            Assert.True(y.SelectRegion("band"));
+            // Exponents 1 to 2 centred in a view four decades wide: -0.5 to 3.5.
+            Assert.Equal(Math.Pow(10, -0.5), (float)y.MinValue, 3);
+            Assert.Equal(Math.Pow(10, 3.5), (float)y.MaxValue, 0);
+        }
+
+        [Fact]
         public void MajorTicks_FollowTheInterval_AndMinorTicksSplitEachGap()
         {
             LinearXAxisLong x = Place(new LinearXAxisLong { MaxValue = 100, MajorTickInterval = 25 }, 0, 0, 200);
