@@ -104,9 +104,12 @@ namespace GARSALIX.Components.PDF4NET
                 if (jsBytes.Length > 32)
                 {
                     jsBytes = PDFHelper.EncodeFlate(jsBytes);
-                    // A shorter script written after a longer one keeps the /Filter set earlier
-                    // while its stream is uncompressed.
                     jsItem.Dictionary.SetName("/Filter", "/FlateDecode");
+                }
+                else
+                {
+                    // A short script is stored plain, so a /Filter left by a longer one goes.
+                    jsItem.Dictionary.Remove("/Filter");
                 }
                 jsItem.Stream = jsBytes;
             }

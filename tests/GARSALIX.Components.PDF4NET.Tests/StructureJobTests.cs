@@ -80,11 +80,16 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			document.AddPage().OpenAction = new PDFJavaScriptAction("report();");
 			document.JavaScripts.Add("function report() { app.alert('report'); }");
 			document.BeforePrintAction = new PDFJavaScriptAction("this.print;");
+			// A short script set after a long one is stored plain, not marked compressed.
+			PDFJavaScript shortened = new PDFJavaScript("function report() { app.alert('long'); }");
+			shortened.Script = "go();";
+			document.JavaScripts.Add(shortened);
 			string js = Poppler.Run("pdfinfo", "-js \"" + Poppler.Save(document) + "\"");
 
 			Assert.Contains("function report() { app.alert('report'); }", js);
 			Assert.Contains("report();", js);
 			Assert.Contains("this.print;", js);
+			Assert.Contains("go();", js);
 		}
 
 		[Fact]
