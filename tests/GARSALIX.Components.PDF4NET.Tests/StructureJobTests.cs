@@ -152,6 +152,8 @@ namespace GARSALIX.Components.PDF4NET.Tests
 				PDFLinkAnnotation link = new PDFLinkAnnotation();
 				link.Rectangle = new System.Drawing.RectangleF(95, 95 + 30 * i, 80, 20);
 				link.Action = actions[i];
+				// Clearing the mouse-up action leaves the link's own action in place.
+				link.MouseUp = null;
 				page.Annotations.Add(link);
 			}
 			string path = Poppler.Save(document);

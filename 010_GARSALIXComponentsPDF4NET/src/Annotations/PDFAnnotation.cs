@@ -130,10 +130,6 @@ namespace GARSALIX.Components.PDF4NET.Annotations
 			{
 				m_mouseUp = value;
 				SetAction("/U", m_mouseUp);
-
-				// Setting MouseUp also drops any /A action, so only the /AA entry under /U is left
-				// for the mouse-up trigger.
-				RawAnnotation.Remove("/A");
 			}
 		}
 
