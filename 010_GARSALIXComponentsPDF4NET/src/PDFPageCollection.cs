@@ -41,14 +41,12 @@ namespace GARSALIX.Components.PDF4NET
 		/// index is greater than Count.</exception>
 		protected override void InsertItem(int index, PDFPage newItem)
 		{
-			// The managed list changes first, so the list and /Kids stay index-aligned for the
-			// insert at the same position below.
-			base.InsertItem(index, newItem);
 			PDFArray kids = m_pages.Dictionary.GetArray("/Kids", null);
-			// A page whose raw dictionary is already in /Kids is not inserted again, so /Kids
-			// never holds the same page twice.
+			// A page whose raw dictionary is already in /Kids is inserted again in neither list,
+			// so /Kids never holds the same page twice and both lists stay index-aligned.
 			if (kids.IndexOf(newItem.RawPage) == -1)
 			{
+				base.InsertItem(index, newItem);
 				kids.Insert(index, newItem.RawPage);
 				newItem.RawGraphicsContainer.Dictionary.SetCosObject("/Parent", m_pages);
 				// /Count always follows the length of /Kids after each change.

@@ -26,8 +26,11 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			document.AddPage();
 			document.PageOrientation = PDFPageOrientation.Landscape;
 			document.AddPage();
+			// A page added again is not listed twice.
+			document.Pages.Add(document.Pages[0]);
 			string info = Poppler.Run("pdfinfo", "-f 1 -l 3 \"" + Poppler.Save(document) + "\"");
 
+			Assert.Equal(3, document.Pages.Count);
 			Assert.Contains("Pages:           3", info);
 			Assert.Matches(@"Page\s+1 size:\s+612 x 792", info);
 			Assert.Matches(@"Page\s+2 size:\s+595 x 842", info);
