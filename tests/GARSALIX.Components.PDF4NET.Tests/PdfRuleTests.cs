@@ -110,6 +110,16 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void JustifiedSpacingIsWhatTheTextLacksPerSpace()
+		{
+			// Text one point wider than its width at size 10: 1000 * -1 / 10 = -100 a space, moving
+			// the next glyph left (a positive number in the text array).
+			PDFFontBase[] fonts = { new PDFFont(PDFFontFace.Helvetica, 10), new TrueTypeFont(FontImageTests.DejaVu, 10, true, true), new CJKFont(CJKFontFace.HeiseiMinchoW3, 10) };
+			foreach (PDFFontBase font in fonts)
+				Assert.Matches(@"[)>]100[(<]", Encoding.ASCII.GetString(font.PrintJustifiedCommands("a b", font.MeasureString("a b") - 1)));
+		}
+
+		[Fact]
 		public void CanvasOfARotatedPageDrawsFromTheViewedTopLeft()
 		{
 			PDFDocument document = new PDFDocument();

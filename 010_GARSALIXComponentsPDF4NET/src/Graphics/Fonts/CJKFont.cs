@@ -421,8 +421,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 				double scaledAdjustment = 1000*(width - MeasureString(text))/(countWhiteSpaces) /Size;
 				adjText = String.Format(
 					CultureInfo.InvariantCulture,
-					">-{0:0.######}<",
-					scaledAdjustment);
+					">{0:0.######}<",
+					-scaledAdjustment);
 			}
 
 			StringBuilder sb;

@@ -125,8 +125,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 				adjText = String.Format(
 					CultureInfo.InvariantCulture,
-					")-{0:0.######}( ",
-					scaledAdjustment);
+					"){0:0.######}( ",
+					-scaledAdjustment);
 
 				text = text.Replace(" ", adjText);
 			}

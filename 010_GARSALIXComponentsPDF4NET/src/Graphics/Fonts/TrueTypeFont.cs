@@ -249,7 +249,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
                     // Closing and reopening the hex string inserts the spacing number between two
                     // strings, so the output has the form <..>-500<..> and the text is shown as an
                     // array.
-                    spacing = string.Format(CultureInfo.InvariantCulture, ">-{0:0.######}<", new object[] { wordSpacing });
+                    spacing = string.Format(CultureInfo.InvariantCulture, ">{0:0.######}<", new object[] { -wordSpacing });
                 }
                 StringBuilder hex = new StringBuilder("<");
                 for (int j = 0; j < text.Length; j++)
