@@ -121,6 +121,8 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			PDFCode25InterleavedBarcode itf = new PDFCode25InterleavedBarcode("123456", 0, 0);
 			itf.EnableCheckSum = true;
 			Assert.Equal('5', itf.GetCheckSumSymbols()[0]);
+			// Digit sum to the next ten after 11 or 13 digits (Planet): 1+2+...+9+0+1 = 46.
+			Assert.Equal('4', new PDFPlanetBarcode("12345678901", 0, 0).GetCheckSumSymbols()[0]);
 			// Weights 4 and 9 from the left (Identcode): 20+54+12+9+0+18+16+27+0+27+4 = 187.
 			Assert.Equal('3', new PDFIdentcodeBarcode("56310243031", 0, 0).GetCheckSumSymbols()[0]);
 			// Modulo 43 of the character values (Code 39): C12 O24 D13 E14 3 9 = 75, 75 % 43 = 32.

@@ -21,8 +21,9 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Barcodes
 			this.stopSymbol = '*';
 			this.enableCheckSum = true;
 			this.allowedSymbols = "0123456789";
-			// The data must be 12 or 14 digits long. The check digit is appended after the data.
-			this.requiredLength = new int[] {12,14};
+			// The data must be 11 or 13 digits long. The check digit is appended after the data,
+			// giving the 12 or 14 digits of a Planet code.
+			this.requiredLength = new int[] {11,13};
 			// Each digit is five bars, and the values give the bar heights. The weight in
 			// CheckValue is unused, because the checksum reads the digits directly.
 			this.barcodeSymbols['0']=new Common.HeightModulatedBarcodeSymbol('0',0x0000,new byte[]{2,2,1,1,1});
