@@ -117,6 +117,8 @@ namespace GARSALIX.Components.PDF4NET.Tests
 			PDFFontBase[] fonts = { new PDFFont(PDFFontFace.Helvetica, 10), new TrueTypeFont(FontImageTests.DejaVu, 10, true, true), new CJKFont(CJKFontFace.HeiseiMinchoW3, 10) };
 			foreach (PDFFontBase font in fonts)
 				Assert.Matches(@"[)>]100[(<]", Encoding.ASCII.GetString(font.PrintJustifiedCommands("a b", font.MeasureString("a b") - 1)));
+			// The text is measured as drawn, without the backslashes that escape its brackets.
+			Assert.Equal(@"(a)-100( \(b\))", Encoding.ASCII.GetString(fonts[0].PrintJustifiedCommands("a (b)", fonts[0].MeasureString("a (b)") + 1)));
 		}
 
 		[Fact]

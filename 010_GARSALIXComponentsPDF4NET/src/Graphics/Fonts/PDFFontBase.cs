@@ -112,6 +112,8 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 				}
 			}
 
+			// The text is measured before escaping, as it is drawn.
+			double textWidth = this.MeasureString(text);
 			text = this.ReplaceSpecialChars(text);
 
 			double scaledAdjustment = 0;
@@ -120,7 +122,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 
 			if (countWhiteSpaces > 0)
 			{
-				scaledAdjustment = (1000*(width - this.MeasureString(text))/
+				scaledAdjustment = (1000*(width - textWidth)/
 					countWhiteSpaces /size);
 
 				adjText = String.Format(
