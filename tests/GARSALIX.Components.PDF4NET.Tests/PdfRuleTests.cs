@@ -122,6 +122,17 @@ namespace GARSALIX.Components.PDF4NET.Tests
 		}
 
 		[Fact]
+		public void CjkFontGivenAnotherFaceTakesItsMetrics()
+		{
+			CJKFont font = new CJKFont(CJKFontFace.HeiseiKakuGothicW5, 10);
+			font.CJKFontFace = CJKFontFace.HeiseiMinchoW3;
+			PDFFontMetrics expected = new CJKFont(CJKFontFace.HeiseiMinchoW3, 10).Metrics;
+
+			Assert.Equal(expected.Name, font.Metrics.Name);
+			Assert.Equal(expected.Descent, font.Metrics.Descent);
+		}
+
+		[Fact]
 		public void CanvasOfARotatedPageDrawsFromTheViewedTopLeft()
 		{
 			PDFDocument document = new PDFDocument();

@@ -46,6 +46,7 @@ namespace GARSALIX.Components.PDF4NET.Graphics.Fonts
 				{
 					this.cjkFontFace = value;
 					FontDictionaryObject = GetPDFFontObject();
+					SetupMetrics();
 				}
 			}
 		}
