@@ -210,10 +210,16 @@ namespace EvreRex.LineChart
           // stays null until a LineChart is attached.
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
-          m_AutoMtiTriggerFactor = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790493)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_AutoMtiTriggerFactor = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790493)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
 
           return;
         }
@@ -259,13 +265,19 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bAutoCalculateMajorTickInterval = value;
-          // Only switching on recalculates. Switching off leaves the last computed ticks in place.
-          if (true == m_bAutoCalculateMajorTickInterval)
-            RecalculateTicks(true);
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790458)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bAutoCalculateMajorTickInterval = value;
+            // Only switching on recalculates. Switching off leaves the last computed ticks in place.
+            if (true == m_bAutoCalculateMajorTickInterval)
+              RecalculateTicks(true);
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790458)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -309,10 +321,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bVisible = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790405)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bVisible = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790405)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -354,10 +372,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_sDescription = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790419)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_sDescription = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790419)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -400,10 +424,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_clrColor = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790117)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_clrColor = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790117)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -447,10 +477,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_clrGridColor = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790129)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_clrGridColor = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790129)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -494,10 +530,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bGridLinesVisible = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790081)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bGridLinesVisible = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790081)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -541,25 +583,30 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          // A null font is stored without touching the original font, which keeps its last value.
-          if (null == value)
+          try
           {
-            if (null != m_fntFont)
-              m_fntFont.Dispose();
-            m_fntFont = value;
-            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790058)));
+            // A null font is stored without touching the original font, which keeps its last value.
+            if (null == value)
+            {
+              if (null != m_fntFont)
+                m_fntFont.Dispose();
+              m_fntFont = value;
+              OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790058)));
+            }
+            else
+            {
+              if (null != m_fntFont)
+                m_fntFont.Dispose();
+              m_fntFont = value;
+              UpdateOriginalFont();
+              OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790058)));
+            }
           }
-          else
+          finally
           {
-            if (null != m_fntFont)
-              m_fntFont.Dispose();
-            m_fntFont = value;
-            UpdateOriginalFont();
-            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790058)));
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
           }
-
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
 
           return;
 
@@ -656,10 +703,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bLabelsVisible = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790027)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bLabelsVisible = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790027)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -702,11 +755,17 @@ namespace EvreRex.LineChart
         {
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
-          m_nMinorTickCount = value;
-          RecalculateTicks(AutoMajorTickIntervals);
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790047)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_nMinorTickCount = value;
+            RecalculateTicks(AutoMajorTickIntervals);
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790047)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -793,11 +852,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_nMinorTickLength = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790217)));
-
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_nMinorTickLength = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790217)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
 
           return;
         }
@@ -842,10 +906,16 @@ namespace EvreRex.LineChart
         {
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
-          m_nMajorTickLength = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790239)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_nMajorTickLength = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790239)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -888,23 +958,29 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          if (null != m_cLimitLines)
+          try
           {
-            // The handler is removed before clearing, so changes the old collection reports while
-            // being cleared are not forwarded as changes of this axis. The old collection is
-            // emptied, so a caller still holding it finds it empty afterwards.
-            m_cLimitLines.PropertyChanged -= new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
-            m_cLimitLines.Clear();
-            m_cLimitLines.SetCurrentChart(null);
+            if (null != m_cLimitLines)
+            {
+              // The handler is removed before clearing, so changes the old collection reports while
+              // being cleared are not forwarded as changes of this axis. The old collection is
+              // emptied, so a caller still holding it finds it empty afterwards.
+              m_cLimitLines.PropertyChanged -= new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
+              m_cLimitLines.Clear();
+              m_cLimitLines.SetCurrentChart(null);
+            }
+            m_cLimitLines = value;
+            // The new collection is given the current chart base. During Initialize that chart base
+            // is still null.
+            m_cLimitLines.PropertyChanged += new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
+            m_cLimitLines.SetCurrentChart(GetChartBase());
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790181)));
           }
-          m_cLimitLines = value;
-          // The new collection is given the current chart base. During Initialize that chart base
-          // is still null.
-          m_cLimitLines.PropertyChanged += new PropertyChangedEventHandler(OnLimitLinesPropertyChanged);
-          m_cLimitLines.SetCurrentChart(GetChartBase());
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790181)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -948,10 +1024,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bLimitLinesVisible = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790200)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bLimitLinesVisible = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790200)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -993,20 +1075,26 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          if (null != m_cRegions)
+          try
           {
-            // These are the same detach and attach steps as for LimitLines. Here the chart base is
-            // passed before the handler is subscribed.
-            m_cRegions.PropertyChanged -= new PropertyChangedEventHandler(OnRegionsPropertyChanged);
-            m_cRegions.Clear();
-            m_cRegions.Parent = null;
+            if (null != m_cRegions)
+            {
+              // These are the same detach and attach steps as for LimitLines. Here the chart base is
+              // passed before the handler is subscribed.
+              m_cRegions.PropertyChanged -= new PropertyChangedEventHandler(OnRegionsPropertyChanged);
+              m_cRegions.Clear();
+              m_cRegions.Parent = null;
+            }
+            m_cRegions = value;
+            m_cRegions.Parent = GetChartBase();
+            m_cRegions.PropertyChanged += new PropertyChangedEventHandler(OnRegionsPropertyChanged);
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790176)));
           }
-          m_cRegions = value;
-          m_cRegions.Parent = GetChartBase();
-          m_cRegions.PropertyChanged += new PropertyChangedEventHandler(OnRegionsPropertyChanged);
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790176)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -1048,10 +1136,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_bRegionsVisible = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790894)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_bRegionsVisible = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790894)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;
@@ -1093,10 +1187,16 @@ namespace EvreRex.LineChart
           if (null != m_DrawingExclusiveLock)
             Monitor.Enter(m_DrawingExclusiveLock);
 
-          m_sStringFormat = value;
-          OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790897)));
-          if (null != m_DrawingExclusiveLock)
-            Monitor.Exit(m_DrawingExclusiveLock);
+          try
+          {
+            m_sStringFormat = value;
+            OnPropertyChanged(new PropertyChangedEventArgs(j.ax(-1672790897)));
+          }
+          finally
+          {
+            if (null != m_DrawingExclusiveLock)
+              Monitor.Exit(m_DrawingExclusiveLock);
+          }
           return;
         }
         return;

@@ -164,12 +164,18 @@ namespace EvreRex.LineChart
 
         protected override void OnClearComplete()
         {
-            base.OnClearComplete();
-            // Count is always reported on clear, even when the list was already empty.
-            this.OnPropertyChanged("Count");
-            if (this.m_DrawingExclusiveLock != null)
+            try
             {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                base.OnClearComplete();
+                // Count is always reported on clear, even when the list was already empty.
+                this.OnPropertyChanged("Count");
+            }
+            finally
+            {
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -190,21 +196,27 @@ namespace EvreRex.LineChart
 
         protected override void OnInsertComplete(int index, object value)
         {
-            if (base.List[index] != null)
+            try
             {
-                (base.List[index] as DataSeries).PropertyChanged += new PropertyChangedEventHandler(this.HandlePropertyChanged);
-                (base.List[index] as DataSeries).SetAssociatedChartBase(this.currentChart);
+                if (base.List[index] != null)
+                {
+                    (base.List[index] as DataSeries).PropertyChanged += new PropertyChangedEventHandler(this.HandlePropertyChanged);
+                    (base.List[index] as DataSeries).SetAssociatedChartBase(this.currentChart);
+                }
+                base.OnInsertComplete(index, value);
+                this.OnPropertyChanged("Count");
+                // The visible items cache is refreshed only while a chart is attached.
+                if (this.currentChart != null)
+                {
+                    this.currentChart.UpdateVisibleItemsCache();
+                }
             }
-            base.OnInsertComplete(index, value);
-            this.OnPropertyChanged("Count");
-            // The visible items cache is refreshed only while a chart is attached.
-            if (this.currentChart != null)
+            finally
             {
-                this.currentChart.UpdateVisibleItemsCache();
-            }
-            if (this.m_DrawingExclusiveLock != null)
-            {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -233,11 +245,17 @@ namespace EvreRex.LineChart
         /// </summary>
         protected override void OnRemoveComplete(int index, object value)
         {
-            this.OnPropertyChanged("Count");
-            base.OnRemoveComplete(index, value);
-            if (this.m_DrawingExclusiveLock != null)
+            try
             {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                this.OnPropertyChanged("Count");
+                base.OnRemoveComplete(index, value);
+            }
+            finally
+            {
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 

@@ -105,14 +105,20 @@ namespace EvreRex.LineChart
 
         protected override void OnClearComplete()
         {
-            if (base.Count != this.clearCount)
+            try
             {
-                this.OnPropertyChanged("Count");
+                if (base.Count != this.clearCount)
+                {
+                    this.OnPropertyChanged("Count");
+                }
+                base.OnClearComplete();
             }
-            base.OnClearComplete();
-            if (this.m_DrawingExclusiveLock != null)
+            finally
             {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -127,16 +133,22 @@ namespace EvreRex.LineChart
 
         protected override void OnInsertComplete(int index, object value)
         {
-            if (base.List[index] != null)
+            try
             {
-                (base.List[index] as LimitLine).PropertyChanged += new PropertyChangedEventHandler(this.HandlePropertyChanged);
-                (base.List[index] as LimitLine).SetCurrentChart(this.GetCurrentChart());
+                if (base.List[index] != null)
+                {
+                    (base.List[index] as LimitLine).PropertyChanged += new PropertyChangedEventHandler(this.HandlePropertyChanged);
+                    (base.List[index] as LimitLine).SetCurrentChart(this.GetCurrentChart());
+                }
+                base.OnInsertComplete(index, value);
+                this.OnPropertyChanged("Count");
             }
-            base.OnInsertComplete(index, value);
-            this.OnPropertyChanged("Count");
-            if (this.m_DrawingExclusiveLock != null)
+            finally
             {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -156,11 +168,17 @@ namespace EvreRex.LineChart
 
         protected override void OnRemoveComplete(int index, object value)
         {
-            base.OnRemoveComplete(index, value);
-            this.OnPropertyChanged("Count");
-            if (this.m_DrawingExclusiveLock != null)
+            try
             {
-                System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                base.OnRemoveComplete(index, value);
+                this.OnPropertyChanged("Count");
+            }
+            finally
+            {
+                if (this.m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(this.m_DrawingExclusiveLock);
+                }
             }
         }
 

@@ -208,12 +208,17 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_nMajorTickInterval = value.Ticks;
-                    RecalculateTicks(AutoMajorTickIntervals);
-                    OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
-
-                    if (m_DrawingExclusiveLock != null)
-                        Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_nMajorTickInterval = value.Ticks;
+                        RecalculateTicks(AutoMajorTickIntervals);
+                        OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }

@@ -41,9 +41,15 @@ namespace EvreRex.LineChart
             {
                 if (m_DrawingExclusiveLock != null)
                     Monitor.Enter(m_DrawingExclusiveLock);
-                SetDispMinValue(Convert.ToInt64(value));
-                if (m_DrawingExclusiveLock != null)
-                    Monitor.Exit(m_DrawingExclusiveLock);
+                try
+                {
+                    SetDispMinValue(Convert.ToInt64(value));
+                }
+                finally
+                {
+                    if (m_DrawingExclusiveLock != null)
+                        Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -58,9 +64,15 @@ namespace EvreRex.LineChart
             {
                 if (m_DrawingExclusiveLock != null)
                     Monitor.Enter(m_DrawingExclusiveLock);
-                SetDispMaxValue(Convert.ToInt64(value));
-                if (m_DrawingExclusiveLock != null)
-                    Monitor.Exit(m_DrawingExclusiveLock);
+                try
+                {
+                    SetDispMaxValue(Convert.ToInt64(value));
+                }
+                finally
+                {
+                    if (m_DrawingExclusiveLock != null)
+                        Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -76,11 +88,17 @@ namespace EvreRex.LineChart
                     return;
                 if (m_DrawingExclusiveLock != null)
                     Monitor.Enter(m_DrawingExclusiveLock);
-                m_nMajorTickInterval = value;
-                RecalculateTicks(AutoMajorTickIntervals);
-                OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
-                if (m_DrawingExclusiveLock != null)
-                    Monitor.Exit(m_DrawingExclusiveLock);
+                try
+                {
+                    m_nMajorTickInterval = value;
+                    RecalculateTicks(AutoMajorTickIntervals);
+                    OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
+                }
+                finally
+                {
+                    if (m_DrawingExclusiveLock != null)
+                        Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 

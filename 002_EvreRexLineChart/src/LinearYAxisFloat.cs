@@ -229,12 +229,17 @@ namespace EvreRex.LineChart
                     if (this.m_DrawingExclusiveLock != null)
                         Monitor.Enter(this.m_DrawingExclusiveLock);
 
-                    majorTickInterval = value;
-                    RecalculateTicks(AutoMajorTickIntervals);
-                    OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
-
-                    if (this.m_DrawingExclusiveLock != null)
-                        Monitor.Exit(this.m_DrawingExclusiveLock);
+                    try
+                    {
+                        majorTickInterval = value;
+                        RecalculateTicks(AutoMajorTickIntervals);
+                        OnPropertyChanged(new PropertyChangedEventArgs("MajorTickInterval"));
+                    }
+                    finally
+                    {
+                        if (this.m_DrawingExclusiveLock != null)
+                            Monitor.Exit(this.m_DrawingExclusiveLock);
+                    }
                 }
             }
         }

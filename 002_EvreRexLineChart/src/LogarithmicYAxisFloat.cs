@@ -165,10 +165,16 @@ namespace EvreRex.LineChart
                     // rebuilds ticks while the lock is held.
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
-                    float dispMinValue = (float)Math.Log10(val);
-                    SetDisplayRangeMin(dispMinValue);
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        float dispMinValue = (float)Math.Log10(val);
+                        SetDisplayRangeMin(dispMinValue);
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -214,9 +220,15 @@ namespace EvreRex.LineChart
 
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
-                    SetDisplayRangeMax(dispMaxValue);
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        SetDisplayRangeMax(dispMaxValue);
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }

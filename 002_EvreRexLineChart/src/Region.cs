@@ -65,11 +65,16 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_strName = value;
-                    OnPropertyChanged("Name");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_strName = value;
+                        OnPropertyChanged("Name");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -99,11 +104,16 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_strText = value;
-                    OnPropertyChanged("Text");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_strText = value;
+                        OnPropertyChanged("Text");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -139,11 +149,16 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_BackColor = value;
-                    OnPropertyChanged("BackColor");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_BackColor = value;
+                        OnPropertyChanged("BackColor");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -179,11 +194,16 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_ForeColor = value;
-                    OnPropertyChanged("ForeColor");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_ForeColor = value;
+                        OnPropertyChanged("ForeColor");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -219,15 +239,20 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    // The region owns its font: the previous one is disposed on replace, so a font
-                    // passed in must not be shared with other users.
-                    if (m_Font != null)
-                        m_Font.Dispose();
-                    m_Font = value;
-                    OnPropertyChanged("Font");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        // The region owns its font: the previous one is disposed on replace, so a font
+                        // passed in must not be shared with other users.
+                        if (m_Font != null)
+                            m_Font.Dispose();
+                        m_Font = value;
+                        OnPropertyChanged("Font");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }
@@ -275,11 +300,16 @@ namespace EvreRex.LineChart
                     if (m_DrawingExclusiveLock != null)
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
 
-                    m_Alignment = value;
-                    OnPropertyChanged("Alignment");
-
-                    if (m_DrawingExclusiveLock != null)
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    try
+                    {
+                        m_Alignment = value;
+                        OnPropertyChanged("Alignment");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                    }
                 }
             }
         }

@@ -220,17 +220,22 @@ namespace EvreRex.LineChart
         /// <param name="value">移除对象</param>
         protected override void OnInsertComplete(int index, object value)
         {
-            if (List[index] != null)
+            try
             {
-                (List[index] as Region).PropertyChanged += new PropertyChangedEventHandler(Region_PropertyChanged);
-                (List[index] as Region).Parent = Parent;
+                if (List[index] != null)
+                {
+                    (List[index] as Region).PropertyChanged += new PropertyChangedEventHandler(Region_PropertyChanged);
+                    (List[index] as Region).Parent = Parent;
+                }
+
+                base.OnInsertComplete(index, value);
+                OnPropertyChanged("Collection");
             }
-
-            base.OnInsertComplete(index, value);
-            OnPropertyChanged("Collection");
-
-            if (m_DrawingExclusiveLock != null)
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            finally
+            {
+                if (m_DrawingExclusiveLock != null)
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            }
         }
 
         /// <summary>
@@ -262,11 +267,16 @@ namespace EvreRex.LineChart
         /// </summary>
         protected override void OnClearComplete()
         {
-            OnPropertyChanged("Collection");
-            base.OnClearComplete();
-
-            if (m_DrawingExclusiveLock != null)
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            try
+            {
+                OnPropertyChanged("Collection");
+                base.OnClearComplete();
+            }
+            finally
+            {
+                if (m_DrawingExclusiveLock != null)
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            }
         }
 
         /// <summary>
@@ -297,11 +307,16 @@ namespace EvreRex.LineChart
         /// <param name="value">线</param>
         protected override void OnRemoveComplete(int index, object value)
         {
-            OnPropertyChanged("Collection");
-            base.OnRemoveComplete(index, value);
-
-            if (m_DrawingExclusiveLock != null)
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            try
+            {
+                OnPropertyChanged("Collection");
+                base.OnRemoveComplete(index, value);
+            }
+            finally
+            {
+                if (m_DrawingExclusiveLock != null)
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+            }
         }
         #endregion
 

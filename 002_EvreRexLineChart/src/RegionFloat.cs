@@ -71,11 +71,17 @@ namespace EvreRex.LineChart
                     {
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
                     }
-                    m_RegionEnd = value;
-                    this.OnPropertyChanged("RegionEnd");
-                    if (m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                        m_RegionEnd = value;
+                        this.OnPropertyChanged("RegionEnd");
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                        {
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                        }
                     }
                 }
             }

@@ -50,11 +50,17 @@ namespace EvreRex.LineChart
                     {
                         System.Threading.Monitor.Enter(m_DrawingExclusiveLock);
                     }
-                    this.position = value;
-                    this.OnPropertyChanged(new PropertyChangedEventArgs("Position"));
-                    if (m_DrawingExclusiveLock != null)
+                    try
                     {
-                        System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                        this.position = value;
+                        this.OnPropertyChanged(new PropertyChangedEventArgs("Position"));
+                    }
+                    finally
+                    {
+                        if (m_DrawingExclusiveLock != null)
+                        {
+                            System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                        }
                     }
                 }
             }

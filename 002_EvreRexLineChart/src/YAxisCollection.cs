@@ -114,20 +114,24 @@ namespace EvreRex.LineChart
 
         protected override void OnInsertComplete(int index, object value)
         {
-            if (List[index] != null)
+            try
             {
-                (List[index] as YAxis).PropertyChanged += new PropertyChangedEventHandler(this.ItemPropertyChanged);
-                (List[index] as YAxis).SetChartBase(this.yaxisParent());
+                if (List[index] != null)
+                {
+                    (List[index] as YAxis).PropertyChanged += new PropertyChangedEventHandler(this.ItemPropertyChanged);
+                    (List[index] as YAxis).SetChartBase(this.yaxisParent());
+                }
+                base.OnInsertComplete(index, value);
+
+                // parentChart must be set before an insert, otherwise this call throws.
+                this.parentChart.Refresh();
             }
-            base.OnInsertComplete(index, value);
-
-            // parentChart must be set before an insert, otherwise this call throws and the lock
-            // stays held.
-            this.parentChart.Refresh();
-
-            if (m_DrawingExclusiveLock != null)
+            finally
             {
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                if (m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -152,12 +156,18 @@ namespace EvreRex.LineChart
 
         protected override void OnClearComplete()
         {
-            // The lock taken in OnClear is released only after listeners hear "Clear".
-            base.OnClearComplete();
-            this.OnPropertyChanged("Clear");
-            if (m_DrawingExclusiveLock != null)
+            try
             {
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                // The lock taken in OnClear is released only after listeners hear "Clear".
+                base.OnClearComplete();
+                this.OnPropertyChanged("Clear");
+            }
+            finally
+            {
+                if (m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 
@@ -180,11 +190,17 @@ namespace EvreRex.LineChart
 
         protected override void OnRemoveComplete(int index, object value)
         {
-            this.OnPropertyChanged("Remove");
-            base.OnRemoveComplete(index, value);
-            if (m_DrawingExclusiveLock != null)
+            try
             {
-                System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                this.OnPropertyChanged("Remove");
+                base.OnRemoveComplete(index, value);
+            }
+            finally
+            {
+                if (m_DrawingExclusiveLock != null)
+                {
+                    System.Threading.Monitor.Exit(m_DrawingExclusiveLock);
+                }
             }
         }
 

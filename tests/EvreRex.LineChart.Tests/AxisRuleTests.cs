@@ -215,6 +215,17 @@ namespace EvreRex.LineChart.Tests
             Bitmap picture = Draw(chart);
             Rectangle plot = chart.PlotArea;
             Assert.True(Near(picture, Column(plot, 50, 0, 100), Row(plot, 5, 0, 20), Color.Green));
+
+            // A PropertyChanged handler that throws while the lock is held leaves the lock free,
+            // so drawing on another thread goes on.
+            LineChart other = NewChart<LineChart>(out x, out y);
+            other.ChartData.PropertyChanged += (sender, e) => { throw new InvalidOperationException(); };
+            Assert.Throws<InvalidOperationException>(() => other.ChartData.Add(new DataSeries()));
+            Assert.True(System.Threading.Tasks.Task.Run(() =>
+            {
+                using (Graphics g = Graphics.FromImage(new Bitmap(400, 300)))
+                    other.DrawChart(g);
+            }).Wait(5000));
         }
 
         [Fact]
