@@ -561,29 +561,37 @@ namespace EvreRex.TouchList
           sText = Converter(rowItem.Data);
         else
         {
-          // First: check for string
-          if (rowItem.Data is string)
+          try
           {
-            sText = rowItem.Data as string;
+            // First: check for string
+            if (rowItem.Data is string)
+            {
+              sText = rowItem.Data as string;
+            }
+            // Second: check for IFormatProvider
+            else if (rowItem.Data is IFormatProvider && FormatString != null && FormatString != string.Empty)
+            {
+              // The data serves as its own format provider, so a type that implements
+              // IFormatProvider can control how it is formatted.
+              sText = string.Format((IFormatProvider)(rowItem.Data), FormatString, rowItem.Data);
+              bFormatted = true;
+            }
+            // Third: apply the format string
+            else if (FormatString != null && FormatString != string.Empty)
+            {
+              sText = string.Format(FormatString, rowItem.Data);
+              bFormatted = true;
+            }
+            // Otherwise pass as is
+            else
+            {
+              sText = rowItem.Data.ToString();
+            }
           }
-          // Second: check for IFormatProvider
-          else if (rowItem.Data is IFormatProvider && FormatString != null && FormatString != string.Empty)
+          catch (FormatException)
           {
-            // The data serves as its own format provider, so a type that implements
-            // IFormatProvider can control how it is formatted.
-            sText = string.Format((IFormatProvider)(rowItem.Data), FormatString, rowItem.Data);
-            bFormatted = true;
-          }
-          // Third: apply the format string
-          else if (FormatString != null && FormatString != string.Empty)
-          {
-            sText = string.Format(FormatString, rowItem.Data);
-            bFormatted = true;
-          }
-          // Otherwise pass as is
-          else
-          {
-            sText = rowItem.Data.ToString();
+            // do not show this string if the format is wrong
+            return;
           }
         }
       }

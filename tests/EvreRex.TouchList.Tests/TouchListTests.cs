@@ -460,17 +460,17 @@ namespace EvreRex.TouchList.Tests
         [Fact]
         public void AnEditableItemAppliesItsFormatStringOnce()
         {
-            object[] data = { 5, "5 mL" };
-            string[] formats = { "{0} mL", "" };
-            Bitmap[] shown = new Bitmap[2];
-            for (int i = 0; i < 2; i++)
+            object[] data = { 5, "5 mL", 5, 5 };
+            string[] formats = { "{0} mL", "", "{0:N", "{0:N" };
+            Bitmap[] shown = new Bitmap[4];
+            for (int i = 0; i < 4; i++)
             {
                 TouchList list = new TouchList();
                 list.Size = new Size(200, 150);
-                EditableItemStyleText text = new EditableItemStyleText();
-                text.ForeColor = Color.Red;
-                text.Font = new Font(FontFamily.GenericSansSerif, 20, FontStyle.Bold);
-                text.FormatString = formats[i];
+                Font font = new Font(FontFamily.GenericSansSerif, 20, FontStyle.Bold);
+                ItemStyle text = i < 3
+                    ? (ItemStyle)new EditableItemStyleText { ForeColor = Color.Red, Font = font, FormatString = formats[i] }
+                    : new AutoEditableItemStyleTextBox { ForeColor = Color.Red, Font = font, FormatString = formats[i] };
                 list.RowStyles.Add(Style("Normal", 40, text, "Editable"));
                 list.Rows.Add(new Row(0, 0));
                 object value = data[i];
@@ -488,6 +488,9 @@ namespace EvreRex.TouchList.Tests
             for (int x = 0; x < 150; x++)
                 for (int y = 0; y < 39; y++)
                     Assert.Equal(shown[1].GetPixel(x, y).ToArgb(), shown[0].GetPixel(x, y).ToArgb());
+            // A number through a format that does not parse shows no text, in both editable styles.
+            Assert.Equal(0, UI.RedPixels(shown[2], new Rectangle(0, 0, 150, 39)));
+            Assert.Equal(0, UI.RedPixels(shown[3], new Rectangle(0, 0, 150, 39)));
         }
 
         [Fact]
