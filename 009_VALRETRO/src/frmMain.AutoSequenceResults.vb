@@ -325,6 +325,8 @@ Partial Public Class frmMain
             Using file As New System.IO.StreamReader(LoadTestFilename)
                 jsonText = file.ReadToEnd()
                 LoadData = JsonConvert.DeserializeObject(Of SequenceData)(jsonText, jsonSettings)
+                ' An empty file deserializes to Nothing and takes the error path too.
+                If LoadData Is Nothing Then Throw New System.IO.InvalidDataException()
             End Using
         Catch ex As Exception
             sndError.Play()

@@ -92,12 +92,15 @@ Public Class TemplatesSequencesTests
             Assert.Equal(360, Saved.CurrentSequence(0).Settings.Flow.FlowFlowRate)
 
             p.SelectTab(1)
-            ' A results file that fails to load shows its message and leaves the main menu up.
-            File.WriteAllText(Disk & "/Data/bad17.dat", "{")
-            FileName = "bad17.dat"
-            p.SelectRow(p.Main.lstCmd3, 1)
-            Assert.StartsWith(Texts.strInvalidTestFile & "|", p.Messages.Last())
-            Assert.True(p.OnScreen(p.Main.lstCmd3))
+            ' A results file that fails to load, or an empty one, shows its message and leaves the
+            ' main menu up.
+            For Each Bad As String In {"{", ""}
+                File.WriteAllText(Disk & "/Data/bad17.dat", Bad)
+                FileName = "bad17.dat"
+                p.SelectRow(p.Main.lstCmd3, 1)
+                Assert.StartsWith(Texts.strInvalidTestFile & "|", p.Messages.Last())
+                Assert.True(p.OnScreen(p.Main.lstCmd3))
+            Next
             FileName = "res17.dat"
             p.SelectRow(p.Main.lstCmd3, 1)
             p.WaitUntil(Function() p.Main.cmdFlowSaveData.Visible)
