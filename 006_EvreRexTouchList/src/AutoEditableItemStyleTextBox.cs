@@ -218,11 +218,9 @@ namespace EvreRex.TouchList
       }
       set
       {
-        // Non-string values are ignored and the text box keeps its current text.
-        if (value is string)
-        {
-          this.EditControl.Text = value as string;
-        }
+        // Any value is shown as its text, and null as an empty box, so no text from an earlier
+        // edit is left in place.
+        this.EditControl.Text = Convert.ToString(value);
       }
     }
 

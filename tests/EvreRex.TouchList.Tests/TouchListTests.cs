@@ -240,6 +240,11 @@ namespace EvreRex.TouchList.Tests
             edit.Bounds = new Rectangle(10, 5, 150, 30);
             List<AutoEditingEndEventArgs> ended = new List<AutoEditingEndEventArgs>();
             list.AutoEditingEnd += delegate(object sender, AutoEditingEndEventArgs args) { ended.Add(args); };
+            list.GatheringItemEvent += delegate(object sender, GatheringItemEventArgs args)
+            {
+                if (args.RowIndex == 0)
+                    args.Item.Data = 7;
+            };
             using (UI.Host(list))
             {
                 UI.Tap(list, 50, 60);
@@ -256,6 +261,11 @@ namespace EvreRex.TouchList.Tests
                 Assert.True(end.SaveChanges);
                 Assert.Equal("Flow 5", end.EditedRowItem.Data);
                 Assert.Equal(1, list.SelectedIndex);
+
+                // A row holding a number is edited as its text, not with the text left from the
+                // last edit.
+                UI.Tap(list, 50, 20);
+                Assert.Equal("7", Assert.Single(list.Controls.OfType<EditBox>(), c => c.Visible).Text);
             }
         }
 
